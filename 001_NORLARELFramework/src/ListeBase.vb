@@ -1,0 +1,73 @@
+Imports NORLAREL.Framework.Items
+
+''' <summary>
+''' Keeps a key-to-position index beside the list. Every item must implement IItem, and its IKey
+''' is the index key.
+''' </summary>
+Public MustInherit Class ListeBase(Of T, E)
+    Inherits List(Of T)
+
+    Protected zIdxKey As New Hashtable(16)
+
+    Public Sub New()
+        ' rien de spécial à faire ici
+    End Sub
+
+    ''' <summary>
+    ''' Shadows, not Overrides: a call through a List(Of T) reference skips the index and leaves
+    ''' it out of step.
+    ''' </summary>
+    Public Shadows Sub Clear()
+        MyBase.Clear()
+        Me.zIdxKey.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Looks up by index.ToString. An unknown key returns the first item, not Nothing, and
+    ''' throws on an empty list.
+    ''' </summary>
+    Public Shadows ReadOnly Property Item(ByVal index As E) As T
+        Get
+            If Not Me.zIdxKey.ContainsKey(index.ToString) Then
+                Return MyBase.Item(0)
+            End If
+            Return Me.Item(Me.zIdxKey(index.ToString))
+        End Get
+    End Property
+
+    Public Shadows ReadOnly Property Item(ByVal key As String) As T
+        Get
+            ' A Nothing or unknown key also falls back to the first item.
+            If key Is Nothing Then
+                Return MyBase.Item(0)
+            End If
+            If Not Me.zIdxKey.ContainsKey(key) Then
+                Return MyBase.Item(0)
+            End If
+            Return Me.Item(Me.zIdxKey(key))
+        End Get
+    End Property
+
+    Public Shadows Sub RemoveAt(ByVal index As Integer)
+        Me.zIdxKey.Remove(DirectCast(MyBase.Item(index), IItem).IKey)
+        MyBase.RemoveAt(index)
+    End Sub
+
+    Public Shadows Function Add(ByVal value As T) As Integer
+        MyBase.Add(value)
+        ' Count - 1 is the position the item was just added at. A duplicate IKey makes
+        ' Hashtable.Add throw after the item is already in the list.
+        Me.zIdxKey.Add(DirectCast(value, IItem).IKey, Me.Count - 1)
+    End Function
+
+    Public Shadows Sub Insert(ByVal index As Integer, ByVal value As T)
+        MyBase.Insert(index, value)
+        Me.zIdxKey.Add(DirectCast(value, IItem).IKey, index)
+    End Sub
+
+    Public Shadows Sub Remove(ByVal value As T)
+        MyBase.Remove(value)
+        Me.zIdxKey.Remove(DirectCast(value, IItem).IKey)
+    End Sub
+
+End Class

@@ -1,0 +1,576 @@
+Option Compare Text
+
+Imports NORLAREL.Objets
+Imports NORLAREL.Basic
+Imports NORLAREL.Papi
+Imports Microsoft.VisualBasic
+
+Imports System.Threading
+Imports NORLAREL.Framework.Items
+Imports NORLAREL.Basic.Presentation
+Imports NORLAREL.Basic.PairingColor
+Imports NORLAREL.Basic.Elo
+Imports NORLAREL.Papi.Pairings
+
+
+Partial Public Class ZFormTournoi
+    Inherits System.Windows.Forms.Form
+
+#Region " EVENEMENTS "
+
+    ''' <summary>
+    ''' Accepts only a single player dragged from a list owned by a tournament and bound to this
+    ''' tournament's database. Every rejected case throws into the Catch, which sets the effect to
+    ''' None.
+    ''' </summary>
+    Private Sub GridPairing_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles GridPairing.DragEnter
+        'True si glisse une data depuis la form des joueurs
+        'false sinon
+        Try
+            If Not (e.Data.GetDataPresent("System.String")) Then Exit Sub
+            Dim r As String = e.Data.GetData("System.String").ToString 'type
+            Select Case r
+                Case "JoueurClass"
+                    If JoueursCopie(0).Proprietaire <> ManifestationsTypesEnum.Tournoi Then Throw New System.Exception
+                    If JoueursCopie.Db IsNot TournoiPapi.GetDb Then Throw New System.Exception
+                    If JoueursCopie.Count > 1 Then Throw New System.Exception
+                    e.Effect = DragDropEffects.Copy
+                Case Else
+                    Throw New System.Exception
+            End Select
+        Catch ex As System.Exception
+            e.Effect = DragDropEffects.None
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Any failure during a drop is ignored silently, so a bad drop leaves the board unchanged and
+    ''' shows no message.
+    ''' </summary>
+    Private Sub GridPairing_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles GridPairing.DragDrop
+        Try
+            If Not (e.Data.GetDataPresent("System.String")) Then Exit Sub
+            Dim r As String = e.Data.GetData("System.String").ToString 'type
+            Select Case r
+                Case "JoueurClass"
+                    ' e.X is in screen coordinates, so the offsets of the parent form, this form,
+                    ' the panel and the first grid column are subtracted. A drop in the left half
+                    ' of the pairing grid seats the player as White, and one in the right half as
+                    ' Black. For example, with parent 100, form 20, panel 10 and column 40, an e.X
+                    ' of 300 gives 130, which is White on a 400-wide grid (half is 200).
+                    If e.X - ParentForm.Left - Me.Left - Me.ZonePairings.Left - Me.GridPairing.Columns(0).Width < CInt(GridPairing.Width / 2) Then
+                        BoardApparierManuel(JoueursCopie(0).Id, PairingsColorEnum.Blanc)
+                    Else
+                        BoardApparierManuel(JoueursCopie(0).Id, PairingsColorEnum.Noir)
+                    End If
+                Case Else
+                    Throw New System.Exception
+            End Select
+        Catch ex As System.Exception
+        End Try
+
+    End Sub
+    Private Sub MenuTournoi_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoi.Popup
+        MenuTournoiCreerJoueur.Text = "Créer un &Joueur " & ShortCuts(ShortsCutsEnum.CreerJoueur).Texte
+        ZFormPapi.MenuTournoi_LastFiles()
+    End Sub
+    Private Sub MenuTournoiEditer_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoiEditer.Click
+        ' The shared creation form is reused here for editing this tournament rather than creating
+        ' a new one.
+        ZFormTournoiCreer.Nouveau = False
+        ZFormTournoiCreer.Trn = Me
+        ZFormTournoiCreer.ShowDialog()
+    End Sub
+    Private Sub MenuTournoiFerme_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoiFermer.Click
+        Me.Close()
+    End Sub
+    Private Sub MenuTournoiEnregistrerSous_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoiEnregistrerSous.Click
+        Try
+            FileSave.FileName = IO.Path.GetFileName(Me.TournoiPapi.dbPath)
+            FileSave.InitialDirectory = IO.Path.GetDirectoryName(Me.TournoiPapi.dbPath)
+            FileSave.Title = "Enregistrer le Tournoi Sous"
+            FileSave.Filter = "Base de tournoi (*.papi)|*.papi"
+            If FileSave.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Dim NomFichier As String = FileSave.FileName
+            ' Names starting with A or B, taken as floppy drives, are refused with a message.
+            If NomFichier.Substring(0, 1).ToUpper = "A" Or NomFichier.Substring(0, 1).ToUpper = "B" Then
+                Throw New System.Exception("Impossible d'ouvrir un tournoi à partir d'une disquette...")
+            Else
+                ' File.Copy does not overwrite, so an existing target file raises an error and
+                ' this window stays open. The window is closed only after a successful copy, and
+                ' then the copy is opened.
+                System.IO.File.Copy(Me.TournoiPapi.dbPath, NomFichier)
+                Me.Close()
+                ZFormPapi.OuvrirManifestation(NomFichier)
+            End If
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+    Private Sub MenuTournoiCompacter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoiCompacter.Click
+        ' maintenance base de données
+        Try
+            Dim res As String
+            res = TournoiPapi.CompactDatabase()
+            MessageBox.Show(res)
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuTournoiCreerJoueur_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoiCreerJoueur.Click
+        JoueurModifierFiche(0)
+    End Sub
+    Private Sub MenuAppariements_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariements.Popup
+        ' paramétrer en fonction du système d'appariement
+        Select Case TournoiPapi.TournoiType
+            ' Simplified, express, complementary, board, information and S2 pairing are offered
+            ' only for Swiss tournaments.
+            Case TournoisTypesEnum.Systeme_suisse
+                MenuAppariementsComplementaires.Visible = True
+                MenuAppariementsEchiquiers.Visible = True
+                MenuAppariementsInformations.Visible = True
+                MenuAppariementsSimplifies.Visible = True
+                MenuAppariementS2.Visible = True
+                MenuAppariementsExpress.Visible = True
+
+            Case Else
+                MenuAppariementsComplementaires.Visible = False
+                MenuAppariementsEchiquiers.Visible = False
+                MenuAppariementsInformations.Visible = False
+                MenuAppariementsSimplifies.Visible = False
+                MenuAppariementS2.Visible = False
+                MenuAppariementsExpress.Visible = False
+        End Select
+    End Sub
+    Private Sub MenuAppariementsApparier_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsApparier.Click
+        Try
+            PairingTechnique = PairingTechniqueType.COMPLETE
+            PairingComplementaire = False
+            Apparier()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuAppariementsSimplifies_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsSimplifies.Click
+        Try
+            PairingTechnique = PairingTechniqueType.PROGRESSIF
+            PairingComplementaire = False
+            Apparier()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuAppariementsExpress_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsExpress.Click
+        Try
+            PairingTechnique = PairingTechniqueType.EXPRESS
+            PairingComplementaire = False
+            Apparier()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuAppariementsComplementaires_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsComplementaires.Click
+        Try
+            PairingTechnique = PairingTechniqueType.EXPRESS
+            PairingComplementaire = True
+            Apparier()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuAppariementsEchiquiers_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsEchiquiers.Click
+        Try
+            InitialiserRonde()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuAppariementsInformation_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsInformations.Click
+        Dim FichierInfo As String
+        Try
+            ' Points and tiebreaks cover the rounds played so far (active round minus 1). Pairing
+            ' numbers are written for the active round.
+            TournoiPapi.Joueurs.CalculerPoints(TournoiPapi.RondeActive - 1)
+            TournoiPapi.Joueurs.EcrireDepartages(TournoiPapi.RondeActive - 1)
+            TournoiPapi.Joueurs.EcrireNumerosDappariements(TournoiPapi.RondeActive)
+
+            TournoiPapi.CalculerProtection()
+            TournoiPapi.CalculerFlotteur(TournoiPapi.RondeActive)
+            TournoiPapi.CalculerPrefCl(TournoiPapi.RondeActive)
+
+            ' Prepares the Swiss engine for the active round without pairing, so that
+            ' ListePairingsInfo can report its data.
+            SuisseClass.Initialiser(TournoiPapi.RondeActive, TournoiPapi.NbrRondes, TournoiPapi.Joueurs, False)
+
+            FichierInfo = IO.Path.GetDirectoryName(Me.DbPath) & "\" & IO.Path.GetFileNameWithoutExtension(Me.DbPath) & "Info" & TournoiPapi.RondeActive & "." & NetFormats.Item(ManifestationPapiClass.NetFormat).Extension
+            TournoiPapi.ListePairingsInfo(TournoiPapi.RondeActive)
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuAppariementsDupliquer_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsDupliquer.Click
+        Try
+            ' Confirmation is only asked when AvecMessage is set. Otherwise the round is changed
+            ' without asking.
+            If AvecMessage Then
+                If MessageBox.Show("Attention cette opération est irréversible, continuer ?", "", MessageBoxButtons.OKCancel) <> DialogResult.OK Then Exit Sub
+            End If
+            TournoiPapi.DupliquerRonde(TournoiPapi.RondeActive)
+            InitialiserRonde()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuAppariementsDesapparier_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsDesapparier.Click
+        Try
+            If AvecMessage Then
+                If MessageBox.Show("Attention cette opération est irréversible, continuer ?", "", MessageBoxButtons.OKCancel) <> DialogResult.OK Then Exit Sub
+            End If
+            TournoiPapi.Desapparier(TournoiPapi.RondeActive)
+            InitialiserRonde()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+
+#End Region
+#Region " APPARIER "
+
+    '--------------------------------------------
+    Public Sub Apparier()
+        '--------------------------------------------
+        ' Appariements Automatique
+        '--------------------------------------------
+
+        JoueurPapiClass.Rupture = RupturesEnum.AucuneRupture
+        ' The Berger branch clears every round and assigns all numbers again before pairing the
+        ' whole tournament. Any earlier round-robin pairing is lost.
+        Select Case TournoiPapi.PairingType
+            Case PairingsTypesEnum.BERGER
+                TournoiPapi.DesapparierToutesLesRondes()
+                TournoiPapi.LoadJoueurs()
+
+                AttribuerNumeroBerger()
+                'FIN DES SAISIE DES NUMEROS COMPLEMENTAIRES
+                TournoiPapi.ApparierBerger()
+
+            Case Else
+                ' Complementary pairing keeps the existing pairings of the active round and only
+                ' adds to them. Every other mode clears the round first.
+                If PairingComplementaire = False Then
+                    TournoiPapi.Desapparier(TournoiPapi.RondeActive)
+                End If
+                ' The thresholds are set before the players are reloaded, so the reloaded players
+                ' see the new acceleration groups.
+                DeterminerSeuilsAcceleration()
+
+                TournoiPapi.LoadJoueurs()
+
+                ' The colour of player 1 is only asked in round 1. Later rounds take colours from
+                ' the pairing history.
+                If TournoiPapi.RondeActive = 1 Then
+                    If MessageBox.Show("Le joueur 1 a-t-il les blancs ?", "", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                        SuisseClass.DefaultColorR1 = PairingsColorEnum.Blanc
+                    Else
+                        SuisseClass.DefaultColorR1 = PairingsColorEnum.Noir
+                    End If
+                End If
+
+                SuisseClass.ThreadMustWait = False
+                ' Without text tracing, the pairing runs on the UI thread under a wait cursor.
+                ' With text tracing, it runs on a separate thread while ZFormPairing is shown
+                ' modally, and the technique is forced to COMPLETE.
+                If SuisseClass.Trace <> TraceType.TEXTE Then
+                    Me.Cursor = Cursors.WaitCursor
+                    ThreadApparier()
+                Else
+                    SuisseClass.PairingTechnique = PairingTechniqueType.COMPLETE
+                    PairingThread = New Thread(AddressOf ThreadApparier)
+                    PairingThread.Start()
+                    ZFormPairing.ShowDialog()
+                End If
+        End Select
+
+        ' Reached in both branches, so the board and grids are redrawn once pairing ends, or once
+        ' the trace dialog closes.
+        Me.Cursor = Cursors.Default
+        InitialiserRonde()
+        GridJr.Refresh()
+        GridPairing.Refresh()
+
+    End Sub
+    Private Sub ThreadApparier()
+        Try
+            TournoiPapi.ApparierRondeSuisse(TournoiPapi.RondeActive)
+        Catch ex As System.Exception
+            ' An aborted pairing thread shows no message. Other errors are shown from the pairing
+            ' thread itself.
+            If ex.Message = "Le thread a été abandonné." Then
+            Else
+                MessageBox.Show(ex.Message)
+            End If
+        Finally
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Runs only for round 1 of a Swiss tournament that is not Romand. Choosing OK keeps both
+    ''' limits at 0 so the thresholds are calculated automatically. Choosing Cancel asks for the
+    ''' limits by hand.
+    ''' </summary>
+    Private Sub DeterminerSeuilsAcceleration()
+        Dim lim1 As Integer
+        Dim lim2 As Integer
+        Dim r As DialogResult
+        Dim s As String = String.Empty
+        lim1 = 0
+        lim2 = 0
+
+        If TournoiPapi.RondeActive <> 1 Then Exit Sub
+        If TournoiPapi.TournoiType <> TournoisTypesEnum.Systeme_suisse Then Exit Sub
+        If TournoiPapi.PairingType = PairingsTypesEnum.Romand Then Exit Sub
+
+
+        r = MessageBox.Show("Calcul automatique des seuils d'accélération ?", "Calcul des seuils d'accélération", MessageBoxButtons.OKCancel)
+        If r = DialogResult.Cancel Then
+            Select Case TournoiPapi.PairingType
+                Case PairingsTypesEnum.Libre, PairingsTypesEnum.Acceleree2
+                    s = InputBox("Limite entre le Groupe Fort et faible")
+                    ' Input that is not numeric leaves the limit at 0.
+                    If IsNumeric(s) Then lim1 = CInt(s)
+                    ' Two-group systems have a single boundary, so both limits are given the same
+                    ' value.
+                    lim2 = lim1
+
+                Case PairingsTypesEnum.Acceleree3, PairingsTypesEnum.Suedoise
+                    s = InputBox("Limite entre le Groupe Fort et Moyen")
+                    If IsNumeric(s) Then lim1 = CInt(s)
+                    s = InputBox("Limite entre le Groupe Moyen et Faible")
+                    If IsNumeric(s) Then lim2 = CInt(s)
+            End Select
+        End If
+        ' The arguments are passed in the order lim2, lim1. The strong/medium boundary goes
+        ' second.
+        TournoiPapi.CalculerSeuilAcceleration(lim2, lim1)
+
+    End Sub
+    ''' <summary>
+    ''' Asks each player for a Berger number until it lies in 1..number of players and is not
+    ''' already held by a player listed before this one. Input that is not numeric, including an
+    ''' empty string from Cancel, becomes 0 and is rejected. The loop therefore only ends on a valid
+    ''' number.
+    ''' </summary>
+    Private Sub AttribuerNumeroBerger()
+        Dim Saisie_OK As Boolean
+        Dim i As Integer
+        Dim a As String
+        Dim nbr As Integer
+        For Each j As JoueurPapiClass In TournoiPapi.Joueurs
+            Saisie_OK = True
+            While Saisie_OK = True
+                Saisie_OK = False
+                a = InputBox("Numéro Berger de " & j.NomComplet, "Saisie des numéros d'appariements")
+                If Not IsNumeric(a) Then
+                    nbr = 0
+                Else
+                    nbr = CInt(a)
+                End If
+                If nbr > TournoiPapi.Joueurs.Count Or nbr < 1 Then
+                    Saisie_OK = True
+                    MessageBox.Show("saisie incorrecte", "Saisie des numéros d'appariements")
+                Else
+                    ' Only players before j, going by GetNr, are checked for a duplicate. Later
+                    ' players are checked when their own turn comes.
+                    For i = 1 To j.GetNr - 1
+                        If TournoiPapi.Joueurs(i - 1).Place = nbr Then
+                            Saisie_OK = True
+                            MessageBox.Show("numéro déjà attribué", "Saisie des numéros d'appariements")
+                        End If
+                    Next
+                End If
+            End While
+            j.Place = nbr
+        Next
+    End Sub
+#End Region
+#Region " LISTES "
+
+    Private Sub MenuListes_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListes.Popup
+        ' paramétrer en fonction du systeme d'appariements
+        Select Case TournoiPapi.TournoiType
+            Case TournoisTypesEnum.Systeme_suisse
+                MenuListesAppariementsAlpha.Visible = True
+                MenuListesAppariementsParTableAvecNr.Visible = True
+                MenuListesAppariementsParTable.Visible = True
+                MenuListesAppariementsBerger.Visible = False
+                MenuListesGrilleAmericaine.Visible = True
+                MenuListesGrilleBerger.Visible = False
+            Case Else
+                MenuListesAppariementsAlpha.Visible = False
+                MenuListesAppariementsParTableAvecNr.Visible = False
+                MenuListesAppariementsParTable.Visible = False
+                MenuListesAppariementsBerger.Visible = True
+                MenuListesGrilleAmericaine.Visible = False
+                MenuListesGrilleBerger.Visible = True
+        End Select
+
+
+        ' FIDE cards and FIDE performance lists are shown only for the NORLAREL Elo type.
+        Select Case TournoiPapi.EloType
+            Case ElosTypesEnum.NORLAREL
+                MenuListesFichesFIDE.Visible = True
+                MenuListesPerfsFIDE.Visible = True
+            Case Else
+                MenuListesFichesFIDE.Visible = False
+                MenuListesPerfsFIDE.Visible = False
+        End Select
+    End Sub
+    Private Sub MenuListesParticipants_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesParticipants.Click
+        ListesParticipants()
+    End Sub
+
+    Public Sub ListesParticipants()
+        ' Rupture and Filtre are set on the class, so they apply to every player and stay in
+        ' effect until the next assignment. Rupture is set before loading, and Filtre and sorting
+        ' are applied after loading.
+        JoueurPapiClass.Rupture = ComboRupture.SelectedValue
+        TournoiPapi.LoadJoueurs()
+        JoueurPapiClass.Filtre = ComboFiltre.SelectedValue
+        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TournoiPapi.ListeParticipants(False, True)
+    End Sub
+    Private Sub MenuListesPointage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesPointage.Click
+        JoueurPapiClass.Rupture = ComboRupture.SelectedValue
+        TournoiPapi.LoadJoueurs()
+        JoueurPapiClass.Filtre = ComboFiltre.SelectedValue
+        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TournoiPapi.ListePointage()
+    End Sub
+    Private Sub MenuListesAppariementsParTable_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesAppariementsParTable.Click
+        ListesAppariementsParTables()
+    End Sub
+    Public Sub ListesAppariementsParTables()
+        ' Pairing lists by table are never grouped, whatever ComboRupture shows.
+        JoueurPapiClass.Rupture = 0
+        TournoiPapi.LoadJoueurs()
+        ' Round-robin tournaments print every round. Other tournaments print the active round
+        ' only.
+        If TournoiPapi.TournoiType = TournoisTypesEnum.Toutes_les_rondes Then
+            TournoiPapi.ListeAppariementsToutesRondes(False, True)
+        Else
+            TournoiPapi.ListeAppariementsParTables(TournoiPapi.RondeActive, False, False, True)
+        End If
+    End Sub
+    Private Sub MenuListesAppariementsParTableAvecNr_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesAppariementsParTableAvecNr.Click
+        JoueurPapiClass.Rupture = 0
+        TournoiPapi.LoadJoueurs()
+        If TournoiPapi.TournoiType = TournoisTypesEnum.Toutes_les_rondes Then
+            TournoiPapi.ListeAppariementsToutesRondes(False, True)
+        Else
+            TournoiPapi.ListeAppariementsParTables(TournoiPapi.RondeActive, True, False, True)
+        End If
+    End Sub
+    Private Sub MenuListesAppariementsAlpha_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesAppariementsAlpha.Click
+        ListesAppariementsAlpha()
+    End Sub
+    Public Sub ListesAppariementsAlpha()
+        JoueurPapiClass.Rupture = 0
+        TournoiPapi.LoadJoueurs()
+        ' Sorting by name happens on the reloaded players, replacing any order chosen in ComboTri.
+        TournoiPapi.Joueurs.SortByNom()
+        TournoiPapi.ListeAppariementsAlpha(TournoiPapi.RondeActive)
+    End Sub
+    Private Sub MenuListesAppariementsBerger_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesAppariementsBerger.Click
+        ListesAppariementsParTables()
+    End Sub
+    Private Sub MenuListesClassement_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesClassement.Click
+        ListesClassement()
+    End Sub
+    Public Sub ListesClassement()
+        ' With CHR set, the tournament's tiebreaks and Elo type are overwritten before the list is
+        ' built. The change stays on the tournament object after the list is built.
+        If CHR Then
+            TournoiPapi.Departage(1) = DepartagesEnum.Koya 'chr
+            TournoiPapi.Departage(2) = DepartagesEnum.Aucun 'chr
+            TournoiPapi.Departage(3) = DepartagesEnum.Aucun 'chr
+            TournoiPapi.EloType = ElosTypesEnum.CHR 'chr
+        End If
+
+        JoueurPapiClass.Rupture = ComboRupture.SelectedValue
+        TournoiPapi.Joueurs.LoadAll()
+        TournoiPapi.GetRondeActive.CalculerStatistiques()
+
+        Dim r As Integer
+        r = TournoiPapi.RondeActive
+        ' Standings count the active round only once it is paired. For example, if active round 5
+        ' is not yet paired, the standings are computed through round 4.
+        If TournoiPapi.GetRondeActive.GetRoundState <> RondeStateEnum.Appariee Then r -= 1
+        TournoiPapi.Joueurs.CalculerPoints(r)
+        TournoiPapi.Joueurs.EcrireNumerosDappariements(r)
+
+        ' Calculer automatiquement les départages non déjà calculés par les appariements
+        TournoiPapi.CalculerClassement(r)
+
+
+        TournoiPapi.ListeClassement(r, CHR, False, True)
+    End Sub
+    Private Sub MenuListesClassementParClub_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesClassementParClub.Click
+        JoueurPapiClass.Rupture = RupturesEnum.AucuneRupture
+        TournoiPapi.Joueurs.LoadAll()
+        TournoiPapi.GetRondeActive.CalculerStatistiques()
+
+        Dim r As Integer
+        r = TournoiPapi.RondeActive
+        If TournoiPapi.GetRondeActive.GetRoundState <> RondeStateEnum.Appariee Then r -= 1
+        TournoiPapi.Joueurs.CalculerPoints(r)
+        TournoiPapi.Joueurs.EcrireNumerosDappariements(r)
+
+
+        ' Calculer automatiquement les départages non déjà calculés par les appariements
+        TournoiPapi.CalculerClassement(r)
+
+        ' Teams are formed from the players after their individual standings are computed, so team
+        ' points reflect the same round r.
+        Dim equipes As TeamsPapiCollection = New TeamsPapiCollection(TournoiPapi.ClassementParClub)
+        equipes.GetFromJoueurs(TournoiPapi.Joueurs)
+        equipes.CalculerClassement()
+        equipes.SortByPoints()
+
+        TournoiPapi.ListeClassementEquipe(equipes)
+    End Sub
+    Private Sub MenuListesClassementParLigue_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesClassementParLigue.Click
+        JoueurPapiClass.Rupture = RupturesEnum.AucuneRupture
+        TournoiPapi.Joueurs.LoadAll()
+
+        TournoiPapi.GetRondeActive.CalculerStatistiques()
+
+        Dim r As Integer
+        r = TournoiPapi.RondeActive
+        If TournoiPapi.GetRondeActive.GetRoundState <> RondeStateEnum.Appariee Then r -= 1
+        TournoiPapi.Joueurs.CalculerPoints(r)
+        TournoiPapi.Joueurs.EcrireNumerosDappariements(r)
+
+
+        ' Calculer automatiquement les départages non déjà calculés par les appariements
+        TournoiPapi.CalculerClassement(r)
+
+        Dim equipes As TeamsPapiCollection = New TeamsPapiCollection(TournoiPapi.ClassementParLigue)
+        equipes.GetFromJoueurs(TournoiPapi.Joueurs)
+        equipes.CalculerClassement()
+        equipes.SortByPoints()
+
+        TournoiPapi.ListeClassementEquipe(equipes)
+    End Sub
+    Public Sub ListesGrille()
+        'grille simultanée ou classement par rondes pour un berger
+        If TournoiPapi.TournoiType = TournoisTypesEnum.Toutes_les_rondes Then
+            ListesGrilleBerger()
+        Else
+            ListesGrilleAmericaine()
+        End If
+    End Sub
+    Private Sub MenuListesGrilleAmericaine_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesGrilleAmericaine.Click
+        ListesGrilleAmericaine()
+    End Sub
+
+#End Region
+
+End Class

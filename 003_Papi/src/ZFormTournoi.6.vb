@@ -1,0 +1,4 @@
+Partial Public Class ZFormTournoi
+    Inherits System.Windows.Forms.Form
+
+End Class
