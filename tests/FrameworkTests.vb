@@ -1,0 +1,29 @@
+Imports NORLAREL.Framework.NullTypes
+Imports NORLAREL.Framework.TexteTypes
+Imports Xunit
+
+Public Class FrameworkTests
+
+    <Fact>
+    Public Sub NullIntWritesNullUntilSet()
+        Dim n As New NullIntClass
+        Assert.False(n.IsNumeric)
+        Assert.Equal("NULL", n.ToDb)
+        Assert.Equal("&nbsp;", n.ToHtml)
+        n.Value = 12
+        Assert.Equal("12", n.ToDb)
+        Assert.Equal(12, n.ToInt)
+    End Sub
+
+    <Fact>
+    Public Sub TelephoneKeepsDigitsAndFormatsTenOfThem()
+        Dim t As New TelephoneClass("+33 6 12", ".")
+        Assert.Equal("33612", t.Numero)
+        Assert.Equal(String.Empty, t.ToString)
+        t.FromString = "06 12 34 56 78"
+        Assert.Equal("06.12.34.56.78", t.ToString)
+        Assert.True(t.IsPortable)
+        Assert.Equal("'0612345678'", t.ToDb)
+    End Sub
+
+End Class
