@@ -47,3 +47,40 @@ Public Class ZonesColorPapi
     End Sub
 
 End Class
+
+''' <summary>
+''' Couleur d'une zone de l'interface, enregistrée dans la base de registres
+''' </summary>
+Public Class ZoneColorClass
+    Inherits NORLAREL.Framework.Items.ItemRegistrableClass(Of ZonesColorEnum)
+
+    Private zCl As Color
+
+    ' Obtenir ou définir la couleur
+    Public Property Cl() As Color
+        Get
+            Return zCl
+        End Get
+        Set(ByVal value As Color)
+            zCl = value
+        End Set
+    End Property
+
+    ' Initialiser une nouvelle instance de {ZoneColorClass}
+    Public Sub New(ByVal index As ZonesColorEnum, ByVal texte As String, ByVal cl As Color)
+        MyBase.New(index, texte)
+        zCl = cl
+    End Sub
+
+    ' Charger depuis la base d'enregistrement (la valeur est le ToArgb de la couleur)
+    Public Overrides Sub LoadFromReg(ByVal regKey As Microsoft.Win32.RegistryKey)
+        If regKey.GetValue(Me.Key) Is Nothing Then regKey.SetValue(Me.Key, zCl.ToArgb)
+        zCl = Color.FromArgb(CInt(regKey.GetValue(Me.Key)))
+    End Sub
+
+    ' Enregistrer dans la base d'enregistrement
+    Public Overrides Sub SaveToReg(ByVal regKey As Microsoft.Win32.RegistryKey)
+        regKey.SetValue(Me.Key, zCl.ToArgb)
+    End Sub
+
+End Class

@@ -3,9 +3,9 @@ Option Explicit On
 
 Imports System.Data.OleDb
 
-Module Couleur
+Public Module Couleur
 
-    Public Enum CouleursType
+    Public Enum ZonesColorEnum
         GridBackColor
         GridForeColor
         GridInactiveColor
@@ -24,28 +24,28 @@ Module Couleur
 
     Public Sub InitializeCouleurs()
         Couleurs.Create("GridBackColor", _
-                       CouleursType.GridBackColor, Color.White)
+                       ZonesColorEnum.GridBackColor, Color.White)
         Couleurs.Create("GridForeColor", _
-                       CouleursType.GridForeColor, Color.Black)
+                       ZonesColorEnum.GridForeColor, Color.Black)
         Couleurs.Create("GridInactiveColor", _
-                       CouleursType.GridInactiveColor, Color.DarkGray)
+                       ZonesColorEnum.GridInactiveColor, Color.DarkGray)
         Couleurs.Create("GridLineColor", _
-                       CouleursType.GridLineColor, Color.White)
+                       ZonesColorEnum.GridLineColor, Color.White)
         Couleurs.Create("GridSelectionBackColor", _
-                       CouleursType.GridSelectionBackColor, Color.DarkBlue)
+                       ZonesColorEnum.GridSelectionBackColor, Color.DarkBlue)
         Couleurs.Create("GridSelectionForeColor", _
-                       CouleursType.GridSelectionForeColor, Color.White)
+                       ZonesColorEnum.GridSelectionForeColor, Color.White)
 
         Couleurs.Create("FormBackColor", _
-                       CouleursType.FormBackColor, Color.FromKnownColor(System.Drawing.KnownColor.Control))
+                       ZonesColorEnum.FormBackColor, Color.FromKnownColor(System.Drawing.KnownColor.Control))
         Couleurs.Create("TextBackColor", _
-                       CouleursType.TextBackColor, Color.FromKnownColor(System.Drawing.KnownColor.Window))
+                       ZonesColorEnum.TextBackColor, Color.FromKnownColor(System.Drawing.KnownColor.Window))
         Couleurs.Create("TextForeColor", _
-                       CouleursType.TextForeColor, Color.FromKnownColor(System.Drawing.KnownColor.WindowText))
+                       ZonesColorEnum.TextForeColor, Color.FromKnownColor(System.Drawing.KnownColor.WindowText))
         Couleurs.Create("SearchBackColor", _
-                       CouleursType.SearchBackColor, Color.FromKnownColor(System.Drawing.KnownColor.Info))
+                       ZonesColorEnum.SearchBackColor, Color.FromKnownColor(System.Drawing.KnownColor.Info))
         Couleurs.Create("SearchForeColor", _
-                       CouleursType.SearchForeColor, Color.FromKnownColor(System.Drawing.KnownColor.WindowText))
+                       ZonesColorEnum.SearchForeColor, Color.FromKnownColor(System.Drawing.KnownColor.WindowText))
     End Sub
 
 

@@ -237,3 +237,35 @@ Public Class ShortCutsPapi
     End Sub
 
 End Class
+
+''' <summary>
+''' Les raccourcis clavier de Papi
+''' </summary>
+Public Enum ShortsCutsEnum
+    BaseJoueur
+    CreerJoueur
+    ChercherJoueur
+    BaseClub
+    Actualiser
+    ResNone
+    ResGain
+    ResDefaite
+    ResNulle
+    ResGainForfait
+    ResDefaiteForfait
+    ResNulleForfait
+    ResDoubleForfait
+    ResPermuter
+    ResDesapparier
+    ApparierBlanc
+    ApparierNoir
+    Forfait
+    ApparierExempt
+    Rappeler
+    Ecrire
+    Modifier
+    Supprimer
+    Ajouter
+    Copier
+    Coller
+End Enum
