@@ -65,7 +65,7 @@ Partial Public Class JoueurRecherche
             Me.PanelJr.Controls.Add(GridJr)
 
             Me.Joueurs = New JoueursPapiCollection(PapiClass.CurrentDb)
-            Me.Joueurs.Proprietaire = ManifestationsTypesEnum.NonDefini
+            Me.Joueurs.Proprietaire = ManifestationsTypesEnum.Database
 
             ' Menu labels are built from the shortcut table, so they show the same keys that
             ' GridJr_KeyDown handles.
@@ -304,7 +304,7 @@ Partial Public Class JoueurRecherche
         If xRow Is Nothing Then Exit Sub
 
         'Couleur des Text
-        If Joueur.Actif <> SaisonClass.GetCurrentSaison.Key Then
+        If Joueur.Actif <> PapiClass.SysSaison Then
             ' Players whose Actif is not the current season key are drawn in the inactive color.
             xRow.ForeColor = PapiClass.ZonesColor(ZonesColorEnum.GridInactiveColor).Cl
         Else
@@ -357,10 +357,10 @@ Partial Public Class JoueurRecherche
 
     '****  joueur 
     Private Sub JoueurEditerFiche(ByVal RefJr As Integer)
-        ' JoueurEditer is reused; each call replaces the player it shows.
-        JoueurEditer.Joueur = New JoueurPapiClass(PapiClass.CurrentDb, RefJr, ManifestationsTypesEnum.NonDefini)
-        JoueurEditer.MdiParent = ZFormPapi
-        JoueurEditer.Show()
+        ' ZFormJoueurModifier is reused; each call replaces the player it shows.
+        ZFormJoueurModifier.Joueur = New JoueurPapiClass(PapiClass.CurrentDb, RefJr, ManifestationsTypesEnum.Database)
+        ZFormJoueurModifier.MdiParent = ZFormPapi
+        ZFormJoueurModifier.Show()
     End Sub
 
     Private Sub JoueurCopier()
@@ -376,7 +376,7 @@ Partial Public Class JoueurRecherche
         ' The collection is cleared before filling, so each copy replaces the last one and never
         ' adds to it.
         PapiClass.JoueursCopie.Db = PapiClass.CurrentDb
-        PapiClass.JoueursCopie.Proprietaire = ManifestationsTypesEnum.NonDefini
+        PapiClass.JoueursCopie.Proprietaire = ManifestationsTypesEnum.Database
         Dim ndx As Integer
         For ndx = 0 To Ids.GetUpperBound(0)
             PapiClass.JoueursCopie.CreateChildById(Ids(ndx))

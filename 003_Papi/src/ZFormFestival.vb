@@ -48,7 +48,7 @@ Public Class ZFormFestival
     Private Sub Festival_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.ZFormFestival_Initialiser()
 
-        Dim db As New NORLAREL.Framework.Data.dBClass(NORLAREL.Framework.Data.ProvidersEnum.Jet4, DbPath, "", "", "", 5)
+        Dim db As New NORLAREL.Framework.Data.dBClass(NORLAREL.Framework.Data.ProvidersEnum.Access, DbPath, "", "", "", 5)
         Me.FestivalPapi = New NORLAREL.Papi.FestivalPapiClass(db)
         Me.FestivalPapi.LoadInfos()
 
@@ -731,12 +731,12 @@ Public Class ZFormFestival
             TrnInfo = Me.FestivalPapi.Tournois.GetById(TrnRefs(idx))
             ' Rupture is a shared setting on JoueurPapiClass. It is set to Sans before ranking and
             ' stays so afterwards.
-            NORLAREL.Papi.JoueurPapiClass.Rupture = RupturesEnum.Sans
+            NORLAREL.Papi.JoueurPapiClass.Rupture = RupturesEnum.None
 
             Dim Trn As New NORLAREL.Papi.TournoiPapiClass(TrnInfo.GetFullPath(Me.FestivalPapi.GetDirectory))
             Trn.LoadInfos()
             ' Standings are computed at the last round before results are pulled.
-            Trn.RondeActive = Trn.MaxRonde
+            Trn.RondeActive = Trn.NbrRondes
             Trn.LoadJoueurs()
 
             Trn.CalculerClassement(Trn.RondeActive)
@@ -865,7 +865,7 @@ Public Class ZFormFestival
     End Sub
     Private Sub MenuListesClassementClubs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuListesClassementClubs.Click
         Me.FestivalPapi.Joueurs.LoadAll()
-        NORLAREL.Papi.JoueurPapiClass.Rupture = RupturesEnum.Sans
+        NORLAREL.Papi.JoueurPapiClass.Rupture = RupturesEnum.None
         Me.FestivalPapi.CalculerPoints()
         Me.FestivalPapi.Joueurs.SortByDepartages()
         Me.FestivalPapi.Joueurs.EcrirePlace()
@@ -878,7 +878,7 @@ Public Class ZFormFestival
     End Sub
     Private Sub MenuListesClassementLigues_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuListesClassementLigues.Click
         Me.FestivalPapi.Joueurs.LoadAll()
-        NORLAREL.Papi.JoueurPapiClass.Rupture = RupturesEnum.Sans
+        NORLAREL.Papi.JoueurPapiClass.Rupture = RupturesEnum.None
         Me.FestivalPapi.CalculerPoints()
         Me.FestivalPapi.Joueurs.SortByDepartages()
         Me.FestivalPapi.Joueurs.EcrirePlace()

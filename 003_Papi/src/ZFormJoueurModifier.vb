@@ -60,7 +60,7 @@ Public Class ZFormJoueurModifier
                 ' In a rapid tournament, studies and norm documents are enabled only from 9
                 ' rounds up, and only the rapid event enables the FIDE sheet. In other
                 ' tournaments MenuNormes is not touched here and keeps its designer state.
-                If Trn.TournoiPapi.EloType = Elo.ElosTypesEnum.Rapide Then
+                If Trn.TournoiPapi.EloType = Elo.ElosTypesEnum.R Then
                     NumericRapide.TabStop = False
                     If Trn.TournoiPapi.NbrRondes > 8 Then
                         MenuEtude.Enabled = True
@@ -257,18 +257,18 @@ Public Class ZFormJoueurModifier
         ComboCat.Text = zJoueur.GetoCat.Texte
         ' A rating whose type is Aucun is replaced by the category default. Blitz also takes
         ' RapideDefault. Each case resets ComboFide to its first entry.
-        If Joueur.Elo.EloType = Elo.ElosTypesEnum.Aucun Then
+        If Joueur.Elo.EloType = Elo.ElosTypesEnum.S Then
             Joueur.Elo.EloValeur = Joueur.GetoCat.EloDefault
             NumericElo.Value = Joueur.Elo.EloValeur
             NumericRapide.Value = Joueur.Rapide.EloValeur
             ComboFide.SelectedIndex = 0
         End If
-        If Joueur.Rapide.EloType = Elo.ElosTypesEnum.Aucun Then
+        If Joueur.Rapide.EloType = Elo.ElosTypesEnum.S Then
             Joueur.Rapide.EloValeur = Joueur.GetoCat.RapideDefault
             NumericRapide.Value = Joueur.Rapide.EloValeur
             ComboFide.SelectedIndex = 0
         End If
-        If Joueur.Blitz.EloType = Elo.ElosTypesEnum.Aucun Then
+        If Joueur.Blitz.EloType = Elo.ElosTypesEnum.S Then
             Joueur.Blitz.EloValeur = Joueur.GetoCat.RapideDefault
             NumericBlitz.Value = Joueur.Blitz.EloValeur
             ComboFide.SelectedIndex = 0
@@ -285,9 +285,9 @@ Public Class ZFormJoueurModifier
             ' Any does no check. Interne requires a number. NORLAREL requires one letter
             ' followed by five digits.
             Select Case PapiClass.Region.DbFormat
-                Case DataBasesEnum.Any
+                Case DataBasesEnum.None
 
-                Case DataBasesEnum.Interne
+                Case DataBasesEnum.Suisse
                     If IsNumeric(TextNrNORLAREL.Text) Then
                         Exit Sub
                     Else
@@ -297,7 +297,7 @@ Public Class ZFormJoueurModifier
                         Throw New Exception("Le Code doit être un Nombre")
                     End If
 
-                Case DataBasesEnum.NORLAREL
+                Case DataBasesEnum.France
 
                     ' Short codes are padded with zeros after the first character. For example
                     ' "a123" (4 characters) becomes "a" & "00" & "123" = "a00123", and "A"
@@ -340,7 +340,7 @@ Public Class ZFormJoueurModifier
 
         ' When the Elo type is Aucun, the ratings are recomputed from the newly chosen
         ' category.
-        If Joueur.Elo.EloType = Elo.ElosTypesEnum.Aucun Then
+        If Joueur.Elo.EloType = Elo.ElosTypesEnum.S Then
             Joueur.SetElo()
             NumericElo.Value = Joueur.Elo.EloValeur
             NumericRapide.Value = Joueur.Rapide.EloValeur
@@ -453,7 +453,7 @@ Public Class ZFormJoueurModifier
 #Region " Fiche Menu Events "
 
     Private Sub MenuFicheAppariements_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFicheAppariement.Click
-        Joueur.ListeFiche(ManifestationPapiClass.FichesFormatEnum.Appariement)
+        Joueur.ListeFiche(ManifestationPapiClass.FichesFormatEnum.Pairing)
     End Sub
 
     Private Sub MenuFicheFide_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFicheFIDE.Click
@@ -461,7 +461,7 @@ Public Class ZFormJoueurModifier
     End Sub
 
     Private Sub MenuFicheResultat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFicheResultats.Click
-        Joueur.ListeFiche(ManifestationPapiClass.FichesFormatEnum.Resultat)
+        Joueur.ListeFiche(ManifestationPapiClass.FichesFormatEnum.Tournoi)
     End Sub
 
 #End Region
@@ -469,22 +469,22 @@ Public Class ZFormJoueurModifier
 
     Private Sub MenuEtudeMI_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEtudeMI.Click
         ' Each study is computed for the active round of the player's event.
-        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.MaitreInternational)
+        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.MI)
         C.ListeNormeInfo()
     End Sub
 
     Private Sub MenuEtudeGM_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEtudeGM.Click
-        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.GrandMaitre)
+        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.GM)
         C.ListeNormeInfo()
     End Sub
 
     Private Sub MenuEtudeMIF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEtudeMIF.Click
-        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.MaitreInternationalFeminin)
+        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.MF)
         C.ListeNormeInfo()
     End Sub
 
     Private Sub MenuEtudeGMF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEtudeGMF.Click
-        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.GrandMaitreFeminin)
+        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.GF)
         C.ListeNormeInfo()
     End Sub
 
@@ -493,7 +493,7 @@ Public Class ZFormJoueurModifier
     Private Sub MenuDocumentNormeMI_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuNormeMI.Click
         ' Errors from the document are ignored here and in the next two handlers.
         Try
-            Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.MaitreInternational)
+            Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.MI)
             C.ListeNormeDocument()
         Catch ex As Exception
         End Try
@@ -501,7 +501,7 @@ Public Class ZFormJoueurModifier
 
     Private Sub MenuDocumentNormeGM_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuNormeGM.Click
         Try
-            Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.GrandMaitre)
+            Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.GM)
             C.ListeNormeDocument()
         Catch ex As Exception
         End Try
@@ -509,7 +509,7 @@ Public Class ZFormJoueurModifier
 
     Private Sub MenuDocumentNormeMIF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuNormeMIF.Click
         Try
-            Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.MaitreInternationalFeminin)
+            Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.MF)
             C.ListeNormeDocument()
         Catch ex As Exception
         End Try
@@ -517,7 +517,7 @@ Public Class ZFormJoueurModifier
 
     Private Sub MenuDocumentNormeGMF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuNormeGMF.Click
         ' This handler has no Try, so an exception leaves it, unlike the three handlers above.
-        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.GrandMaitreFeminin)
+        Dim C As New CandidatClass(zJoueur, zJoueur.Manifestation.RondeActive, NormesEnum.GF)
         C.ListeNormeDocument()
     End Sub
 

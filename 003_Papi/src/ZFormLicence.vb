@@ -20,7 +20,7 @@ Partial Public Class ZFormLicence
         ComboRegion.ValueMember = "Index"
         ComboRegion.DataSource = PapiTools.Regions
         ' Selecting the default region raises SelectedIndexChanged, which fills LicenceText.
-        ComboRegion.SelectedItem = PapiTools.Regions(RegionsEnum.Fr)
+        ComboRegion.SelectedItem = PapiTools.Regions(RegionsEnum.France)
     End Sub
 
     Private Sub Licence_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated

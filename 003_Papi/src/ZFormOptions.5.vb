@@ -398,9 +398,9 @@ OUT:
         PapiClass.NetDb.Password = SQLPassword.Text
         ' Only the exact text "ACCESS" selects Jet; any other provider text is saved as SQLServer.
         If SQLFournisseur.Text = "ACCESS" Then
-            PapiClass.NetDb.Provider = ProvidersEnum.Jet
+            PapiClass.NetDb.Provider = ProvidersEnum.Access
         Else
-            PapiClass.NetDb.Provider = ProvidersEnum.SQLServer
+            PapiClass.NetDb.Provider = ProvidersEnum.SqlServer
         End If
         PapiClass.NetDb.Server = SQLServer.Text
         PapiClass.NetDb.User = SQLUser.Text

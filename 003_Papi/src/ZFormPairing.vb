@@ -97,7 +97,7 @@ Partial Public Class ZFormPairing
         ' Only levels below the one being paired are accepted. The break point and target level
         ' must be set before ThreadMustWait is cleared, because clearing it lets the engine thread
         ' run on and read them.
-        SuisseClass.BreakPoint = BreakPointType.LevelForce
+        SuisseClass.BreakPoint = BreakPointType.ToGroupe
         SuisseClass.BreakLevel = Niveau
         SuisseClass.ThreadMustWait = False
         Me.TimerRefresh.Start()
@@ -164,7 +164,7 @@ Partial Public Class ZFormPairing
 
         ' Every click, including Ecrire and Fermer, sets the Fin break point and releases the
         ' engine thread.
-        SuisseClass.BreakPoint = BreakPointType.Fin
+        SuisseClass.BreakPoint = BreakPointType.ToEnd
         SuisseClass.ThreadMustWait = False
 
         ' gérer l'état des menus 
@@ -292,30 +292,30 @@ Partial Public Class ZFormPairing
                                 nObjet.Cells("S1Nom").Value = SuisseClass.Lv(iLevel).P.S1(iFiche).Info
                                 Select Case SuisseClass.Lv(iLevel).P.S1(iFiche).PrefCl
                                     'Code Couleur Prefere
-                                    Case PreferenceCouleurType.Blanc
+                                    Case PrefClType.BlancAbsolu
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(2)
-                                    Case PreferenceCouleurType.Noir
+                                    Case PrefClType.NoirAbsolu
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(3)
-                                    Case PreferenceCouleurType.Egalite
+                                    Case PrefClType.BlancFaible
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(4)
-                                    Case PreferenceCouleurType.Pas_Blanc
+                                    Case PrefClType.BlancFort
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(5)
-                                    Case PreferenceCouleurType.Pas_Noir
+                                    Case PrefClType.NoirFort
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(6)
-                                    Case PreferenceCouleurType.Pas_Egalite
+                                    Case PrefClType.NoirFaible
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(7)
                                 End Select
                                 ' Flotteurs
-                                If SuisseClass.Lv(iLevel).P.S1(iFiche).FlotteurB5 = FlotteurType.Montant Then
+                                If SuisseClass.Lv(iLevel).P.S1(iFiche).FlotteurB5 = FlotteurType.Up Then
                                     CType(nObjet.Cells("S1B5"), GridElement).BackgroundImage = ListAffType.Images(8)
                                 End If
-                                If SuisseClass.Lv(iLevel).P.S1(iFiche).FlotteurB5 = FlotteurType.Descendant Then
+                                If SuisseClass.Lv(iLevel).P.S1(iFiche).FlotteurB5 = FlotteurType.Down Then
                                     CType(nObjet.Cells("S1B5"), GridElement).BackgroundImage = ListAffType.Images(9)
                                 End If
-                                If SuisseClass.Lv(iLevel).P.S1(iFiche).FlotteurB6 = FlotteurType.Montant Then
+                                If SuisseClass.Lv(iLevel).P.S1(iFiche).FlotteurB6 = FlotteurType.Up Then
                                     CType(nObjet.Cells("S1B6"), GridElement).BackgroundImage = ListAffType.Images(8)
                                 End If
-                                If SuisseClass.Lv(iLevel).P.S1(iFiche).FlotteurB6 = FlotteurType.Descendant Then
+                                If SuisseClass.Lv(iLevel).P.S1(iFiche).FlotteurB6 = FlotteurType.Down Then
                                     CType(nObjet.Cells("S1B6"), GridElement).BackgroundImage = ListAffType.Images(9)
                                 End If
                             End If
@@ -327,30 +327,30 @@ Partial Public Class ZFormPairing
                                 nObjet.Cells("S2Pts").Value = (SuisseClass.Lv(iLevel).P.S2(iFiche).Points / 2).ToString("0.0")
                                 nObjet.Cells("S2Nom").Value = SuisseClass.Lv(iLevel).P.S2(iFiche).Info
                                 Select Case SuisseClass.Lv(iLevel).P.S2(iFiche).PrefCl
-                                    Case PreferenceCouleurType.Blanc
+                                    Case PrefClType.BlancAbsolu
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(2)
-                                    Case PreferenceCouleurType.Noir
+                                    Case PrefClType.NoirAbsolu
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(3)
-                                    Case PreferenceCouleurType.Egalite
+                                    Case PrefClType.BlancFaible
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(4)
-                                    Case PreferenceCouleurType.Pas_Blanc
+                                    Case PrefClType.BlancFort
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(5)
-                                    Case PreferenceCouleurType.Pas_Noir
+                                    Case PrefClType.NoirFort
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(6)
-                                    Case PreferenceCouleurType.Pas_Egalite
+                                    Case PrefClType.NoirFaible
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(7)
                                 End Select
                                 ' Flotteurs
-                                If SuisseClass.Lv(iLevel).P.S2(iFiche).FlotteurB5 = FlotteurType.Montant Then
+                                If SuisseClass.Lv(iLevel).P.S2(iFiche).FlotteurB5 = FlotteurType.Up Then
                                     CType(nObjet.Cells("S2B5"), GridElement).BackgroundImage = ListAffType.Images(8)
                                 End If
-                                If SuisseClass.Lv(iLevel).P.S2(iFiche).FlotteurB5 = FlotteurType.Descendant Then
+                                If SuisseClass.Lv(iLevel).P.S2(iFiche).FlotteurB5 = FlotteurType.Down Then
                                     CType(nObjet.Cells("S2B5"), GridElement).BackgroundImage = ListAffType.Images(9)
                                 End If
-                                If SuisseClass.Lv(iLevel).P.S2(iFiche).FlotteurB6 = FlotteurType.Montant Then
+                                If SuisseClass.Lv(iLevel).P.S2(iFiche).FlotteurB6 = FlotteurType.Up Then
                                     CType(nObjet.Cells("S2B6"), GridElement).BackgroundImage = ListAffType.Images(8)
                                 End If
-                                If SuisseClass.Lv(iLevel).P.S2(iFiche).FlotteurB6 = FlotteurType.Descendant Then
+                                If SuisseClass.Lv(iLevel).P.S2(iFiche).FlotteurB6 = FlotteurType.Down Then
                                     CType(nObjet.Cells("S2B6"), GridElement).BackgroundImage = ListAffType.Images(9)
                                 End If
                             End If
@@ -384,30 +384,30 @@ Partial Public Class ZFormPairing
                                 nObjet.Cells("S1Nom").Value = SuisseClass.Lv(iLevel).R.S1(iFiche).Info
                                 Select Case SuisseClass.Lv(iLevel).R.S1(iFiche).PrefCl
                                     'Code Couleur Prefere
-                                    Case PreferenceCouleurType.Blanc
+                                    Case PrefClType.BlancAbsolu
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(2)
-                                    Case PreferenceCouleurType.Noir
+                                    Case PrefClType.NoirAbsolu
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(3)
-                                    Case PreferenceCouleurType.Egalite
+                                    Case PrefClType.BlancFaible
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(4)
-                                    Case PreferenceCouleurType.Pas_Blanc
+                                    Case PrefClType.BlancFort
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(5)
-                                    Case PreferenceCouleurType.Pas_Noir
+                                    Case PrefClType.NoirFort
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(6)
-                                    Case PreferenceCouleurType.Pas_Egalite
+                                    Case PrefClType.NoirFaible
                                         CType(nObjet.Cells("S1Pref"), GridElement).BackgroundImage = ListAffType.Images(7)
                                 End Select
                                 ' Flotteurs
-                                If SuisseClass.Lv(iLevel).R.S1(iFiche).FlotteurB5 = FlotteurType.Montant Then
+                                If SuisseClass.Lv(iLevel).R.S1(iFiche).FlotteurB5 = FlotteurType.Up Then
                                     CType(nObjet.Cells("S1B5"), GridElement).BackgroundImage = ListAffType.Images(8)
                                 End If
-                                If SuisseClass.Lv(iLevel).R.S1(iFiche).FlotteurB5 = FlotteurType.Descendant Then
+                                If SuisseClass.Lv(iLevel).R.S1(iFiche).FlotteurB5 = FlotteurType.Down Then
                                     CType(nObjet.Cells("S1B5"), GridElement).BackgroundImage = ListAffType.Images(9)
                                 End If
-                                If SuisseClass.Lv(iLevel).R.S1(iFiche).FlotteurB6 = FlotteurType.Montant Then
+                                If SuisseClass.Lv(iLevel).R.S1(iFiche).FlotteurB6 = FlotteurType.Up Then
                                     CType(nObjet.Cells("S1B6"), GridElement).BackgroundImage = ListAffType.Images(8)
                                 End If
-                                If SuisseClass.Lv(iLevel).R.S1(iFiche).FlotteurB6 = FlotteurType.Descendant Then
+                                If SuisseClass.Lv(iLevel).R.S1(iFiche).FlotteurB6 = FlotteurType.Down Then
                                     CType(nObjet.Cells("S1B6"), GridElement).BackgroundImage = ListAffType.Images(9)
                                 End If
                             End If
@@ -419,30 +419,30 @@ Partial Public Class ZFormPairing
                                 nObjet.Cells("S2Pts").Value = (SuisseClass.Lv(iLevel).R.S2(iFiche).Points / 2).ToString("0.0")
                                 nObjet.Cells("S2Nom").Value = SuisseClass.Lv(iLevel).R.S2(iFiche).Info
                                 Select Case SuisseClass.Lv(iLevel).R.S2(iFiche).PrefCl
-                                    Case PreferenceCouleurType.Blanc
+                                    Case PrefClType.BlancAbsolu
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(2)
-                                    Case PreferenceCouleurType.Noir
+                                    Case PrefClType.NoirAbsolu
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(3)
-                                    Case PreferenceCouleurType.Egalite
+                                    Case PrefClType.BlancFaible
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(4)
-                                    Case PreferenceCouleurType.Pas_Blanc
+                                    Case PrefClType.BlancFort
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(5)
-                                    Case PreferenceCouleurType.Pas_Noir
+                                    Case PrefClType.NoirFort
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(6)
-                                    Case PreferenceCouleurType.Pas_Egalite
+                                    Case PrefClType.NoirFaible
                                         CType(nObjet.Cells("S2Pref"), GridElement).BackgroundImage = ListAffType.Images(7)
                                 End Select
                                 ' Flotteurs
-                                If SuisseClass.Lv(iLevel).R.S2(iFiche).FlotteurB5 = FlotteurType.Montant Then
+                                If SuisseClass.Lv(iLevel).R.S2(iFiche).FlotteurB5 = FlotteurType.Up Then
                                     CType(nObjet.Cells("S2B5"), GridElement).BackgroundImage = ListAffType.Images(8)
                                 End If
-                                If SuisseClass.Lv(iLevel).R.S2(iFiche).FlotteurB5 = FlotteurType.Descendant Then
+                                If SuisseClass.Lv(iLevel).R.S2(iFiche).FlotteurB5 = FlotteurType.Down Then
                                     CType(nObjet.Cells("S2B5"), GridElement).BackgroundImage = ListAffType.Images(9)
                                 End If
-                                If SuisseClass.Lv(iLevel).R.S2(iFiche).FlotteurB6 = FlotteurType.Montant Then
+                                If SuisseClass.Lv(iLevel).R.S2(iFiche).FlotteurB6 = FlotteurType.Up Then
                                     CType(nObjet.Cells("S2B6"), GridElement).BackgroundImage = ListAffType.Images(8)
                                 End If
-                                If SuisseClass.Lv(iLevel).R.S2(iFiche).FlotteurB6 = FlotteurType.Descendant Then
+                                If SuisseClass.Lv(iLevel).R.S2(iFiche).FlotteurB6 = FlotteurType.Down Then
                                     CType(nObjet.Cells("S2B6"), GridElement).BackgroundImage = ListAffType.Images(9)
                                 End If
                             End If
@@ -464,8 +464,8 @@ Partial Public Class ZFormPairing
                     ' just the current level.
                     If KeyGroupPrincipal = GridPairing.Groups(iLevel).Title Or _
                     KeyGroupResiduel = GridPairing.Groups(iLevel).Title Or _
-                    SuisseClass.ThreadDebugInfo = DebugInfoType.Conditions Or _
-                    SuisseClass.ThreadDebugInfo = DebugInfoType.Composition Then
+                    SuisseClass.ThreadDebugInfo = DebugInfoType.Debut Or _
+                    SuisseClass.ThreadDebugInfo = DebugInfoType.Fin Then
                         GridPairing.Groups(iLevel).Expand()
                     Else
                         GridPairing.Groups(iLevel).Collapse()
@@ -505,13 +505,13 @@ Partial Public Class ZFormPairing
                 Me.TimerRefresh.Stop()
 
                 ' gérer l'état des menus 
-                If SuisseClass.ThreadCurrentLevelPts > 0 AndAlso SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).NouvelEssaiNiveauSup = PairingAutorisationType.Sans_Regrets Then
+                If SuisseClass.ThreadCurrentLevelPts > 0 AndAlso SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).NouvelEssaiNiveauSup = PairingAutorisationType.Interdit Then
                     Message.ForeColor = Color.Blue
                 Else
                     Message.ForeColor = Color.Blue ' black
                 End If
 
-                If SuisseClass.ThreadCurrentLevelPts > 0 AndAlso SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).NouvelEssaiPrincipal = PairingAutorisationType.Sans_Regrets Then
+                If SuisseClass.ThreadCurrentLevelPts > 0 AndAlso SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).NouvelEssaiPrincipal = PairingAutorisationType.Interdit Then
                     Message.ForeColor = Color.Red
                 Else
                     Message.ForeColor = Color.Black
@@ -520,7 +520,7 @@ Partial Public Class ZFormPairing
                 ActiverBoutons(True)
 
                 ' gérer l'état des menus 
-                If SuisseClass.ThreadDebugInfo = DebugInfoType.Composition Then
+                If SuisseClass.ThreadDebugInfo = DebugInfoType.Fin Then
                     CmdTerminer.Text = "Ecrire"
                     ActiverBoutons(False)
                     CmdTerminer.Enabled = True
@@ -529,7 +529,7 @@ Partial Public Class ZFormPairing
 
                 ' During floating steps only the provisional counters change, so the grid rebuild
                 ' is skipped.
-                If SuisseClass.ThreadDebugInfo <> DebugInfoType.Flottaison Then
+                If SuisseClass.ThreadDebugInfo <> DebugInfoType.Groupe Then
                     ' Rafraichir la Grille des Appariements
                     GridRefresh()
                     ' Halved back to points and floored at 0. The -1 start value would give -0.5,
@@ -538,27 +538,27 @@ Partial Public Class ZFormPairing
                 End If
 
                 ' Afficher les informations
-                If SuisseClass.ThreadDebugInfo = DebugInfoType.NextEssai Or SuisseClass.ThreadDebugInfo = DebugInfoType.ThreadNextEssai Then
-                    If SuisseClass.ThreadCurrentLevelType = LevelNiveauType.LevelPrincipal Then
+                If SuisseClass.ThreadDebugInfo = DebugInfoType.Level Or SuisseClass.ThreadDebugInfo = DebugInfoType.Message Then
+                    If SuisseClass.ThreadCurrentLevelType = LevelNiveauType.Principal Then
                         InfoxBl.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xBl
                         InfoxNr.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xNr
                         Infop.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.pProv
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.FlagProtection = BooleanType.Yes Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.FlagProtection = PairingAutorisationType.Autorise Then
                             InfoProtection.BackColor = Color.Blue
                         Else
                             InfoProtection.BackColor = Color.Red
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.Engine = EngineType.Blow Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.Engine = EngineType.PapiLastChance Then
                             InfoMoteur.BackColor = Color.Red
                         Else
                             InfoMoteur.BackColor = Color.Blue
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.TriplerCouleur = BooleanType.Yes Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.TriplerCouleur = PairingAutorisationType.Autorise Then
                             InfoTripler.BackColor = Color.Red
                         Else
                             InfoTripler.BackColor = Color.Blue
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.CompatCl = CompatibiliteType.Preferences_Faibles Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.CompatCl = CompatibiliteType.FortFaible Then
                             InfoPrefFaibles.BackColor = Color.Red
                         Else
                             InfoPrefFaibles.BackColor = Color.Blue
@@ -566,12 +566,12 @@ Partial Public Class ZFormPairing
                         ' For a principal level, FL1 and FL2 show the up-floater flags. For a
                         ' residual level they show the down-floater flags. Red means the flag is
                         ' not set.
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.FlMontantB5 <> BooleanType.Yes Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.FlMontantB5 <> PairingAutorisationType.Autorise Then
                             InfoB5.BackColor = Color.Red
                         Else
                             InfoB5.BackColor = Color.Blue
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.FlMontantB6 <> BooleanType.Yes Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.FlMontantB6 <> PairingAutorisationType.Autorise Then
                             InfoB6.BackColor = Color.Red
                         Else
                             InfoB6.BackColor = Color.Blue
@@ -580,32 +580,32 @@ Partial Public Class ZFormPairing
                         InfoxBl.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.xBl
                         InfoxNr.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.xNr
                         Infop.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.pProv
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.FlagProtection = BooleanType.Yes Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.FlagProtection = PairingAutorisationType.Autorise Then
                             InfoProtection.BackColor = Color.Blue
                         Else
                             InfoProtection.BackColor = Color.Red
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.Engine = EngineType.Blow Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.Engine = EngineType.PapiLastChance Then
                             InfoMoteur.BackColor = Color.Red
                         Else
                             InfoMoteur.BackColor = Color.Blue
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.TriplerCouleur = BooleanType.Yes Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.TriplerCouleur = PairingAutorisationType.Autorise Then
                             InfoTripler.BackColor = Color.Red
                         Else
                             InfoTripler.BackColor = Color.Blue
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.CompatCl = CompatibiliteType.Preferences_Faibles Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.CompatCl = CompatibiliteType.FortFaible Then
                             InfoPrefFaibles.BackColor = Color.Red
                         Else
                             InfoPrefFaibles.BackColor = Color.Blue
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.FlDescendantB5 <> BooleanType.Yes Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.FlDescendantB5 <> PairingAutorisationType.Autorise Then
                             InfoB5.BackColor = Color.Red
                         Else
                             InfoB5.BackColor = Color.Blue
                         End If
-                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.FlDescendantB6 <> BooleanType.Yes Then
+                        If SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.FlDescendantB6 <> PairingAutorisationType.Autorise Then
                             InfoB6.BackColor = Color.Red
                         Else
                             InfoB6.BackColor = Color.Blue
@@ -614,10 +614,10 @@ Partial Public Class ZFormPairing
                 End If
 
                 ' Afficher les informations provisoires
-                If SuisseClass.ThreadDebugInfo = DebugInfoType.Flottaison Or SuisseClass.ThreadDebugInfo = DebugInfoType.ThreadNextEssai Then
+                If SuisseClass.ThreadDebugInfo = DebugInfoType.Groupe Or SuisseClass.ThreadDebugInfo = DebugInfoType.Message Then
                     ' Provisional counts come from whichever half, principal or residual, the
                     ' engine is working on.
-                    If SuisseClass.ThreadCurrentLevelType = LevelNiveauType.LevelPrincipal Then
+                    If SuisseClass.ThreadCurrentLevelType = LevelNiveauType.Principal Then
                         InfoxBlProv.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xBlProv
                         InfoxNrProv.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xNrProv
                         InfoBlFaible.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xNrFaibleProv

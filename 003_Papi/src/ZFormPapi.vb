@@ -414,7 +414,7 @@ Partial Public Class ZFormPapi
             Case "BtApparier"
                 ' Technique and complementary mode are reset on every click, so values left by
                 ' another pairing call do not carry over.
-                PapiClass.ActiveTournoi.PairingTechnique = PairingTechniqueType.All
+                PapiClass.ActiveTournoi.PairingTechnique = PairingTechniqueType.FIDE
                 PapiClass.ActiveTournoi.PairingComplementaire = False
                 PapiClass.ActiveTournoi.Apparier()
 
@@ -424,9 +424,9 @@ Partial Public Class ZFormPapi
             Case "BtExplications"
                 ' For a ToggleButton, Pushed already holds the state after this click.
                 If e.Button.Pushed Then
-                    SuisseClass.Trace = TraceType.Minimum
+                    SuisseClass.Trace = TraceType.Visual
                 Else
-                    SuisseClass.Trace = TraceType.None
+                    SuisseClass.Trace = TraceType.Debug
                 End If
 
         End Select

@@ -124,7 +124,7 @@ Partial Public Class ZFormTournoi
         Select Case TournoiPapi.TournoiType
             ' Simplified, express, complementary, board, information and S2 pairing are offered
             ' only for Swiss tournaments.
-            Case TournoisTypesEnum.Systeme_suisse
+            Case TournoisTypesEnum.Suisse
                 MenuAppariementsComplementaires.Visible = True
                 MenuAppariementsEchiquiers.Visible = True
                 MenuAppariementsInformations.Visible = True
@@ -143,7 +143,7 @@ Partial Public Class ZFormTournoi
     End Sub
     Private Sub MenuAppariementsApparier_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsApparier.Click
         Try
-            PairingTechnique = PairingTechniqueType.COMPLETE
+            PairingTechnique = PairingTechniqueType.FIDE
             PairingComplementaire = False
             Apparier()
         Catch ex As System.Exception
@@ -152,7 +152,7 @@ Partial Public Class ZFormTournoi
     End Sub
     Private Sub MenuAppariementsSimplifies_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuAppariementsSimplifies.Click
         Try
-            PairingTechnique = PairingTechniqueType.PROGRESSIF
+            PairingTechnique = PairingTechniqueType.Simplifie
             PairingComplementaire = False
             Apparier()
         Catch ex As System.Exception
@@ -201,7 +201,7 @@ Partial Public Class ZFormTournoi
             ' ListePairingsInfo can report its data.
             SuisseClass.Initialiser(TournoiPapi.RondeActive, TournoiPapi.NbrRondes, TournoiPapi.Joueurs, False)
 
-            FichierInfo = IO.Path.GetDirectoryName(Me.DbPath) & "\" & IO.Path.GetFileNameWithoutExtension(Me.DbPath) & "Info" & TournoiPapi.RondeActive & "." & NetFormats.Item(ManifestationPapiClass.NetFormat).Extension
+            FichierInfo = IO.Path.GetDirectoryName(Me.DbPath) & "\" & IO.Path.GetFileNameWithoutExtension(Me.DbPath) & "Info" & TournoiPapi.RondeActive & "." & PapiTools.NetFormats.Item(ManifestationPapiClass.NetFormat).Extension
             TournoiPapi.ListePairingsInfo(TournoiPapi.RondeActive)
         Catch ex As System.Exception
             MessageBox.Show(ex.Message)
@@ -241,7 +241,7 @@ Partial Public Class ZFormTournoi
         ' Appariements Automatique
         '--------------------------------------------
 
-        JoueurPapiClass.Rupture = RupturesEnum.AucuneRupture
+        JoueurPapiClass.Rupture = RupturesEnum.None
         ' The Berger branch clears every round and assigns all numbers again before pairing the
         ' whole tournament. Any earlier round-robin pairing is lost.
         Select Case TournoiPapi.PairingType
@@ -279,11 +279,11 @@ Partial Public Class ZFormTournoi
                 ' Without text tracing, the pairing runs on the UI thread under a wait cursor.
                 ' With text tracing, it runs on a separate thread while ZFormPairing is shown
                 ' modally, and the technique is forced to COMPLETE.
-                If SuisseClass.Trace <> TraceType.TEXTE Then
+                If SuisseClass.Trace <> TraceType.Visual Then
                     Me.Cursor = Cursors.WaitCursor
                     ThreadApparier()
                 Else
-                    SuisseClass.PairingTechnique = PairingTechniqueType.COMPLETE
+                    SuisseClass.PairingTechnique = PairingTechniqueType.FIDE
                     PairingThread = New Thread(AddressOf ThreadApparier)
                     PairingThread.Start()
                     ZFormPairing.ShowDialog()
@@ -325,14 +325,14 @@ Partial Public Class ZFormTournoi
         lim2 = 0
 
         If TournoiPapi.RondeActive <> 1 Then Exit Sub
-        If TournoiPapi.TournoiType <> TournoisTypesEnum.Systeme_suisse Then Exit Sub
-        If TournoiPapi.PairingType = PairingsTypesEnum.Romand Then Exit Sub
+        If TournoiPapi.TournoiType <> TournoisTypesEnum.Suisse Then Exit Sub
+        If TournoiPapi.PairingType = PairingsTypesEnum.Standard Then Exit Sub
 
 
         r = MessageBox.Show("Calcul automatique des seuils d'accélération ?", "Calcul des seuils d'accélération", MessageBoxButtons.OKCancel)
         If r = DialogResult.Cancel Then
             Select Case TournoiPapi.PairingType
-                Case PairingsTypesEnum.Libre, PairingsTypesEnum.Acceleree2
+                Case PairingsTypesEnum.HaleySoft, PairingsTypesEnum.Haley
                     s = InputBox("Limite entre le Groupe Fort et faible")
                     ' Input that is not numeric leaves the limit at 0.
                     If IsNumeric(s) Then lim1 = CInt(s)
@@ -340,7 +340,7 @@ Partial Public Class ZFormTournoi
                     ' value.
                     lim2 = lim1
 
-                Case PairingsTypesEnum.Acceleree3, PairingsTypesEnum.Suedoise
+                Case PairingsTypesEnum.SAD, PairingsTypesEnum.Nicois
                     s = InputBox("Limite entre le Groupe Fort et Moyen")
                     If IsNumeric(s) Then lim1 = CInt(s)
                     s = InputBox("Limite entre le Groupe Moyen et Faible")
@@ -396,7 +396,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuListes_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListes.Popup
         ' paramétrer en fonction du systeme d'appariements
         Select Case TournoiPapi.TournoiType
-            Case TournoisTypesEnum.Systeme_suisse
+            Case TournoisTypesEnum.Suisse
                 MenuListesAppariementsAlpha.Visible = True
                 MenuListesAppariementsParTableAvecNr.Visible = True
                 MenuListesAppariementsParTable.Visible = True
@@ -453,7 +453,7 @@ Partial Public Class ZFormTournoi
         TournoiPapi.LoadJoueurs()
         ' Round-robin tournaments print every round. Other tournaments print the active round
         ' only.
-        If TournoiPapi.TournoiType = TournoisTypesEnum.Toutes_les_rondes Then
+        If TournoiPapi.TournoiType = TournoisTypesEnum.ToutesRondes Then
             TournoiPapi.ListeAppariementsToutesRondes(False, True)
         Else
             TournoiPapi.ListeAppariementsParTables(TournoiPapi.RondeActive, False, False, True)
@@ -462,7 +462,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuListesAppariementsParTableAvecNr_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesAppariementsParTableAvecNr.Click
         JoueurPapiClass.Rupture = 0
         TournoiPapi.LoadJoueurs()
-        If TournoiPapi.TournoiType = TournoisTypesEnum.Toutes_les_rondes Then
+        If TournoiPapi.TournoiType = TournoisTypesEnum.ToutesRondes Then
             TournoiPapi.ListeAppariementsToutesRondes(False, True)
         Else
             TournoiPapi.ListeAppariementsParTables(TournoiPapi.RondeActive, True, False, True)
@@ -489,9 +489,9 @@ Partial Public Class ZFormTournoi
         ' built. The change stays on the tournament object after the list is built.
         If CHR Then
             TournoiPapi.Departage(1) = DepartagesEnum.Koya 'chr
-            TournoiPapi.Departage(2) = DepartagesEnum.Aucun 'chr
-            TournoiPapi.Departage(3) = DepartagesEnum.Aucun 'chr
-            TournoiPapi.EloType = ElosTypesEnum.CHR 'chr
+            TournoiPapi.Departage(2) = DepartagesEnum.None 'chr
+            TournoiPapi.Departage(3) = DepartagesEnum.None 'chr
+            TournoiPapi.EloType = ElosTypesEnum.N 'chr
         End If
 
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
@@ -502,7 +502,7 @@ Partial Public Class ZFormTournoi
         r = TournoiPapi.RondeActive
         ' Standings count the active round only once it is paired. For example, if active round 5
         ' is not yet paired, the standings are computed through round 4.
-        If TournoiPapi.GetRondeActive.GetRoundState <> RondeStateEnum.Appariee Then r -= 1
+        If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1
         TournoiPapi.Joueurs.CalculerPoints(r)
         TournoiPapi.Joueurs.EcrireNumerosDappariements(r)
 
@@ -513,13 +513,13 @@ Partial Public Class ZFormTournoi
         TournoiPapi.ListeClassement(r, CHR, False, True)
     End Sub
     Private Sub MenuListesClassementParClub_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesClassementParClub.Click
-        JoueurPapiClass.Rupture = RupturesEnum.AucuneRupture
+        JoueurPapiClass.Rupture = RupturesEnum.None
         TournoiPapi.Joueurs.LoadAll()
         TournoiPapi.GetRondeActive.CalculerStatistiques()
 
         Dim r As Integer
         r = TournoiPapi.RondeActive
-        If TournoiPapi.GetRondeActive.GetRoundState <> RondeStateEnum.Appariee Then r -= 1
+        If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1
         TournoiPapi.Joueurs.CalculerPoints(r)
         TournoiPapi.Joueurs.EcrireNumerosDappariements(r)
 
@@ -537,14 +537,14 @@ Partial Public Class ZFormTournoi
         TournoiPapi.ListeClassementEquipe(equipes)
     End Sub
     Private Sub MenuListesClassementParLigue_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesClassementParLigue.Click
-        JoueurPapiClass.Rupture = RupturesEnum.AucuneRupture
+        JoueurPapiClass.Rupture = RupturesEnum.None
         TournoiPapi.Joueurs.LoadAll()
 
         TournoiPapi.GetRondeActive.CalculerStatistiques()
 
         Dim r As Integer
         r = TournoiPapi.RondeActive
-        If TournoiPapi.GetRondeActive.GetRoundState <> RondeStateEnum.Appariee Then r -= 1
+        If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1
         TournoiPapi.Joueurs.CalculerPoints(r)
         TournoiPapi.Joueurs.EcrireNumerosDappariements(r)
 
@@ -561,7 +561,7 @@ Partial Public Class ZFormTournoi
     End Sub
     Public Sub ListesGrille()
         'grille simultanée ou classement par rondes pour un berger
-        If TournoiPapi.TournoiType = TournoisTypesEnum.Toutes_les_rondes Then
+        If TournoiPapi.TournoiType = TournoisTypesEnum.ToutesRondes Then
             ListesGrilleBerger()
         Else
             ListesGrilleAmericaine()

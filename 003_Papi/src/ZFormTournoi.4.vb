@@ -14,9 +14,6 @@ Partial Public Class ZFormTournoi
     Dim LastX As Integer = 0
     Dim LastY As Integer = 0
     Dim PairingRef() As Integer = {0, 0, 0}
-    Dim GridJr As New XGrid
-    Dim GridPairing As New XGrid
-    Dim PairingSuisse As New NORLAREL.Papi.Pairings.SuisseClass
 
     Public Sub New()
         InitializeComponent()
@@ -317,7 +314,7 @@ Partial Public Class ZFormTournoi
             ' The copy list takes the current tournament's database as its source.
             PapiClass.JoueursCopie.Db = TournoiPapi.GetDb
             ' The copies are marked as owned by a tournament.
-            PapiClass.JoueursCopie.Proprietaire = ManifestationsTypesEnum.Tournament
+            PapiClass.JoueursCopie.Proprietaire = ManifestationsTypesEnum.Tournoi
             ' Each selected reference creates one entry in the copy list, in selection order.
             For i = 0 To RefJr.GetUpperBound(0)
                 PapiClass.JoueursCopie.CreateChildById(RefJr(i))

@@ -16,7 +16,7 @@ Partial Public Class ZFormTournoi
 #End Region
 
 #Region "Propriétés"
-    Public WithEvents PairingSuisse As NORLAREL.Papi.Pairings.SuisseClass
+    Public WithEvents PairingSuisse As New NORLAREL.Papi.Pairings.SuisseClass
 #End Region
 
 #Region "Events"
@@ -28,9 +28,9 @@ Partial Public Class ZFormTournoi
             ZFormPapi.InitialiserBarOutil(True, False, False, False, False, True, True, True, False)
         Else
             Select Case Me.TournoiPapi.GetRondeActive.GetRoundState
-                Case RondeStateEnum.NotPaired
+                Case RondeStateEnum.PasCommence
                     ZFormPapi.InitialiserBarOutil(True, True, True, False, False, True, True, True, True)
-                Case RondeStateEnum.PartiallyPaired
+                Case RondeStateEnum.EnCours
                     ZFormPapi.InitialiserBarOutil(True, True, True, True, True, True, True, True, False)
                 ' The paired states get the same buttons as a partially paired round.
                 Case Else
@@ -45,7 +45,7 @@ Partial Public Class ZFormTournoi
             Me.ZFormTournoi_Initialiser()
 
 
-            Dim db As New dBClass(ProvidersEnum.PapiAccess, DbPath, String.Empty, String.Empty, String.Empty, 5)
+            Dim db As New dBClass(ProvidersEnum.Access, DbPath, String.Empty, String.Empty, String.Empty, 5)
             TournoiPapi = New TournoiPapiClass(db)
             TournoiPapi.LoadInfos()
             CheckVersion()
@@ -279,7 +279,7 @@ Partial Public Class ZFormTournoi
             Me.MenuDiversRecus.Enabled = True
             Me.MenuDiversPerfs.Enabled = True
             Select Case Me.TournoiPapi.GetRondeActive.GetRoundState
-                Case RondeStateEnum.NotPaired
+                Case RondeStateEnum.PasCommence
                     ' The pairing progress bar is empty until the round is fully paired, then
                     ' full.
                     Me.ProgressPairing.Value = Me.ProgressPairing.Minimum
@@ -291,7 +291,7 @@ Partial Public Class ZFormTournoi
                     Me.MenuAppariementsEchiquiers.Enabled = False
                     Me.MenuExportMaJFide.Enabled = False
                     ZFormPapi.InitialiserBarOutil(True, True, True, False, False, True, True, True, True)
-                Case RondeStateEnum.PartiallyPaired
+                Case RondeStateEnum.EnCours
                     Me.ProgressPairing.Value = Me.ProgressPairing.Minimum
                     Me.MenuAppariementsApparier.Enabled = False
                     Me.MenuAppariementsSimplifies.Enabled = False
@@ -302,7 +302,7 @@ Partial Public Class ZFormTournoi
                     Me.MenuExportMaJFide.Enabled = True
                     ZFormPapi.InitialiserBarOutil(True, True, True, True, True, True, True, True, False)
 
-                Case RondeStateEnum.Paired, RondeStateEnum.PairedAndResulted
+                Case RondeStateEnum.Apparie, RondeStateEnum.Termine
                     Me.ProgressPairing.Value = Me.ProgressPairing.Maximum
                     Me.MenuAppariementsApparier.Enabled = False
                     Me.MenuAppariementsSimplifies.Enabled = False
@@ -403,7 +403,7 @@ Partial Public Class ZFormTournoi
         If Me.TournoiPapi.RondeActive > 0 Then
             Select Case TournoiPapi.GetRondeActive.GetRoundState
                 ' PairedAndResulted is the only state that moves on without asking.
-                Case RondeStateEnum.PairedAndResulted
+                Case RondeStateEnum.Termine
 
                 Case Else
                     r = 1

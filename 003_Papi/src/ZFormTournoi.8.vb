@@ -266,8 +266,8 @@ Partial Public Class ZFormTournoi
                PairingRef(PairingsColorEnum.btBlanc) > 0 Then
                 Dim NewEchId As Integer
                 Dim TmpBoard As NORLAREL.Papi.BoardPapiClass
-                Dim Blanc As New NORLAREL.Papi.JoueurPapiClass(NORLAREL.Papi.ManifestationsTypesEnum.papiTournoi)
-                Dim Noir As New NORLAREL.Papi.JoueurPapiClass(NORLAREL.Papi.ManifestationsTypesEnum.papiTournoi)
+                Dim Blanc As New NORLAREL.Papi.JoueurPapiClass(NORLAREL.Papi.ManifestationsTypesEnum.Tournoi)
+                Dim Noir As New NORLAREL.Papi.JoueurPapiClass(NORLAREL.Papi.ManifestationsTypesEnum.Tournoi)
                 Blanc = TournoiPapi.Joueurs.GetJrById(PairingRef(1))
                 Noir = TournoiPapi.Joueurs.GetJrById(PairingRef(2))
                 If NORLAREL.Papi.Pairings.CoupleClass.CompatibiliteDejaJoue(Blanc, Noir, TournoiPapi.RondeActive, True) Then
@@ -419,7 +419,7 @@ Partial Public Class ZFormTournoi
         ZFormJoueurModifier.Close()
         'Afficher la Fiche Player  
         ZFormJoueurModifier.MdiParent = ZFormPapi
-        ZFormJoueurModifier.Joueur = New NORLAREL.Papi.JoueurPapiClass(TournoiPapi.GetDb, RefJr, NORLAREL.Papi.ManifestationsTypesEnum.papiTournoi)
+        ZFormJoueurModifier.Joueur = New NORLAREL.Papi.JoueurPapiClass(TournoiPapi.GetDb, RefJr, NORLAREL.Papi.ManifestationsTypesEnum.Tournoi)
         ZFormJoueurModifier.Joueur.Parent = TournoiPapi.Joueurs
         ZFormJoueurModifier.Trn = Me
         ZFormJoueurModifier.Show()
@@ -431,7 +431,7 @@ Partial Public Class ZFormTournoi
         If Not Me.GridJr.ReadSelectedRefs(Refs) Then Exit Sub
         PapiClass.JoueursCopie.Clear()
         PapiClass.JoueursCopie.Db = TournoiPapi.GetDb
-        PapiClass.JoueursCopie.Proprietaire = NORLAREL.Papi.ManifestationsTypesEnum.papiTournoi
+        PapiClass.JoueursCopie.Proprietaire = NORLAREL.Papi.ManifestationsTypesEnum.Tournoi
 
         For i As Integer = 0 To Refs.GetUpperBound(0)
             PapiClass.JoueursCopie.CreateChildById(Refs(i))
@@ -445,7 +445,7 @@ Partial Public Class ZFormTournoi
         For Each Jr As NORLAREL.Papi.JoueurPapiClass In PapiClass.JoueursCopie
             ' Players without an Elo type are refused as suspended and skipped, while the rest are
             ' still pasted.
-            If Jr.Elo.EloType = NORLAREL.Basic.Elo.ElosTypesEnum.SansElo Then
+            If Jr.Elo.EloType = NORLAREL.Basic.Elo.ElosTypesEnum.S Then
                 MessageBox.Show("Impossible d'inscrire ce joueur, il est suspendu")
             Else
                 CalculerDroitsDefaut(Jr)

@@ -100,10 +100,13 @@ Partial Public Class ZFormTournoi
     Private BufferAlt As String
     Private BufferCtrl As String
 
-    Friend WithEvents GridJr As XGrid
-    Friend WithEvents GridPairing As XGrid
+    Friend WithEvents GridJr As New XGrid
+    Friend WithEvents GridPairing As New XGrid
 
     Friend DbPath As String
+
+    ' Classement au format CHR (ListesClassement)
+    Private CHR As Boolean
 
     Public WithEvents TournoiPapi As TournoiPapiClass
     Public PairingThread As Threading.Thread

@@ -154,7 +154,7 @@ Public Class ZFormConnect
                 TextUser.Visible = False
                 LabelDefaultDatabase.Visible = False
                 TextDefaultDatabase.Visible = False
-            Case ProvidersEnum.SQL
+            Case ProvidersEnum.SqlServer
                 CmdParcourir.Visible = False
                 LabelUser.Visible = True
                 TextUser.Visible = True
