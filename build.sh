@@ -4,6 +4,7 @@ set -eo pipefail
 cd "$(dirname "$0")"
 projects=(
   001_NORLARELFramework/src/NORLARELFramework.vbproj
+  stubs/FideServer/FideServer.vbproj
   tests/Papi.Tests.vbproj
 )
 for p in "${projects[@]}"; do
