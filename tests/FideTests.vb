@@ -1,4 +1,4 @@
-Imports NORLAREL
+Imports NORLAREL.Basic.Elo
 Imports NORLAREL.Papi
 Imports Xunit
 
