@@ -34,6 +34,28 @@ Partial Public Class ZFormPapi
         Me.AddOwnedForm(ZFormClubRecherche)
         ZFormClubRecherche.MdiParent = Me
         ZFormClubRecherche.Visible = False
+
+        'Affiche la base de données courante, puis à chaque changement
+        AddHandler PapiClass.LocalDb.HasChangedEvent, AddressOf Db_HasChanged
+        AddHandler PapiClass.NetDb.HasChangedEvent, AddressOf Db_HasChanged
+        Db_HasChanged(Me, EventArgs.Empty)
+    End Sub
+
+    ' Affichage de la base de données courante dans la BarrEtat
+    Private Sub Db_HasChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Select Case PapiClass.NORLARELDatabase
+            Case PapiClass.DatabasesEnum.DatabaseLocal
+                Me.PanelDataBase.Icon = Me.PanelDataLocalConnect.Icon
+                Me.PanelDataBase.Text = "Base locale sur " & IO.Path.GetFileName(PapiClass.CurrentDb.Server)
+            Case PapiClass.DatabasesEnum.DatabaseNet
+                Me.PanelDataBase.Icon = Me.PanelDataNetConnect.Icon
+                Me.PanelDataBase.Text = "Net Base sur " & PapiClass.CurrentDb.Server
+            Case Else
+                Me.PanelDataBase.Icon = Me.PanelDataNoConnect.Icon
+                Me.PanelDataBase.Text = "Pas de Base disponible"
+        End Select
+        Me.MenuCtxConnectLocal.Checked = PapiClass.NORLARELDatabase = PapiClass.DatabasesEnum.DatabaseLocal
+        Me.MenuCtxConnectNet.Checked = PapiClass.NORLARELDatabase = PapiClass.DatabasesEnum.DatabaseNet
     End Sub
 
     Private Sub ZFormPapi_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
