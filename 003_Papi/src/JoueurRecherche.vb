@@ -206,7 +206,7 @@ Partial Public Class JoueurRecherche
         'Type, inactif
         GridJr.AddXColumn("AffType", String.Empty, 16, 16, 16, True, GetType(String)) : GridJr.Columns("AffType").CanBeSorted = False
         'Code Fide ou Nrffe
-        GridJr.AddXColumn("NrNORLAREL", PapiClass.Region.IdName, 50, 50, 50, False, GetType(String))
+        GridJr.AddXColumn("NrNORLAREL", ManifestationPapiClass.GetoRegion.IdName, 50, 50, 50, False, GetType(String))
         'Nom
         GridJr.AddXColumn("Nom", "Nom", 100, 100, 100, False, GetType(String))
         CType(GridJr.Columns("Nom"), Xceed.Grid.GridElement).Trimming = StringTrimming.Character

@@ -284,7 +284,7 @@ Public Class ZFormJoueurModifier
             Dim Str As String = TextNrNORLAREL.Text
             ' Any does no check. Interne requires a number. NORLAREL requires one letter
             ' followed by five digits.
-            Select Case PapiClass.Region.DbFormat
+            Select Case ManifestationPapiClass.GetoRegion.DbFormat
                 Case DataBasesEnum.None
 
                 Case DataBasesEnum.Suisse

@@ -570,6 +570,34 @@ Partial Public Class ZFormTournoi
     Private Sub MenuListesGrilleAmericaine_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesGrilleAmericaine.Click
         ListesGrilleAmericaine()
     End Sub
+    Private Sub MenuListesGrilleBerger_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesGrilleBerger.Click
+        ListesGrilleBerger()
+    End Sub
+    Public Sub ListesGrilleAmericaine()
+        TournoiPapi.ListeGrilleAmericaine(CalculerRondeListe())
+    End Sub
+    Public Sub ListesGrilleBerger()
+        TournoiPapi.ListeGrilleBerger(CalculerRondeListe())
+    End Sub
+    ' Points, numéros et départages jusqu'à la ronde active si elle est appariée, sinon jusqu'à la précédente
+    Private Function CalculerRondeListe() As Integer
+        JoueurPapiClass.Rupture = ComboRupture.SelectedValue
+        TournoiPapi.Joueurs.LoadAll()
+        TournoiPapi.GetRondeActive.CalculerStatistiques()
+        Dim r As Integer = TournoiPapi.RondeActive
+        If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1
+        TournoiPapi.Joueurs.CalculerPoints(r)
+        TournoiPapi.Joueurs.EcrireNumerosDappariements(r)
+        TournoiPapi.CalculerClassement(r)
+        Return r
+    End Function
+    Private Sub MenuListesStatistiques_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesStatistiques.Click
+        ListesStatistiques()
+    End Sub
+    Public Sub ListesStatistiques()
+        TournoiPapi.LoadJoueurs()
+        TournoiPapi.ListeStatistiques()
+    End Sub
 
 #End Region
 
