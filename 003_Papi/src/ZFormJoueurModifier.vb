@@ -727,7 +727,7 @@ Public Class ZFormJoueurModifier
 
             Dim rd As Integer = CInt(GridTournoi.ReadSelectedField("Rd"))
             ' A forfeit can be entered only from the Share state.
-            If zJoueur.Parties(rd).State <> PairingColor.PairingStateEnum.Share Then Exit Sub
+            If zJoueur.Parties(rd).State <> PairingColor.PairingStateEnum.Ready Then Exit Sub
 
             zJoueur.EcrireForfait(rd)
             ' The tournament round is refreshed, but only the Cl cell of this row is updated.
@@ -749,8 +749,8 @@ Public Class ZFormJoueurModifier
             Dim rd As Integer = CInt(GridTournoi.ReadSelectedField("Rd"))
 
             ' Reinstatement applies only to a Paired round.
-            If zJoueur.Parties(rd).State <> PairingColor.PairingStateEnum.Paired Then Exit Sub
-            If zJoueur.Parties(rd).Res <> Resultat.ResEnum.Forfait_des_2 Then
+            If zJoueur.Parties(rd).State <> PairingColor.PairingStateEnum.Forfait Then Exit Sub
+            If zJoueur.Parties(rd).Res <> Resultat.ResEnum.PapiDoubleForfait Then
 
                 ' If no double forfeit is recorded yet, one is written first on a board with
                 ' this player as white and opponent Id 0, then mirrored locally.
@@ -758,10 +758,10 @@ Public Class ZFormJoueurModifier
                 B.Ronde = rd
                 B.JoueurBl.Id = zJoueur.Id
                 B.JoueurNr.Id = 0
-                B.Result = Tools.ResultatsPapi(Resultat.ResEnum.Forfait_des_2)
+                B.Result = Tools.ResultatsPapi(Resultat.ResEnum.PapiDoubleForfait)
                 B.EcrireResultat()
 
-                zJoueur.Parties(rd).Res = Resultat.ResEnum.Forfait_des_2
+                zJoueur.Parties(rd).Res = Resultat.ResEnum.PapiDoubleForfait
 
             End If
 
@@ -786,11 +786,11 @@ Public Class ZFormJoueurModifier
 
             ' A Share round is first turned into a forfeit. The bye is written only if the
             ' round is Paired after that.
-            If zJoueur.Parties(rd).State = PairingColor.PairingStateEnum.Share Then
+            If zJoueur.Parties(rd).State = PairingColor.PairingStateEnum.Ready Then
                 zJoueur.EcrireForfait(rd)
             End If
 
-            If zJoueur.Parties(rd).State <> PairingColor.PairingStateEnum.Paired Then Exit Sub
+            If zJoueur.Parties(rd).State <> PairingColor.PairingStateEnum.Forfait Then Exit Sub
 
 
             ' The bye is written on a board with this player as white and opponent Id 0, with
@@ -799,7 +799,7 @@ Public Class ZFormJoueurModifier
             B.Ronde = rd
             B.JoueurBl.Id = zJoueur.Id
             B.JoueurNr.Id = 0
-            B.Result = Tools.ResultatsPapi(Resultat.ResEnum.bye_des_2)
+            B.Result = Tools.ResultatsPapi(Resultat.ResEnum.PapiNulle)
             B.EcrireResultat()
 
             Trn.InitialiserRonde()

@@ -42,9 +42,9 @@ Partial Public Class ZFormTournoi
                 xRow.ForeColor = PapiClass.ZonesColor(ZonesColorEnum.GridInactiveColor).Cl
 
                 ' et le précéder de "+" ou "="
-                If Jr.Parties(TournoiPapi.RondeActive).Res = ResEnum.ForfaitGain Then ForfaitRonde = "+"
+                If Jr.Parties(TournoiPapi.RondeActive).Res = ResEnum.PapiGainForfait Then ForfaitRonde = "+"
                 ' A forfeit scored as Rien keeps no prefix, so the name is shown as is.
-                If Jr.Parties(TournoiPapi.RondeActive).Res = ResEnum.Nulle Then ForfaitRonde = "="
+                If Jr.Parties(TournoiPapi.RondeActive).Res = ResEnum.PapiNulle Then ForfaitRonde = "="
             End If
         Else
             ' Forfait Admin en générique
@@ -108,11 +108,11 @@ Partial Public Class ZFormTournoi
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResGainForfait).KeyCode ' forfait gagnant
                     ' The forfeit result keys pass 0 as the opponent, because a player row has no
                     ' opponent.
-                    ValiderResultat(Ref, 0, ResEnum.ForfaitGain)
+                    ValiderResultat(Ref, 0, ResEnum.PapiGainForfait)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResNulleForfait).KeyCode ' forfait nulle
-                    ValiderResultat(Ref, 0, ResEnum.Nulle)
+                    ValiderResultat(Ref, 0, ResEnum.PapiNulle)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResNone).KeyCode ' forfait sans description
-                    ValiderResultat(Ref, 0, ResEnum.Rien)
+                    ValiderResultat(Ref, 0, ResEnum.PapiNone)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.Rappeler).KeyCode ' annuler forfait
                     ' annuler un forfait (doit être coche du jr)
                     If Not GridJr.ReadSelectedRefs(Ary) Then Return
@@ -125,7 +125,7 @@ Partial Public Class ZFormTournoi
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ApparierNoir).KeyCode 'apparier Noir
                     BoardApparierManuel(GridJr.ReadSelectedRef(), PairingsColorEnum.Noir)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ApparierExempt).KeyCode 'Apparier Exempt
-                    BoardApparierManuel(GridJr.ReadSelectedRef(), PairingsColorEnum.Exempt)
+                    BoardApparierManuel(GridJr.ReadSelectedRef(), PairingsColorEnum.None)
                 ' The byw key is fixed to '+' and does not come from PapiClass.ShortCuts.
                 Case Keys.Oemplus ' '+'
                     ValiderBye()
@@ -434,19 +434,19 @@ Partial Public Class ZFormTournoi
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResDesapparier).KeyCode ' désapparier
                     BoardsDesapparier()
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResGain).KeyCode ' gain
-                    ValiderResultat(RefBlanc, RefNoir, ResEnum.Gain)
+                    ValiderResultat(RefBlanc, RefNoir, ResEnum.PapiGain)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResDefaite).KeyCode ' défaite
-                    ValiderResultat(RefBlanc, RefNoir, ResEnum.Defaite)
+                    ValiderResultat(RefBlanc, RefNoir, ResEnum.PapiDefaite)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResNulle).KeyCode ' nulle
-                    ValiderResultat(RefBlanc, RefNoir, ResEnum.Nulle)
+                    ValiderResultat(RefBlanc, RefNoir, ResEnum.PapiNulle)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResNone).KeyCode ' sans résultat
-                    ValiderResultat(RefBlanc, RefNoir, ResEnum.Rien)
+                    ValiderResultat(RefBlanc, RefNoir, ResEnum.PapiNone)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResGainForfait).KeyCode ' forfait gagnant
-                    ValiderResultat(RefBlanc, RefNoir, ResEnum.ForfaitGain)
+                    ValiderResultat(RefBlanc, RefNoir, ResEnum.PapiGainForfait)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResDefaiteForfait).KeyCode ' forfait perdant
-                    ValiderResultat(RefBlanc, RefNoir, ResEnum.ForfaitDefaite)
+                    ValiderResultat(RefBlanc, RefNoir, ResEnum.PapiDefaiteForfait)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ResDoubleForfait).KeyCode ' double forfait
-                    ValiderResultat(RefBlanc, RefNoir, ResEnum.DoubleForfait)
+                    ValiderResultat(RefBlanc, RefNoir, ResEnum.PapiDoubleForfait)
             End Select
         Catch ex As Exception
             ' Failures here, including reading the selected board's fields, also clear the copy

@@ -415,7 +415,7 @@ Partial Public Class ZFormTournoi
 
         ' FIDE cards and FIDE performance lists are shown only for the NORLAREL Elo type.
         Select Case TournoiPapi.EloType
-            Case ElosTypesEnum.NORLAREL
+            Case ElosTypesEnum.N
                 MenuListesFichesFIDE.Visible = True
                 MenuListesPerfsFIDE.Visible = True
             Case Else

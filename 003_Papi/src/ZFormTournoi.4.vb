@@ -57,7 +57,7 @@ Partial Public Class ZFormTournoi
         '-----------------------------------------------------------------------------------------------------------------------
         Try
             'récupération du joueur selectionné
-            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.White)
+            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.Blanc)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -67,7 +67,7 @@ Partial Public Class ZFormTournoi
         '-------------------------------------------------------------------------------------------------------------------------
         Try
             'récupération du joueur selectionné
-            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.Black)
+            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.Noir)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -77,7 +77,7 @@ Partial Public Class ZFormTournoi
         '------------------------------------------------------------------------------------------------------------------------
         Try
             'récupération du joueur selectionné
-            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.Exempt)
+            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.None)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -87,7 +87,7 @@ Partial Public Class ZFormTournoi
         '----------------------------------------------------------------------------------------------------------------------------
         Try
             'on valide le résultat
-            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.GainForfait)
+            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.PapiGainForfait)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -97,7 +97,7 @@ Partial Public Class ZFormTournoi
         '----------------------------------------------------------------------------------------------------------------------------
         Try
             'on valide le résultat
-            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.Nulle)
+            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.PapiNulle)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -111,7 +111,7 @@ Partial Public Class ZFormTournoi
         '----------------------------------------------------------------------------------------------------------------------
         Try
             'on valide le résultat
-            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.None)
+            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.PapiNone)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -180,7 +180,7 @@ Partial Public Class ZFormTournoi
             ' Board results pass the white reference ("BRef") first and the black reference
             ' ("NRef") second. The result value is read from white's side, so GainBlanc is a white
             ' win.
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.GainBlanc)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiGain)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -189,7 +189,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingGainNoir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingGainNoir.Click
         '------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.GainNoir)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiDefaite)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -198,7 +198,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingNulle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingNulle.Click
         '------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.Nulle)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiNulle)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -208,7 +208,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingSansRes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingSansRes.Click
         '------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.None)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiNone)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -217,7 +217,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingGainBlancForfait_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingGainBlancForfait.Click
         '-----------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.GainForfait)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiGainForfait)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -228,7 +228,7 @@ Partial Public Class ZFormTournoi
         Try
             ' DefaiteForfait is the value passed for a forfeit win by black, matching the "Gain
             ' Noir Forfait" label.
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.DefaiteForfait)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiDefaiteForfait)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -237,7 +237,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingDoubleForfait_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingDoubleForfait.Click
         '-------------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.DoubleForfait)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiDoubleForfait)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

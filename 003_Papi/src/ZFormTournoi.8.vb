@@ -241,12 +241,12 @@ Partial Public Class ZFormTournoi
             End If
 
 
-            If Cl = PairingsColorEnum.btExempt Then
-                PairingRef(PairingsColorEnum.btBlanc) = RefJr
+            If Cl = PairingsColorEnum.None Then
+                PairingRef(PairingsColorEnum.Blanc) = RefJr
                 ' Ref 1 stands for the exempt, so a bye is stored as a board against player 1.
                 ' ValiderResultat refuses results on it, and the colour step below is skipped for
                 ' it.
-                PairingRef(PairingsColorEnum.btNoire) = 1
+                PairingRef(PairingsColorEnum.Noir) = 1
                 If TournoiPapi.GetRondeActive.HasExempt Then
                     Throw New Exception("Il y a déjà un Exempt pour cette Ronde")
                 End If
@@ -262,8 +262,8 @@ Partial Public Class ZFormTournoi
                 If PairingRef(Cl) = RefJr Then PairingRef(Cl) = 0 : Exit Sub
                 PairingRef(Cl) = RefJr
             End If
-            If PairingRef(PairingsColorEnum.btNoire) > 0 And _
-               PairingRef(PairingsColorEnum.btBlanc) > 0 Then
+            If PairingRef(PairingsColorEnum.Noir) > 0 And _
+               PairingRef(PairingsColorEnum.Blanc) > 0 Then
                 Dim NewEchId As Integer
                 Dim TmpBoard As NORLAREL.Papi.BoardPapiClass
                 Dim Blanc As New NORLAREL.Papi.JoueurPapiClass(NORLAREL.Papi.ManifestationsTypesEnum.Tournoi)
@@ -286,20 +286,20 @@ Partial Public Class ZFormTournoi
                                     Blanc, _
                                     Noir, _
                                     TournoiPapi.RondeActive, _
-                                    PairingsColorEnum.btBlanc)
+                                    PairingsColorEnum.Blanc)
                     'Si  différence de couleur, 
                     'vérifier que les couleurs ne sont pas inversées par rapport à la ronde précédente
                     If TournoiPapi.RondeActive > 1 Then
                         'Si les couleurs sont identiques 
                         '....Les couleurs ont été inversées, 
                         'Génèrera sur un carton jaune pour celui qui a déjà joué les cas Noirs
-                        If Blanc.Parties(TournoiPapi.RondeActive).Cl = PairingsColorEnum.btNoire Then
+                        If Blanc.Parties(TournoiPapi.RondeActive).Cl = PairingsColorEnum.Noir Then
                             If MessageBox.Show("Les couleurs attribuées ne sont pas bonnes" & Environment.NewLine & _
                                                "Voulez-vous les inverser ?", "", _
                                                MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                                Dim tempref As Integer = PairingRef(PairingsColorEnum.btBlanc)
-                                PairingRef(PairingsColorEnum.btBlanc) = PairingRef(PairingsColorEnum.btNoire)
-                                PairingRef(PairingsColorEnum.btNoire) = tempref
+                                Dim tempref As Integer = PairingRef(PairingsColorEnum.Blanc)
+                                PairingRef(PairingsColorEnum.Blanc) = PairingRef(PairingsColorEnum.Noir)
+                                PairingRef(PairingsColorEnum.Noir) = tempref
                             End If
                         End If
                     End If
@@ -308,8 +308,8 @@ Partial Public Class ZFormTournoi
                 '********************* Création du Nouveau Board
                 TmpBoard = New NORLAREL.Papi.BoardPapiClass(TournoiPapi.GetDb)
                 TmpBoard.Ronde = TournoiPapi.RondeActive
-                TmpBoard.JoueurBl.Id = PairingRef(PairingsColorEnum.btBlanc)
-                TmpBoard.JoueurNr.Id = PairingRef(PairingsColorEnum.btNoire)
+                TmpBoard.JoueurBl.Id = PairingRef(PairingsColorEnum.Blanc)
+                TmpBoard.JoueurNr.Id = PairingRef(PairingsColorEnum.Noir)
                 '************* Appariement
                 TmpBoard.Apparier()
                 Me.InitialiserRonde()
@@ -320,12 +320,12 @@ Partial Public Class ZFormTournoi
                                         "Ech", _
                                         "Ech")
                 Me.GridJr.Focus()
-                PairingRef(PairingsColorEnum.btBlanc) = 0
-                PairingRef(PairingsColorEnum.btNoire) = 0
+                PairingRef(PairingsColorEnum.Blanc) = 0
+                PairingRef(PairingsColorEnum.Noir) = 0
             Else
                 ' Until both colours are chosen, the pending player is marked red for white and
                 ' dark red for black.
-                If Cl = PairingsColorEnum.btBlanc Then
+                If Cl = PairingsColorEnum.Blanc Then
                     Me.GridJr.ChangeLineColor(RefJr.ToString, "Ref", Drawing.Color.Red)
                 Else
                     Me.GridJr.ChangeLineColor(RefJr.ToString, "Ref", Drawing.Color.DarkRed)
@@ -336,8 +336,8 @@ Partial Public Class ZFormTournoi
         Catch ex As Exception
             ' Any failure or refusal, including the "already met" and "already an exempt" cases,
             ' clears both pending refs, so the next manual pairing starts from scratch.
-            PairingRef(PairingsColorEnum.btBlanc) = 0
-            PairingRef(PairingsColorEnum.btNoire) = 0
+            PairingRef(PairingsColorEnum.Blanc) = 0
+            PairingRef(PairingsColorEnum.Noir) = 0
             Throw New Exception(ex.Message)
         End Try
 
@@ -478,15 +478,15 @@ Partial Public Class ZFormTournoi
             'Messages de confirmation
             If PapiClass.AvecMessage Then
                 ' Recording an absence as a joker needs no confirmation.
-                If NRef = 0 And Result <> ResEnum.btJoueurAbsent Then
+                If NRef = 0 And Result <> ResEnum.PapiNone Then
                     'Il s'agit d'un résultat Joker, expliquer comment le supprimer
                     If MessageBox.Show("Confirmez-vous la modification des points Joker ?", "", _
                         MessageBoxButtons.YesNo) <> Windows.Forms.DialogResult.Yes Then
                         Exit Sub
                     End If
                     'Continuer la procession de résultat sans KO à l'arrivée
-                ElseIf PrevResult <> ResEnum.btSansImportence And _
-                    Result <> ResEnum.btSansImportence Then
+                ElseIf PrevResult <> ResEnum.PapiNone And _
+                    Result <> ResEnum.PapiNone Then
                     If PrevResult <> Result Then
                         If MessageBox.Show("Confirmez-vous la modification du Résultat ?", "", _
                             MessageBoxButtons.YesNo) <> Windows.Forms.DialogResult.Yes Then
@@ -530,8 +530,8 @@ Partial Public Class ZFormTournoi
                 Dim Car As String = String.Empty
                 ' A joker result is shown by prefixing the name with "+" for a half-point bye or
                 ' "=" for a draw. Any other result leaves no mark.
-                If Result = ResEnum.btNullHalfPointBye Then Car = "+"
-                If Result = ResEnum.btDraw Then Car = "="
+                If Result = ResEnum.PapiGainForfait Then Car = "+"
+                If Result = ResEnum.PapiNulle Then Car = "="
                 GridJr.WriteSelectedField("Nom", Car & TmpBrd.JoueurBl.Nom)
             End If
             InitialiserBarrEtat()
@@ -551,7 +551,7 @@ Partial Public Class ZFormTournoi
         Me.GridJr.WriteSelectedField("Bye", "F")
         ' Bye must already be "F" on the selected row, because ValiderResultat refuses a joker
         ' point otherwise. The forfeit is therefore written before the result.
-        ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.btDraw)
+        ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.PapiNulle)
     End Sub
 
     Private Sub CheckVersion()
