@@ -38,7 +38,7 @@ Public Class PapiClass
 
     ' Base locale (Data.mdb à côté du programme) et Net Base
     Public Shared LocalDb As New dBClass(ProvidersEnum.Access, IO.Path.Combine(Application.StartupPath, "Data.mdb"), "", "", "")
-    Public Shared NetDb As New dBClass(ProvidersEnum.SqlServer, "sql.pairing-host.example,1433", "dbuser", "password", "NORLAREL")
+    Public Shared NetDb As New dBClass(ProvidersEnum.SqlServer) With {.Server = "sql.pairing-host.example,1433", .User = "dbuser", .Password = "password", .DefaultDataBase = "NORLAREL"}
     Public Shared CurrentDb As dBClass
     Public Shared NORLARELDatabase As DatabasesEnum = DatabasesEnum.DatabaseNone
 
@@ -50,11 +50,11 @@ Public Class PapiClass
             ZonesColor.LoadFromReg()
             Styles.LoadFromReg()
             LastFiles.LoadFromReg()
+            LoadParametresFromReg()
             LocalDb.RegPath = APP_REG_PATH & "\dbLocal"
             LocalDb.LoadFromReg()
             NetDb.RegPath = APP_REG_PATH & "\dbNet"
             NetDb.LoadFromReg()
-            LoadParametresFromReg()
         Catch ex As Exception
             MessageBox.Show("Erreur dans l'accés à la base des registres" & vbNewLine & ex.Message)
         End Try
