@@ -4,6 +4,7 @@ set -eo pipefail
 cd "$(dirname "$0")"
 projects=(
   001_NORLARELFramework/src/NORLARELFramework.vbproj
+  002_NORLAREL/src/NORLAREL.vbproj
   tests/Papi.Tests.vbproj
 )
 for p in "${projects[@]}"; do

@@ -26,16 +26,16 @@ Public MustInherit Class ListeBase(Of T, E)
     ''' Looks up by index.ToString. An unknown key returns the first item, not Nothing, and
     ''' throws on an empty list.
     ''' </summary>
-    Public Shadows ReadOnly Property Item(ByVal index As E) As T
+    Default Public Overloads ReadOnly Property Item(ByVal index As E) As T
         Get
             If Not Me.zIdxKey.ContainsKey(index.ToString) Then
                 Return MyBase.Item(0)
             End If
-            Return Me.Item(Me.zIdxKey(index.ToString))
+            Return MyBase.Item(CInt(Me.zIdxKey(index.ToString)))
         End Get
     End Property
 
-    Public Shadows ReadOnly Property Item(ByVal key As String) As T
+    Default Public Overloads ReadOnly Property Item(ByVal key As String) As T
         Get
             ' A Nothing or unknown key also falls back to the first item.
             If key Is Nothing Then
@@ -44,7 +44,7 @@ Public MustInherit Class ListeBase(Of T, E)
             If Not Me.zIdxKey.ContainsKey(key) Then
                 Return MyBase.Item(0)
             End If
-            Return Me.Item(Me.zIdxKey(key))
+            Return MyBase.Item(CInt(Me.zIdxKey(key)))
         End Get
     End Property
 
@@ -58,6 +58,7 @@ Public MustInherit Class ListeBase(Of T, E)
         ' Count - 1 is the position the item was just added at. A duplicate IKey makes
         ' Hashtable.Add throw after the item is already in the list.
         Me.zIdxKey.Add(DirectCast(value, IItem).IKey, Me.Count - 1)
+        Return Me.Count - 1
     End Function
 
     Public Shadows Sub Insert(ByVal index As Integer, ByVal value As T)

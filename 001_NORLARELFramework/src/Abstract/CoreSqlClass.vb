@@ -121,7 +121,7 @@ Namespace Abstract
         ''' <summary>
         ''' Mise à jour en dB
         ''' </summary>
-        Public Overridable Sub DbUpdate()
+        Public Overridable Sub DbUpdate(Optional ByVal MustOpenDb As Boolean = True)
             Dim SQL As String
             Dim CMD As IDbCommand
             Dim Ex As Exception
@@ -130,7 +130,9 @@ Namespace Abstract
             ' If SQLUpdate already has its own WHERE, no key clause is added. Otherwise the key
             ' uses UpdateKeyField, because UPDATE names a single table.
             If SQL.IndexOf(" WHERE ") <= 0 Then SQL += " WHERE " + Me.UpdateKeyField + "=" + Me.zId.ToString
-            Me.zDb.Open()
+            ' False leaves a connection that the caller already holds open as it is.
+            MustOpenDb = MustOpenDb OrElse Me.zDb.State <> ConnectionState.Open
+            If MustOpenDb Then Me.zDb.Open()
             CMD = Me.zDb.GetCommand(SQL)
             Try
                 CMD.ExecuteNonQuery()
@@ -139,7 +141,7 @@ Namespace Abstract
                 Throw New Exception(Ex.Message)
             Finally
                 CMD.Dispose()
-                Me.zDb.Close()
+                If MustOpenDb Then Me.zDb.Close()
             End Try
         End Sub
 
@@ -147,14 +149,15 @@ Namespace Abstract
         ''' Insert en dB
         ''' </summary>
         ''' <returns>Ident inséré</returns>
-        Public Overridable Function DbInsert() As Integer
+        Public Overridable Function DbInsert(Optional ByVal MustOpenDb As Boolean = True) As Integer
             Dim SQL As String
             Dim CMD As IDbCommand
             Dim CMD2 As IDbCommand
             Dim Ex As Exception
             ' DbInsert returns the new id but does not store it in Id.
             SQL = "INSERT INTO [" + Me.ProcName + "] " + Me.SQLInsert
-            Me.zDb.Open()
+            MustOpenDb = MustOpenDb OrElse Me.zDb.State <> ConnectionState.Open
+            If MustOpenDb Then Me.zDb.Open()
             CMD = Me.zDb.GetCommand(SQL)
             ' Runs on the same open connection right after the insert. A non-numeric result, such
             ' as a table with no identity, gives 0.
@@ -171,7 +174,7 @@ Namespace Abstract
                 Throw New Exception(Ex.Message)
             Finally
                 CMD.Dispose()
-                Me.zDb.Close()
+                If MustOpenDb Then Me.zDb.Close()
             End Try
         End Function
 
@@ -193,12 +196,12 @@ Namespace Abstract
             End Try
         End Sub
 
-        Public Overridable Sub dbSave()
+        Public Overridable Sub dbSave(Optional ByVal MustOpenDb As Boolean = True)
             ' Uses SQL text; SaveOrCreate does the same choice through stored procedures.
             If Me.zId = 0 Then
-                Me.DbInsert()
+                Me.DbInsert(MustOpenDb)
             Else
-                Me.DbUpdate()
+                Me.DbUpdate(MustOpenDb)
             End If
         End Sub
 

@@ -430,7 +430,7 @@ Public Class dBClass
 
             ' The value names must match LoadFromReg. Timeout, RegPath and DefaultServerPath are
             ' not stored. Any failure becomes RegistryAccess.
-            regKey.SetValue("Fournisseur", Providers(zProvider).IKey)
+            regKey.SetValue("Fournisseur", Providers(zProvider).Key)
             regKey.SetValue("Server", zServer)
             regKey.SetValue("BaseInitiale", zDefaultDatabase)
             regKey.SetValue("User", zUser)
@@ -458,7 +458,7 @@ Public Class dBClass
             ' Each missing value is first seeded with the current field. The read-back then keeps
             ' the current setting, and the key is complete for the next load.
             If regKey.GetValue("Fournisseur") Is Nothing Then
-                regKey.SetValue("Fournisseur", Providers(zProvider).IKey)
+                regKey.SetValue("Fournisseur", Providers(zProvider).Key)
             End If
 
             ' The provider is looked up by the stored string through the shared collection.

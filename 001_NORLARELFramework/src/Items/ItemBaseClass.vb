@@ -17,7 +17,7 @@ Namespace Items
             End Get
         End Property
 
-        Public ReadOnly Property IKey() As String Implements IItem.IKey
+        Public ReadOnly Property Key() As String Implements IItem.IKey
             Get
                 Return zIndex.ToString
             End Get
@@ -95,7 +95,7 @@ Namespace Items
             Dim fileName As String
             Dim stream As Stream
 
-            fileName = Tp.Namespace & "." & IKey & ".GIF"
+            fileName = Tp.Namespace & "." & Key & ".GIF"
             stream = Tp.Assembly.GetManifestResourceStream(fileName)
             Try
                 Me.Picture = New Bitmap(stream)
@@ -111,7 +111,7 @@ Namespace Items
 
             Try
                 If Not Directory.Exists(filePath) Then Directory.CreateDirectory(filePath)
-                filePath &= "\" & IKey & ".GIF"
+                filePath &= "\" & Key & ".GIF"
                 If Not File.Exists(filePath) And Not zPicture Is Nothing Then
                     bmp = New Bitmap(zPicture.Width, zPicture.Height)
                     g = Graphics.FromImage(bmp)
@@ -166,7 +166,7 @@ Namespace Items
             Dim fileName As String
             Dim stream As Stream
 
-            fileName = Tp.Namespace & "." & IKey & ".ico"
+            fileName = Tp.Namespace & "." & Key & ".ico"
             stream = Tp.Assembly.GetManifestResourceStream(fileName)
             Try
                 zIcone = New Icon(stream)

@@ -409,6 +409,7 @@ Public Enum ResEnum
     PapiGainForfait = 106
     PapiAjournee = 107
     PapiDoubleDefaite = 108
+    PapiExempt = 109
 
 End Enum
 End Namespace

@@ -229,7 +229,7 @@ Namespace Objets.Joueur
 
 #Region "Properties non sauvegardables"
 
-        Default Public Overridable Overloads Property AutoCompeteInfo(Optional ByVal elotype As ElosTypesEnum = ElosTypesEnum.S) As String
+        Public Overridable Overloads Property AutoCompeteInfo(Optional ByVal elotype As ElosTypesEnum = ElosTypesEnum.S) As String
             Get
                 ' An unsaved player (Id 0) shows nothing in the autocomplete list.
                 If Me.Id = 0 Then Return String.Empty
