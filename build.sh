@@ -5,6 +5,7 @@ cd "$(dirname "$0")"
 projects=(
   001_NORLARELFramework/src/NORLARELFramework.vbproj
   002_NORLAREL/src/NORLAREL.vbproj
+  stubs/FideServer/FideServer.vbproj
   tests/Papi.Tests.vbproj
 )
 for p in "${projects[@]}"; do
