@@ -98,19 +98,19 @@ Public Class BoardPapiClass
 			If zJoueurBl.Id = JoueurNr.Id Then Throw New Exception("Il est impossible d'apparier un joueur avec lui même")
 			zJoueurBl.DbLoad()
 			' Only a player whose state for this round is still Inconnu can be paired.
-			If zJoueurBl.Parties(zRonde).State <> PairingColor.PairingStateEnum.Inconnu Then Throw New Exception("Impossible d'apparier " & zJoueurBl.NomComplet)
+			If zJoueurBl.Parties(zRonde).State <> PairingColor.PairingStateEnum.Ready Then Throw New Exception("Impossible d'apparier " & zJoueurBl.NomComplet)
 			' Id 1 is the exempt, which is neither loaded nor checked.
 			If zJoueurNr.Id <> 1 Then
 				zJoueurNr.DbLoad()
-				If zJoueurNr.Parties(zRonde).State <> PairingColor.PairingStateEnum.Inconnu Then Throw New Exception("Impossible d'apparier " & zJoueurNr.NomComplet)
+				If zJoueurNr.Parties(zRonde).State <> PairingColor.PairingStateEnum.Ready Then Throw New Exception("Impossible d'apparier " & zJoueurNr.NomComplet)
 			End If
 
 			' Against the exempt the board is scored at once as Forfait instead of a match in
 			' progress.
 			If zJoueurNr.Id = 1 Then '                                         si c'est l'exempt, 1 victoire sinon match en cours
-				Result = ResultatsPapi(Resultat.ResEnum.Forfait)
+				Result = ResultatsPapi(Resultat.ResEnum.PapiExempt)
 			Else
-				Result = ResultatsPapi(Resultat.ResEnum.MatchEnCours)
+				Result = ResultatsPapi(Resultat.ResEnum.PapiNone)
 			End If
 
 			Res = "UPDATE JOUEUR SET "
@@ -227,10 +227,10 @@ Public Class BoardPapiClass
 				ExecuteCommand(StrSql)
 				' The result moves from Inconnu to known: -2. Known to known: 2. Anything ending
 				' in Inconnu, or an empty black seat: 0.
-				If Res = Resultat.ResEnum.Inconnu Then
-					If Result.Index <> Resultat.ResEnum.Inconnu Then Renvoi = -2
+				If Res = Resultat.ResEnum.PapiNone Then
+					If Result.Index <> Resultat.ResEnum.PapiNone Then Renvoi = -2
 				Else
-					If Result.Index <> Resultat.ResEnum.Inconnu Then Renvoi = 2
+					If Result.Index <> Resultat.ResEnum.PapiNone Then Renvoi = 2
 				End If
 			End If
 			EcrireResultat = Renvoi

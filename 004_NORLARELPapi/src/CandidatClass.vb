@@ -237,7 +237,7 @@ Public Class CandidatClass
                 zNormeNbrGames += 1
                 ' The points are kept doubled; every page divides NormePts by 2 before showing it.
                 zNormePts += Parties(rd).GetRes.PointsPourElo
-                If jradv.Elo.EloType = ElosTypesEnum.Fide Then
+                If jradv.Elo.EloType = ElosTypesEnum.F Then
                     zNormeNbrFide += 1
                     mesElos(rd - 1) = jradv.Elo.EloValeur
                 Else
@@ -254,12 +254,12 @@ Public Class CandidatClass
                 ' The dictionary serves as a set; its values are never read. Its Count is the
                 ' number of distinct opponent federations.
                 If Not mesFede.ContainsKey(jradv.Federation) Then mesFede.Add(jradv.Federation, 0)
-                If jradv.Titres = TitresEnum.GM Then zNormeNbrGM += 1
-                If jradv.Titres = TitresEnum.MI Then zNormeNbrMI += 1
-                If jradv.Titres = TitresEnum.FM Then zNormeNbrFM += 1
-                If jradv.Titres = TitresEnum.WGM Then zNormeNbrWGM += 1
-                If jradv.Titres = TitresEnum.WIM Then zNormeNbrWIM += 1
-                If jradv.Titres = TitresEnum.WFM Then zNormeNbrWFM += 1
+                If jradv.Titres = TitresEnum.g Then zNormeNbrGM += 1
+                If jradv.Titres = TitresEnum.m Then zNormeNbrMI += 1
+                If jradv.Titres = TitresEnum.f Then zNormeNbrFM += 1
+                If jradv.Titres = TitresEnum.gf Then zNormeNbrWGM += 1
+                If jradv.Titres = TitresEnum.mf Then zNormeNbrWIM += 1
+                If jradv.Titres = TitresEnum.ff Then zNormeNbrWFM += 1
             End If
         Next
 
@@ -292,7 +292,7 @@ Public Class CandidatClass
 
         ' This uses the adjusted sum, so raising the lowest opponent to the floor also raises the
         ' performance.
-        zNormePerf = PerfEloClass.CalculerPerf(zNormePts, zNormeNbrGames, zNormeSumElo, ElosTypesEnum.Fide)
+        zNormePerf = PerfEloClass.CalculerPerf(zNormePts, zNormeNbrGames, zNormeSumElo, ElosTypesEnum.F)
 
         Manifestation.CalculerIsFide(zRonde)
 

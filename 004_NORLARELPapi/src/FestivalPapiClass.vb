@@ -270,7 +270,7 @@ Public Class FestivalPapiClass
         If Not System.IO.Path.IsPathRooted(tournoi.Path) Then
             path = System.IO.Path.GetDirectoryName(zDb.Server) & "\" & tournoi.Path
         End If
-        Dim db As New NORLAREL.Framework.Data.dBClass(Framework.Data.ProvidersEnum.ODBC_EXCEL, path, String.Empty, String.Empty, String.Empty, 5)
+        Dim db As New NORLAREL.Framework.Data.dBClass(Framework.Data.ProvidersEnum.Access, path, String.Empty, String.Empty, String.Empty, 5)
         Dim dR As New NORLAREL.Framework.Data.DataReaderClass(db, "SELECT [Value] FROM INFO WHERE Variable='Nom'")
         Try
             If Not dR.Read() Then Throw New System.Exception("Problème lors de l'accès au tournoi")

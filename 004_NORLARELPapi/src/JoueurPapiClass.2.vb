@@ -142,7 +142,7 @@ Partial Public Class JoueurPapiClass
 		zFlotteurB6 = Pairings.FlotteurType.None
 		Dim adv As JoueurPapiClass
 		If rd > 1 Then
-            If zParties(rd - 1).Res = ResEnum.Exempt Then
+            If zParties(rd - 1).Res = ResEnum.PapiExempt Then
                 zFlotteurB5 = Pairings.FlotteurType.Down
             Else
                 adv = zParties(rd - 1).AdvJr
@@ -159,7 +159,7 @@ Partial Public Class JoueurPapiClass
             End If
 		End If
 		If rd > 2 Then
-            If zParties(rd - 2).Res = ResEnum.Exempt Then
+            If zParties(rd - 2).Res = ResEnum.PapiExempt Then
                 zFlotteurB6 = Pairings.FlotteurType.Down
             Else
                 adv = zParties(rd - 2).AdvJr
@@ -189,11 +189,11 @@ Partial Public Class JoueurPapiClass
 		Dim nrEloAdv As Double = 0
 		Dim eloEloAdv As Double = 0
 		Dim nbrParties As Double = 0
-        If GetRating.EloType = ElosTypesEnum.NC Then
+        If GetRating.EloType = ElosTypesEnum.E Then
             For i As Integer = 1 To rd
                 If Parties(i).IsPlayed Then
                     adv = Parties(i).AdvJr
-                    If adv.GetRating.EloType <> ElosTypesEnum.NC Then
+                    If adv.GetRating.EloType <> ElosTypesEnum.E Then
                         nbrParties += 1
                         eloEloAdv += adv.GetRating.EloValeur
                         nrEloAdv += Parties(i).GetRes.PointsPourElo
@@ -221,7 +221,7 @@ Partial Public Class JoueurPapiClass
 		Dim eloEloAdv As Double = 0
 		Dim nbrParties As Double = 0
 		Dim retour As Boolean = False
-        If GetRating.EloType = ElosTypesEnum.NC Then
+        If GetRating.EloType = ElosTypesEnum.E Then
             For i As Integer = 1 To rd
                 If Parties(i).IsPlayed Then
                     adv = Parties(i).AdvJr
@@ -279,10 +279,10 @@ Partial Public Class JoueurPapiClass
 		For i As Integer = 1 To rd
 			adv = zParties(i).AdvJr
 			If Not adv Is Nothing Then
-                If Parties(i).IsPlayed AndAlso adv.Elo.EloType = ElosTypesEnum.FIDE Then
+                If Parties(i).IsPlayed AndAlso adv.Elo.EloType = ElosTypesEnum.F Then
 					zFideNbr += 1
 					zFidePts += Parties(i).GetRes.PointsPourElo
-					If zElo.EloType = ElosTypesEnum.FIDE Then
+					If zElo.EloType = ElosTypesEnum.F Then
                         zFideEloAdv += PerfEloFIDEClass.EloPondere(zElo.EloValeur, adv.zElo.EloValeur)
 					Else
 						zFideEloAdv += adv.zElo.EloValeur
@@ -291,7 +291,7 @@ Partial Public Class JoueurPapiClass
 			End If
 		Next
 
-        If zElo.EloType = ElosTypesEnum.FIDE Then
+        If zElo.EloType = ElosTypesEnum.F Then
 			zFideBonus = PerfEloFIDEClass.CalculerBonusFide(zFidePts, zFideNbr, zFideEloAdv, zElo.EloValeur)
 		Else
 			zFideBonus = 0
@@ -305,7 +305,7 @@ Partial Public Class JoueurPapiClass
             ' An unrated player at 50% or more gets the average opponent rating plus 12.5 per
             ' half-point above half the games. For example, average 2000 and 5 half-points from 4
             ' games gives 2000 + 1 × 12.5 = 2012.5.
-            If tauxPts >= 50 And zElo.EloType <> ElosTypesEnum.FIDE Then
+            If tauxPts >= 50 And zElo.EloType <> ElosTypesEnum.F Then
                 zFidePerf = zFideEloAdv / zFideNbr + (zFidePts - zFideNbr) * (50 / 4)
             Else
                 zFidePerf = zFideEloAdv / zFideNbr + PerfEloClass.CalculerBonus(tauxPts)
@@ -362,8 +362,8 @@ Partial Public Class JoueurPapiClass
             retour += GetPoints(i)
         Next
         'Ramene en demi-pts
-        retour += (Manifestation.Results.Item(ResEnum.Victoire).Points - GetPoints(rdForfait))
-        retour += (rdTotal - rdForfait) * Manifestation.Results.Item(ResEnum.Nulle).Points
+        retour += (Manifestation.Results.Item(ResEnum.PapiGain).Points - GetPoints(rdForfait))
+        retour += (rdTotal - rdForfait) * Manifestation.Results.Item(ResEnum.PapiNulle).Points
         Return retour
     End Function
 
@@ -389,7 +389,7 @@ Partial Public Class JoueurPapiClass
         Dim ptsArray(rd - 1) As Integer
         koyaRef = 0
         ' Maximum score reachable in rd rounds, used as the reference for Koya.
-        ptsMaxi = rd * Parent.Parent.Results.Item(ResEnum.Victoire).Points
+        ptsMaxi = rd * Parent.Parent.Results.Item(ResEnum.PapiGain).Points
 
         'Pts Forfaits
         For i As Integer = 1 To rd
@@ -586,7 +586,7 @@ Partial Public Class JoueurPapiClass
 	''' </summary>
 	Private Function CalculerPointsFictifs(ByVal pts As Integer, ByVal rd As Integer) As Integer
 		Dim bonusPts As Integer = 0
-		Dim ptPartie As Integer = Manifestation.Results.Item(ResEnum.Nulle).Points
+		Dim ptPartie As Integer = Manifestation.Results.Item(ResEnum.PapiNulle).Points
 
 		Select Case Manifestation.PairingType
 			Case PairingsTypesEnum.Haley
@@ -788,25 +788,25 @@ Partial Public Class JoueurPapiClass
                     Select Case j
                         Case "B"
                             zParties(i).Cl = PairingsColorEnum.Blanc
-                            zParties(i).State = PairingStateEnum.UseCl
+                            zParties(i).State = PairingStateEnum.Apparie
                             If zParties(i).Adv.Value = 1 Then
                                 zParties(i).State = PairingStateEnum.Exempt
                             End If
                         Case "N"
                             zParties(i).Cl = PairingsColorEnum.Noir
-                            zParties(i).State = PairingStateEnum.UseCl
+                            zParties(i).State = PairingStateEnum.Apparie
                             If zParties(i).Adv.Value = 1 Then
                                 zParties(i).State = PairingStateEnum.Exempt
                             End If
                         Case "R"
                             zParties(i).Cl = Nothing
-                            zParties(i).State = PairingStateEnum.Regular
+                            zParties(i).State = PairingStateEnum.Ready
                         Case "F"
                             zParties(i).Cl = Nothing
                             zParties(i).State = PairingStateEnum.Forfait
                         Case Else
                             zParties(i).Cl = Nothing
-                            zParties(i).State = PairingStateEnum.Regular
+                            zParties(i).State = PairingStateEnum.Ready
                     End Select
                 Next
         End Select
@@ -1057,7 +1057,7 @@ Partial Public Class JoueurPapiClass
                     ' A forfeit round whose result is not plain Forfait, such as joker points,
                     ' stops the loop with an error. Rounds before it in the range have already
                     ' been reinstated in memory.
-                    If zParties(i).Res <> ResEnum.Forfait Then
+                    If zParties(i).Res <> ResEnum.PapiNone Then
                         Throw New Exception("Il faut d'abord annuler les points Jokers de la ronde " & i.ToString)
                     End If
                     zParties(i).EcrireReintegration()
@@ -1162,17 +1162,17 @@ Partial Public Class JoueurPapiClass
         Try
             sql = "UPDATE JOUEUR SET "
             ' Only FIDE-type ratings are written; any other rating keeps its stored value.
-            If zElo.EloType = ElosTypesEnum.FIDE Then
+            If zElo.EloType = ElosTypesEnum.F Then
                 sql &= "Elo=" & zElo.EloValeur.ToString & ", "
                 sql &= "Fide='" & zElo.EloType.ToString & "', "
             End If
 
-            If Rapide.EloType = ElosTypesEnum.FIDE Then
+            If Rapide.EloType = ElosTypesEnum.F Then
                 sql &= "Rapide=" & zRapide.EloValeur.ToString & ", "
                 sql &= "RapideFide='" & zRapide.EloType.ToString & "', "
             End If
 
-            If Blitz.EloType = ElosTypesEnum.FIDE Then
+            If Blitz.EloType = ElosTypesEnum.F Then
                 sql &= "Blitz=" & zBlitz.EloValeur.ToString & ", "
                 sql &= "BlitzFide='" & zBlitz.EloType.ToString & "', "
             End If
@@ -1197,37 +1197,37 @@ Partial Public Class JoueurPapiClass
         Dim blElo As New EloClass
         Dim bFound As Boolean = False
         Dim str As String = Internet.HTTPClass.GetHTTP(GetFideURL, "iso-8859-1")
-        bgElo.EloValeur = ParseFide(str, ElosTypesEnum.FIDE)
+        bgElo.EloValeur = ParseFide(str, ElosTypesEnum.F)
         If bgElo.EloValeur > 0 Then
-            bgElo.EloType = ElosTypesEnum.FIDE
+            bgElo.EloType = ElosTypesEnum.F
         End If
 
-        rpElo.EloValeur = ParseFide(str, ElosTypesEnum.FIDE_RPD)
+        rpElo.EloValeur = ParseFide(str, ElosTypesEnum.R)
         If rpElo.EloValeur > 0 Then
-            rpElo.EloType = ElosTypesEnum.FIDE
+            rpElo.EloType = ElosTypesEnum.F
         End If
 
-        blElo.EloValeur = ParseFide(str, ElosTypesEnum.FIDE_BLZ)
+        blElo.EloValeur = ParseFide(str, ElosTypesEnum.B)
         If blElo.EloValeur > 0 Then
-            blElo.EloType = ElosTypesEnum.FIDE
+            blElo.EloType = ElosTypesEnum.F
         End If
 
-        If zElo.EloValeur <> bgElo.EloValeur And bgElo.EloType = ElosTypesEnum.FIDE Then
+        If zElo.EloValeur <> bgElo.EloValeur And bgElo.EloType = ElosTypesEnum.F Then
             bFound = True
             Elo.EloValeur = bgElo.EloValeur
-            Elo.EloType = ElosTypesEnum.FIDE
+            Elo.EloType = ElosTypesEnum.F
         End If
 
-        If zRapide.EloValeur <> rpElo.EloValeur And rpElo.EloType = ElosTypesEnum.FIDE Then
+        If zRapide.EloValeur <> rpElo.EloValeur And rpElo.EloType = ElosTypesEnum.F Then
             bFound = True
             Rapide.EloValeur = rpElo.EloValeur
-            Rapide.EloType = ElosTypesEnum.FIDE
+            Rapide.EloType = ElosTypesEnum.F
         End If
 
-        If zBlitz.EloValeur <> blElo.EloValeur And blElo.EloType = ElosTypesEnum.FIDE Then
+        If zBlitz.EloValeur <> blElo.EloValeur And blElo.EloType = ElosTypesEnum.F Then
             bFound = True
             Blitz.EloValeur = blElo.EloValeur
-            Blitz.EloType = ElosTypesEnum.FIDE
+            Blitz.EloType = ElosTypesEnum.F
         End If
 
         If Not bFound Then Exit Sub
@@ -1357,12 +1357,12 @@ Partial Public Class JoueurPapiClass
     ''' Reads one rating from the card HTML: the text between the labelled small tag and the end of
     ''' the cell. Rapid and blitz values sit inside one more font tag. Anything non-numeric gives 0.
     ''' </summary>
-    Private Function ParseFide(ByVal wrapper As String, Optional eloType As ElosTypesEnum = ElosTypesEnum.FIDE) As Integer
+    Private Function ParseFide(ByVal wrapper As String, Optional eloType As ElosTypesEnum = ElosTypesEnum.F) As Integer
         Dim pattern As String = String.Empty
         Select Case eloType
-            Case ElosTypesEnum.FIDE_RPD
+            Case ElosTypesEnum.R
                 pattern = "rapid"
-            Case ElosTypesEnum.FIDE_BLZ
+            Case ElosTypesEnum.B
                 pattern = "blitz"
             Case Else
                 pattern = "std."
@@ -1582,7 +1582,7 @@ Partial Public Class JoueurPapiClass
         Get
             Dim p As PartieBaseClass
             For Each p In zParties
-                If p.State = PairingStateEnum.Regular Then
+                If p.State = PairingStateEnum.Ready Then
                     Return False
                 End If
             Next
@@ -1611,7 +1611,7 @@ Partial Public Class JoueurPapiClass
     ''' A rated player always uses its rating; the estimate applies only to NC players.
     ''' </summary>
     Public Sub SetEstimation(ByVal estimation As Integer)
-        If GetRating.EloType <> ElosTypesEnum.NC Then
+        If GetRating.EloType <> ElosTypesEnum.E Then
             zEstimation = GetRating.EloValeur
         Else
             zEstimation = estimation
@@ -1811,7 +1811,7 @@ Partial Public Class JoueurPapiClass
     ''' </summary>
     Public ReadOnly Property GetInfoPerfFide() As String
         Get
-            If zElo.EloType = ElosTypesEnum.FIDE Then
+            If zElo.EloType = ElosTypesEnum.F Then
                 Return zFideBonus.ToString("+#0.00;-#0.00")
             Else
                 Return CInt(zFidePerf).ToString
@@ -1844,9 +1844,9 @@ Partial Public Class JoueurPapiClass
     Public ReadOnly Property GetRating() As EloClass Implements IJoueur.GetRating
 		Get
             Select Case Manifestation.EloType
-                Case ElosTypesEnum.FIDE_BLZ
+                Case ElosTypesEnum.B
                     Return zBlitz
-                Case ElosTypesEnum.FIDE_RPD
+                Case ElosTypesEnum.R
                     Return zRapide
                 Case Else
                     Return zElo
@@ -1902,7 +1902,7 @@ Partial Public Class JoueurPapiClass
     ''' </summary>
     Public ReadOnly Property GetPtsHtml() As String
         Get
-            If zElo.EloType = ElosTypesEnum.None Then
+            If zElo.EloType = ElosTypesEnum.S Then
                 Return "&nbsp;"
             End If
             If zPts Mod 2 = 0 Then
@@ -1919,7 +1919,7 @@ Partial Public Class JoueurPapiClass
 
     Public ReadOnly Property GetPtfHtml() As String
         Get
-            If zElo.EloType = ElosTypesEnum.None Then
+            If zElo.EloType = ElosTypesEnum.S Then
                 Return "&nbsp;"
             End If
             If zPtF Mod 2 = 0 Then
@@ -2113,11 +2113,11 @@ Partial Public Class JoueurPapiClass
     ''' </summary>
     Public ReadOnly Property HasLicence As Boolean
         Get
-            If zParent.Parent.EloType = ElosTypesEnum.FIDE_RPD And zAffType = AffiliationsEnum.LicenceB Then
+            If zParent.Parent.EloType = ElosTypesEnum.R And zAffType = AffiliationsEnum.B Then
                 Return True
-            ElseIf zParent.Parent.EloType = ElosTypesEnum.FIDE_BLZ And zAffType = AffiliationsEnum.LicenceB Then
+            ElseIf zParent.Parent.EloType = ElosTypesEnum.B And zAffType = AffiliationsEnum.B Then
                 Return True
-            ElseIf zAffType = AffiliationsEnum.LicenceA Then
+            ElseIf zAffType = AffiliationsEnum.A Then
                 Return True
             End If
             Return False
@@ -2213,7 +2213,7 @@ Partial Public Class JoueurPapiClass
     ''' </summary>
     Public Sub SetNonJoueForfait()
         For Each p As PartieBaseClass In zParties
-            If p.State = PairingStateEnum.Regular Then
+            If p.State = PairingStateEnum.Ready Then
                 p.State = PairingStateEnum.Forfait
             End If
         Next
@@ -2347,7 +2347,7 @@ Partial Public Class JoueurPapiClass
         retour.Append(GetNr.ToString.PadLeft(4, " "c))
 
         ' A FIDE rating above classementMaxi passes 0 to every round formatter instead.
-        If GetRating.EloValeur > classementMaxi And GetRating.EloType = ElosTypesEnum.FIDE Then
+        If GetRating.EloValeur > classementMaxi And GetRating.EloType = ElosTypesEnum.F Then
             classementMaxi = 0
         End If
 
@@ -2473,13 +2473,13 @@ Partial Public Class JoueurPapiClass
             If zParties(rd).IsPlayed Then
                 ' Opponents rated NORLAREL, FIDE rapid or FIDE count toward the national average;
                 ' only FIDE counts toward the FIDE average.
-                If adv.GetRating.EloType = ElosTypesEnum.NORLAREL Or adv.GetRating.EloType = ElosTypesEnum.FIDE_RPD Or adv.GetRating.EloType = ElosTypesEnum.FIDE Then
+                If adv.GetRating.EloType = ElosTypesEnum.N Or adv.GetRating.EloType = ElosTypesEnum.R Or adv.GetRating.EloType = ElosTypesEnum.F Then
                     zNORLARELNbr += 1
                     ZFFEEloAdv += adv.GetRating.EloValeur
                     zNORLARELPts += zParties(rd).GetRes.Points
                 End If
 
-                If adv.GetRating.EloType = ElosTypesEnum.FIDE Then
+                If adv.GetRating.EloType = ElosTypesEnum.F Then
                     zFideNbr += 1
                     zFideEloAdv += adv.GetRating.EloValeur
                     zFidePts += zParties(rd).GetRes.Points
@@ -2572,7 +2572,7 @@ Partial Public Class JoueurPapiClass
                     'Classement Adversaire
                     texte = "&nbsp;"
                     If Not adv Is Nothing Then
-                        If adv.GetRating.EloType = ElosTypesEnum.FIDE Then
+                        If adv.GetRating.EloType = ElosTypesEnum.F Then
                             texte = adv.GetRating.EloValeur.ToString
                         End If
                     End If
@@ -2734,9 +2734,9 @@ Partial Public Class JoueurPapiClass
         Dim prefExp As Integer = 0
         Dim extremeExp As Integer = 0
         For i As Integer = round - 1 To 1 Step -1
-            If (zParties(i).Res = ResEnum.Victoire) Or _
-               (zParties(i).Res = ResEnum.Nulle) Or _
-               (zParties(i).Res = ResEnum.Defaite) Then
+            If (zParties(i).Res = ResEnum.PapiGain) Or _
+               (zParties(i).Res = ResEnum.PapiNulle) Or _
+               (zParties(i).Res = ResEnum.PapiDefaite) Then
 
                 If zParties(i).Cl = PairingsColorEnum.Blanc Then
                     zPrefCl += 1
@@ -2775,10 +2775,10 @@ Partial Public Class JoueurPapiClass
         ' preference: BlancFaible after White, NoirFaible after Black.
         If zPrefCl = Pairings.PrefClType.None Then
             For i As Integer = round - 1 To 1 Step -1
-                If (zParties(i).Res = ResEnum.Forfait) Or _
-                   (zParties(i).Res = ResEnum.Victoire) Or _
-                   (zParties(i).Res = ResEnum.Nulle) Or _
-                   (zParties(i).Res = ResEnum.Defaite) Then
+                If (zParties(i).Res = ResEnum.PapiGainForfait) Or _
+                   (zParties(i).Res = ResEnum.PapiGain) Or _
+                   (zParties(i).Res = ResEnum.PapiNulle) Or _
+                   (zParties(i).Res = ResEnum.PapiDefaite) Then
 
                     If zParties(i).Cl = PairingsColorEnum.Blanc Then
                         zPrefCl = Pairings.PrefClType.BlancFaible

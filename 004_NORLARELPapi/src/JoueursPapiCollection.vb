@@ -25,8 +25,8 @@ Public Class JoueursPapiCollection
         MyBase.New(db, 20)
         zExempt.Parent = Me
         zExempt.Nom = "EXEMPT"
-        zExempt.Elo.EloType = ElosTypesEnum.Estime
-        zExempt.Rapide.EloType = ElosTypesEnum.Estime
+        zExempt.Elo.EloType = ElosTypesEnum.E
+        zExempt.Rapide.EloType = ElosTypesEnum.E
     End Sub
 
     Public Property Parent() As ManifestationPapiClass
@@ -348,7 +348,7 @@ Public Class JoueursPapiCollection
 
     Private Sub CalculerEstimations(ByVal rd As Integer)
         Dim estimator As New Pairings.LevelsCollection
-        estimator.FillWithAll(rd, Me.Parent.Results.Item(ResEnum.Z).PointsPourElo, Me.Parent.Results.Item(ResEnum.F).PointsPourElo, Me)
+        estimator.FillWithAll(rd, Me.Parent.Results.Item(ResEnum.PapiGain).PointsPourElo, Me.Parent.Results.Item(ResEnum.PapiNulle).PointsPourElo, Me)
         For Each jr As JoueurPapiClass In Me
             jr.SetEstimation(estimator(jr.PointsPourElo).EloEstimation)
         Next
@@ -474,7 +474,7 @@ Public Class JoueursPapiCollection
                 Me.SortByElo()
             Case TrisEnum.Ref
                 Me.SortById()
-            Case TrisEnum.Place
+            Case TrisEnum.Classement
                 Me.SortByPlace()
             Case TrisEnum.Appariement
                 Me.SortByNrAppariements()

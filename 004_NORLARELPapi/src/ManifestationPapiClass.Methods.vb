@@ -47,7 +47,7 @@ Partial Public Class ManifestationPapiClass
         Dim t As Integer
 
         For Each jr In Me.zJoueurs
-            If jr.GetRating.EloType = ElosTypesEnum.Standard Then
+            If jr.GetRating.EloType = ElosTypesEnum.S Then
                 jr.TrancheElo = 0
             Else
                 For t = Me.zTranchesEloLimite.GetLowerBound(0) To Me.zTranchesEloLimite.GetUpperBound(0)
@@ -105,7 +105,7 @@ Partial Public Class ManifestationPapiClass
             compteurFederation.Clear()
 
             For Each jr In zJoueurs
-                If jr.Parties(r).State <> PairingStateEnum.Absent Then
+                If jr.Parties(r).State <> PairingStateEnum.Forfait Then
                     If jr.Federation <> Me.zFederation Then
 
                         nbrJoueursHorsFedeHote += 1

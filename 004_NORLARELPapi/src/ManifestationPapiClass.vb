@@ -48,7 +48,7 @@ Partial Public Class ManifestationPapiClass
     Protected zDepartages() As DepartagesEnum = {DepartagesEnum.Bresilien, DepartagesEnum.Performance, DepartagesEnum.None}
     Protected zPairingType As PairingsTypesEnum = PairingsTypesEnum.Standard
 
-    Protected zEloType As ElosTypesEnum = ElosTypesEnum.Rapide
+    Protected zEloType As ElosTypesEnum = ElosTypesEnum.R
 
     Protected zResults As ResultatsPapi = New ResultatsPapi
     Protected zInscription As DroitInscriptionClass = New DroitInscriptionClass
@@ -73,7 +73,7 @@ Partial Public Class ManifestationPapiClass
     ''' <summary>
     ''' Host federation for CalculerIsFide; players of any other federation count as foreign.
     ''' </summary>
-    Private zFederation As FederationsEnum = FederationsEnum.NORLAREL
+    Private zFederation As FederationsEnum = FederationsEnum.FRA
 
 
 #End Region

@@ -71,14 +71,14 @@ Public Class PairingBergerClass
                 ' Odd cycles give White to the first half of the table; even cycles swap every
                 ' colour.
                 If cycle Mod 2 = 1 Then
-                    Fiches(b1).GetPartie(rd).Cl = PairingsColorEnum.White
-                    Fiches(j2).GetPartie(rd).Cl = PairingsColorEnum.Black
+                    Fiches(b1).GetPartie(rd).Cl = PairingsColorEnum.Blanc
+                    Fiches(j2).GetPartie(rd).Cl = PairingsColorEnum.Noir
                 Else
-                    Fiches(j2).GetPartie(rd).Cl = PairingsColorEnum.White
-                    Fiches(b1).GetPartie(rd).Cl = PairingsColorEnum.Black
+                    Fiches(j2).GetPartie(rd).Cl = PairingsColorEnum.Blanc
+                    Fiches(b1).GetPartie(rd).Cl = PairingsColorEnum.Noir
                 End If
-                Fiches(b1).GetPartie(rd).State = PairingStateEnum.AlgorithmPairing
-                Fiches(j2).GetPartie(rd).State = PairingStateEnum.AlgorithmPairing
+                Fiches(b1).GetPartie(rd).State = PairingStateEnum.Apparie
+                Fiches(j2).GetPartie(rd).State = PairingStateEnum.Apparie
             Next
             NextRound()
         Next

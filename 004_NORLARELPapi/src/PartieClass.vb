@@ -32,9 +32,9 @@ Public Class PartieClass
 			' tell them apart.
 			If Me.State = PairingColor.PairingStateEnum.Forfait Then
 				Return "F"
-			ElseIf Me.State = PairingColor.PairingStateEnum.ReadyToPair Then
+			ElseIf Me.State = PairingColor.PairingStateEnum.Ready Then
 				Return "R"
-			ElseIf Me.State = PairingColor.PairingStateEnum.Exempted Then
+			ElseIf Me.State = PairingColor.PairingStateEnum.Exempt Then
 				Return "B"
 			ElseIf Me.Cl = PairingColor.PairingsColorEnum.Blanc Then
 				Return "B"
@@ -93,7 +93,7 @@ Public Class PartieClass
 			retour = Me.GetRes.DisplayIndiv
 			If Not Me.IsApparie Then Return retour
 			If Not Me.Adv.IsNumeric Then Return retour
-			If Me.State = PairingColor.PairingStateEnum.Exempted Then Return "EXE"
+			If Me.State = PairingColor.PairingStateEnum.Exempt Then Return "EXE"
 			adv = AdvNr.ToString
 			' Pads the number to three visible characters so the HTML columns line up. For
 			' example, 7 becomes two &nbsp; followed by 7.
@@ -106,12 +106,12 @@ Public Class PartieClass
 
 	ReadOnly Property [AdvFide](Optional ByVal classementMaxi As Integer = 10000) As String
 		Get
-			If Me.State = PairingColor.PairingStateEnum.Exempted Then Return "+".PadLeft(9)
+			If Me.State = PairingColor.PairingStateEnum.Exempt Then Return "+".PadLeft(9)
 			If Me.Adv.IsNumeric AndAlso Me.Adv.Value <> 0 Then
 				Dim retour, t As String
 				' And binds tighter than Or, and neither short-circuits. Letters W/L/D replace
 				' 1/0/= when classementMaxi is 0 or the opponent has a FIDE rating above it.
-				If classementMaxi = 0 Or Me.AdvJr.Elo.EloValeur > classementMaxi And Me.AdvJr.Elo.EloType = Basic.Elo.ElosTypesEnum.Fide Then
+				If classementMaxi = 0 Or Me.AdvJr.Elo.EloValeur > classementMaxi And Me.AdvJr.Elo.EloType = Basic.Elo.ElosTypesEnum.F Then
 					retour = Me.AdvNr.ToString.PadLeft(4) & " "
 					retour &= Me.GetClFide & " "
 					t = Me.GetRes.DisplayFide
@@ -166,7 +166,7 @@ Public Class PartieClass
 
 	Public Sub EcrireForfait()
 		' écrit un forfait 
-		If Me.State <> PairingColor.PairingStateEnum.ReadyToPair Then Exit Sub
+		If Me.State <> PairingColor.PairingStateEnum.Ready Then Exit Sub
 		' State changes in memory before the update runs, whatever the update affects.
 		Me.State = PairingColor.PairingStateEnum.Forfait
 		Dim cmd As String = "UPDATE JOUEUR SET "
@@ -185,7 +185,7 @@ Public Class PartieClass
 	Public Sub EcrireReintegration()
 		'Ecrit une réintégration après forfait
 		If Me.State <> PairingColor.PairingStateEnum.Forfait Then Exit Sub
-		Me.State = PairingColor.PairingStateEnum.ReadyToPair
+		Me.State = PairingColor.PairingStateEnum.Ready
 		Dim cmd As String = "UPDATE JOUEUR SET "
 		cmd &= "Rd" & Me.Nr.ToString("00") & "Cl='R', "
 		cmd &= "Rd" & Me.Nr.ToString("00") & "Adv=NULL, "
@@ -203,10 +203,10 @@ Public Class PartieBaseClass
 	''' <summary>
 	''' A new game is ready to pair, with unknown colour, no opponent and an unknown result.
 	''' </summary>
-	Private zCl As PairingColor.PairingsColorEnum = PairingColor.PairingsColorEnum.Inconnue
-	Private zState As PairingColor.PairingStateEnum = PairingColor.PairingStateEnum.ReadyToPair
+	Private zCl As PairingColor.PairingsColorEnum = PairingColor.PairingsColorEnum.None
+	Private zState As PairingColor.PairingStateEnum = PairingColor.PairingStateEnum.Ready
 	Private zAdv As New NullIntClass(String.Empty)
-	Private zRes As Resultat.ResEnum = Resultat.ResEnum.Inconnu
+	Private zRes As Resultat.ResEnum = Resultat.ResEnum.PapiNone
 	Private zNr As Integer = 0
 	Private zBoard As Integer = 0
 
@@ -279,9 +279,9 @@ Public Class PartieBaseClass
 	ReadOnly Property IsPlayed() As Boolean Implements IRonde.IsPlayed
 		Get
 			Select Case zRes
-				Case Resultat.ResEnum.Victoire, Resultat.ResEnum.Nulle, Resultat.ResEnum.Presence
+				Case Resultat.ResEnum.PapiGain, Resultat.ResEnum.PapiNulle, Resultat.ResEnum.PapiDefaite
 					Return True
-				Case Resultat.ResEnum.Forfait
+				Case Resultat.ResEnum.PapiGainForfait
 					' A forfeit result counts as played for the side that received it. It does
 					' not count for the side whose state is Forfait.
 					Return Me.zState <> PairingColor.PairingStateEnum.Forfait
@@ -293,7 +293,7 @@ Public Class PartieBaseClass
 
 	ReadOnly Property IsApparie() As Boolean
 		Get
-			If Me.zState = PairingColor.PairingStateEnum.Apparie Or Me.zState = PairingColor.PairingStateEnum.Exempted Then
+			If Me.zState = PairingColor.PairingStateEnum.Apparie Or Me.zState = PairingColor.PairingStateEnum.Exempt Then
 				Return True
 			Else
 				Return False
@@ -306,7 +306,7 @@ Public Class PartieBaseClass
 			Select Case zState
 				Case PairingColor.PairingStateEnum.Forfait
 					Return "F"
-				Case PairingColor.PairingStateEnum.ReadyToPair
+				Case PairingColor.PairingStateEnum.Ready
 					Return "R"
 				Case Else
 					Select Case Me.zCl

@@ -77,8 +77,8 @@ Public Class PerfEloNORLARELClass
 
     ' cette fonction verifie si une partie a un écart compatible avec le match des elos
     Public Shared Function IsCompatible(ByVal EloJr As Integer, ByVal EloAdv As Integer, ByVal Result As Resultat.ResEnum) As Boolean
-        If EloAdv - EloJr > PerfEloNORLARELClass.PERF_MODERATEUR And Result = Resultat.ResEnum.resGain Then Return False
-        If EloJr - EloAdv > PerfEloNORLARELClass.PERF_MODERATEUR And Result = Resultat.ResEnum.resPert Then Return False
+        If EloAdv - EloJr > PerfEloNORLARELClass.PERF_MODERATEUR And Result = Resultat.ResEnum.PapiGain Then Return False
+        If EloJr - EloAdv > PerfEloNORLARELClass.PERF_MODERATEUR And Result = Resultat.ResEnum.PapiDefaite Then Return False
         Return True
     End Function
 

@@ -465,9 +465,9 @@ Public Class PrixSpecialPapiClass
         Select Case zIndex
             Case PrixEnum.General : Return True
             Case PrixEnum.Francais
-                If joueur.Federation = FederationsEnum.fraFRA Then Return True Else : Return False
+                If joueur.Federation = FederationsEnum.FRA Then Return True Else : Return False
             Case PrixEnum.Feminin
-                If joueur.Sexe = SexesEnum.sexFemme Then Return True Else : Return False
+                If joueur.Sexe = SexesEnum.F Then Return True Else : Return False
             Case PrixEnum.Club
                 If joueur.GetClub.Nom = zStrValue Then Return True Else : Return False
             Case PrixEnum.Ligue
@@ -475,70 +475,70 @@ Public Class PrixSpecialPapiClass
             Case PrixEnum.Elo1 To PrixEnum.Elo10
                 ' eltFFENC players never enter Elo1 to Elo10, only EloNC; both band limits are
                 ' inclusive.
-                If joueur.GetRating.EloType = ElosTypesEnum.eltFFENC Then Return False
+                If joueur.GetRating.EloType = ElosTypesEnum.E Then Return False
                 If joueur.GetRating.EloValeur <= LimiteMaxi.ToInt And joueur.GetRating.EloValeur >= LimiteMini.ToInt Then
                     Return True
                 Else : Return False
                 End If
             Case PrixEnum.EloNC
-                If joueur.GetRating.EloType = ElosTypesEnum.eltFFENC Then Return True Else : Return False
+                If joueur.GetRating.EloType = ElosTypesEnum.E Then Return True Else : Return False
             Case PrixEnum.Veteran
-                If joueur.Cat = CategoriesEnum.catVet Then Return True Else : Return False
+                If joueur.Cat = CategoriesEnum.Vet Then Return True Else : Return False
             Case PrixEnum.Junior
-                If joueur.Cat = CategoriesEnum.catJun Then Return True
+                If joueur.Cat = CategoriesEnum.Jun Then Return True
                 ' With PrixCatInclureInferieur, every younger category also competes for this
                 ' prize; Veteran and PetitPoussin never take other categories.
                 If Tournoi.Prix.PrixCatInclureInferieur AndAlso _
                 ( _
-                joueur.Cat = CategoriesEnum.catCad _
-                Or joueur.Cat = CategoriesEnum.catMin _
-                Or joueur.Cat = CategoriesEnum.catBen _
-                Or joueur.Cat = CategoriesEnum.catPup _
-                Or joueur.Cat = CategoriesEnum.catPou _
-                Or joueur.Cat = CategoriesEnum.catPpo) Then Return True
+                joueur.Cat = CategoriesEnum.Cad _
+                Or joueur.Cat = CategoriesEnum.Min _
+                Or joueur.Cat = CategoriesEnum.Ben _
+                Or joueur.Cat = CategoriesEnum.Pup _
+                Or joueur.Cat = CategoriesEnum.Pou _
+                Or joueur.Cat = CategoriesEnum.Ppo) Then Return True
                 Return False
 
             Case PrixEnum.Cadet
-                If joueur.Cat = CategoriesEnum.catCad Then Return True
+                If joueur.Cat = CategoriesEnum.Cad Then Return True
                 If Tournoi.Prix.PrixCatInclureInferieur AndAlso _
                 ( _
-                joueur.Cat = CategoriesEnum.catMin _
-                Or joueur.Cat = CategoriesEnum.catBen _
-                Or joueur.Cat = CategoriesEnum.catPup _
-                Or joueur.Cat = CategoriesEnum.catPou _
-                Or joueur.Cat = CategoriesEnum.catPpo) Then Return True
+                joueur.Cat = CategoriesEnum.Min _
+                Or joueur.Cat = CategoriesEnum.Ben _
+                Or joueur.Cat = CategoriesEnum.Pup _
+                Or joueur.Cat = CategoriesEnum.Pou _
+                Or joueur.Cat = CategoriesEnum.Ppo) Then Return True
                 Return False
             Case PrixEnum.Minime
-                If joueur.Cat = CategoriesEnum.catMin Then Return True
+                If joueur.Cat = CategoriesEnum.Min Then Return True
                 If Tournoi.Prix.PrixCatInclureInferieur AndAlso _
                 ( _
-                joueur.Cat = CategoriesEnum.catBen _
-                Or joueur.Cat = CategoriesEnum.catPup _
-                Or joueur.Cat = CategoriesEnum.catPou _
-                Or joueur.Cat = CategoriesEnum.catPpo) Then Return True
+                joueur.Cat = CategoriesEnum.Ben _
+                Or joueur.Cat = CategoriesEnum.Pup _
+                Or joueur.Cat = CategoriesEnum.Pou _
+                Or joueur.Cat = CategoriesEnum.Ppo) Then Return True
                 Return False
             Case PrixEnum.Benjamin
-                If joueur.Cat = CategoriesEnum.catBen Then Return True
+                If joueur.Cat = CategoriesEnum.Ben Then Return True
                 If Tournoi.Prix.PrixCatInclureInferieur AndAlso _
                 ( _
-                joueur.Cat = CategoriesEnum.catPup _
-                Or joueur.Cat = CategoriesEnum.catPou _
-                Or joueur.Cat = CategoriesEnum.catPpo) Then Return True
+                joueur.Cat = CategoriesEnum.Pup _
+                Or joueur.Cat = CategoriesEnum.Pou _
+                Or joueur.Cat = CategoriesEnum.Ppo) Then Return True
                 Return False
             Case PrixEnum.Pupille
-                If joueur.Cat = CategoriesEnum.catPup Then Return True
+                If joueur.Cat = CategoriesEnum.Pup Then Return True
                 If Tournoi.Prix.PrixCatInclureInferieur AndAlso _
                 ( _
-                joueur.Cat = CategoriesEnum.catPou _
-                Or joueur.Cat = CategoriesEnum.catPpo) Then Return True
+                joueur.Cat = CategoriesEnum.Pou _
+                Or joueur.Cat = CategoriesEnum.Ppo) Then Return True
                 Return False
             Case PrixEnum.Poussin
-                If joueur.Cat = CategoriesEnum.catPou Then Return True
+                If joueur.Cat = CategoriesEnum.Pou Then Return True
                 If Tournoi.Prix.PrixCatInclureInferieur AndAlso _
-                (joueur.Cat = CategoriesEnum.catPpo) Then Return True
+                (joueur.Cat = CategoriesEnum.Ppo) Then Return True
                 Return False
             Case PrixEnum.PetitPoussin
-                If joueur.Cat = CategoriesEnum.catPpo Then Return True Else : Return False
+                If joueur.Cat = CategoriesEnum.Ppo Then Return True Else : Return False
             ' Any prize type not listed has no eligible players.
             Case Else
                 Return False

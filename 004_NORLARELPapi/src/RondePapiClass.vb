@@ -207,10 +207,10 @@ Public Class RondePapiClass
                     zApparies.Value += 1
                     ' A paired player still waiting on a fixed result counts as without
                     ' result.
-                    If Item.Parties(zNr).Res = Resultat.ResEnum.AttenteFixe Then zSansRes.Value += 1
+                    If Item.Parties(zNr).Res = Resultat.ResEnum.PapiNone Then zSansRes.Value += 1
                 End If
                 If Item.Parties(zNr).State = PairingColor.PairingStateEnum.Exempt Then zNbrExempt += 1
-                If Item.Parties(zNr).State = PairingColor.PairingStateEnum.NonApparie Then zNonApparies.Value += 1
+                If Item.Parties(zNr).State = PairingColor.PairingStateEnum.Ready Then zNonApparies.Value += 1
             End If
         Next
 

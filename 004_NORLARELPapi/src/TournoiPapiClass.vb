@@ -342,12 +342,12 @@ Public Class TournoiPapiClass
 
         Dim SqlRapide As String = String.Empty
         Select Case EloType
-            Case Elo.ElosTypesEnum.Rapide : SqlRapide = "UPDATE JOUEUR SET " _
+            Case Elo.ElosTypesEnum.R : SqlRapide = "UPDATE JOUEUR SET " _
             & "[Rapide]=[Elo]," _
             & "[RapideFide]='F' " _
             & "WHERE [Fide]='F' AND [RapideFide] <> 'F'"
 
-            Case Elo.ElosTypesEnum.Blitz : SqlRapide = "UPDATE JOUEUR SET " _
+            Case Elo.ElosTypesEnum.B : SqlRapide = "UPDATE JOUEUR SET " _
             & "[Blitz]=[Elo]," _
             & "[BlitzFide]='F' " _
             & "WHERE [Fide]='F' AND [BlitzFide] <> 'F'"
@@ -643,17 +643,17 @@ Public Class TournoiPapiClass
         ' forfeit win are 2. When the flag is off, Results is left as it is, and setting
         ' Victoire3Points later does not rerun this.
         If zVictoire3Points Then
-            Results(Resultat.ResEnum.Aucun).PointsAjustes = 2
-            Results(Resultat.ResEnum.Nulle).Points = 2
-            Results(Resultat.ResEnum.Nulle).PointsAjustes = 2
-            Results(Resultat.ResEnum.Gain).Points = 6
-            Results(Resultat.ResEnum.Gain).PointsAjustes = 6
-            Results(Resultat.ResEnum.ForfaitPerte).PointsAjustes = 2
-            Results(Resultat.ResEnum.DoubleForfait).PointsAjustes = 2
-            Results(Resultat.ResEnum.ForfaitGain).Points = 6
-            Results(Resultat.ResEnum.ForfaitGain).PointsAjustes = 2
-            Results(Resultat.ResEnum.Exempt).Points = 2
-            Results(Resultat.ResEnum.Exempt).PointsAjustes = 2
+            Results(Resultat.ResEnum.PapiNone).PointsAjustes = 2
+            Results(Resultat.ResEnum.PapiNulle).Points = 2
+            Results(Resultat.ResEnum.PapiNulle).PointsAjustes = 2
+            Results(Resultat.ResEnum.PapiGain).Points = 6
+            Results(Resultat.ResEnum.PapiGain).PointsAjustes = 6
+            Results(Resultat.ResEnum.PapiDefaiteForfait).PointsAjustes = 2
+            Results(Resultat.ResEnum.PapiDoubleForfait).PointsAjustes = 2
+            Results(Resultat.ResEnum.PapiGainForfait).Points = 6
+            Results(Resultat.ResEnum.PapiGainForfait).PointsAjustes = 2
+            Results(Resultat.ResEnum.PapiExempt).Points = 2
+            Results(Resultat.ResEnum.PapiExempt).PointsAjustes = 2
         End If
 
     End Sub
@@ -1061,7 +1061,7 @@ Public Class TournoiPapiClass
                         PositionHalf = "  <td class=papi_c width=10>"
                         ' Colour letters are shown only for games whose result is at or below
                         ' Gain in ResEnum order, so this test depends on that enum ordering.
-                        If (l.GetPartie(j).Cl = PairingsColorEnum.Blanc Or l.GetPartie(j).Cl = PairingsColorEnum.Noir) And l.GetPartie(j).Res <= Resultat.ResEnum.Gain Then
+                        If (l.GetPartie(j).Cl = PairingsColorEnum.Blanc Or l.GetPartie(j).Cl = PairingsColorEnum.Noir) And l.GetPartie(j).Res <= Resultat.ResEnum.PapiGain Then
                             PositionHalf = PositionHalf & l.GetPartie(j).Cl.ToString.Substring(0, 1)
                         Else
                             PositionHalf = PositionHalf & "."
@@ -1734,8 +1734,8 @@ Public Class TournoiPapiClass
     Public Sub ExportEloNORLAREL()
 
         Dim sext As String = ".elo"
-        If zEloType = Elo.ElosTypesEnum.Rapide Then sext = ".rapide"
-        If zEloType = Elo.ElosTypesEnum.Blitz Then sext = ".blitz"
+        If zEloType = Elo.ElosTypesEnum.R Then sext = ".rapide"
+        If zEloType = Elo.ElosTypesEnum.B Then sext = ".blitz"
         Dim sFilePath As String = GetBasePath & sext
         Dim writer As New IO.StreamWriter(sFilePath, False, System.Text.Encoding.Default)
 
@@ -2080,7 +2080,7 @@ Public Class TournoiPapiClass
     End Sub
 
     Public Sub New(ByVal path As String)
-        MyBase.New(Framework.Data.ProvidersEnum.Other, path)
+        MyBase.New(Framework.Data.ProvidersEnum.Access, path)
         zRondes = New RondesPapiCollection(Me, 24)
         zJoueurs.Proprietaire = ManifestationsTypesEnum.Tournoi
         zPrix = New PrixPapiClass(Me)

@@ -21,7 +21,7 @@ Public Class CoupleClass
     Public Shared Function CompatibiliteDejaJoue(ByVal Jr1 As IFicheSuisse, ByVal Jr2 As IFicheSuisse, ByVal Round As Integer, ByVal avecMessage As Boolean) As Boolean
         For r As Integer = 1 To Round - 1
             With Jr1.GetPartie(r)
-                If (.Res = ResEnum.WinbyForfeit) Or (.Res = ResEnum.LoosebyForfeit) Or (.Res = ResEnum.DoubleForfeit) Then
+                If (.Res = ResEnum.PapiGainForfait) Or (.Res = ResEnum.PapiDefaiteForfait) Or (.Res = ResEnum.PapiDoubleForfait) Then
                     If (.Adv.ToInt = Jr2.Id) Then
                         If avecMessage Then SuisseClass.Break(DebugInfoType.Message, 0, LevelNiveauType.Principal, True, Jr1.Info & " - " & Jr2.Info & " se sont déjà rencontrés", BreakPointType.Essai)
                         Return True
@@ -258,7 +258,7 @@ Public Class CoupleClass
                 Return False
             End If
             ' An ExemptWin also refuses, unless that round is a virtual pairing.
-            If (Not Jr1.GetPartie(i).State = PairingStateEnum.VirtualPairing) And Jr1.GetPartie(i).Res = ResEnum.ExemptWin Then
+            If (Not Jr1.GetPartie(i).State = PairingStateEnum.VirtualPairing) And Jr1.GetPartie(i).Res = ResEnum.PapiExempt Then
                 SuisseClass.Break(DebugInfoType.Message, 0, LevelNiveauType.Principal, True, Jr1.Info & " ne peut pas être exempt", BreakPointType.Essai)
                 Return False
             End If
@@ -277,11 +277,11 @@ Public Class CoupleClass
         ' HO Cas Exempt --------------------------
         If Jr1.Id = 1 Then
             ' Id 1 is the bye, so the real player always takes White.
-            Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
-            Jr2.GetPartie(round).Cl = PairingsColorEnum.White
+            Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
+            Jr2.GetPartie(round).Cl = PairingsColorEnum.Blanc
         ElseIf Jr2.Id = 1 Then
-            Jr1.GetPartie(round).Cl = PairingsColorEnum.White
-            Jr2.GetPartie(round).Cl = PairingsColorEnum.Black
+            Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
+            Jr2.GetPartie(round).Cl = PairingsColorEnum.Noir
         ElseIf round = 1 Then
             ' Round 1 --------------------------
             ' attribution alternativement les couleurs blanc et noirs
@@ -290,23 +290,23 @@ Public Class CoupleClass
                 ' In round 1 only Jr1's pairing number decides: odd numbers take defaultColorR1,
                 ' even ones the other colour. Any value but Black counts as White. E.g.
                 ' defaultColorR1 White gives NrApp 3 White and NrApp 4 Black.
-                If defaultColorR1 = PairingsColorEnum.Black Then
-                    Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                If defaultColorR1 = PairingsColorEnum.Noir Then
+                    Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
                 Else
-                    Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                    Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
                 End If
             Else
-                If defaultColorR1 = PairingsColorEnum.Black Then
-                    Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                If defaultColorR1 = PairingsColorEnum.Noir Then
+                    Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
                 Else
-                    Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                    Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
                 End If
             End If
 
-            If Jr1.GetPartie(round).Cl = PairingsColorEnum.White Then
-                Jr2.GetPartie(round).Cl = PairingsColorEnum.Black
+            If Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc Then
+                Jr2.GetPartie(round).Cl = PairingsColorEnum.Noir
             Else
-                Jr2.GetPartie(round).Cl = PairingsColorEnum.White
+                Jr2.GetPartie(round).Cl = PairingsColorEnum.Blanc
             End If
         Else
 
@@ -314,9 +314,9 @@ Public Class CoupleClass
             ' so Jr1 gets Black.
             Dim delta As Integer = CInt(Jr1.PrefCl) - CInt(Jr2.PrefCl)
             If delta > 0 Then
-                Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
             ElseIf delta < 0 Then
-                Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
             ElseIf delta = 0 Then
                 ' I1 Recherche de l'historique des couleurs --
                 Dim dossier1 As String = String.Empty
@@ -326,18 +326,18 @@ Public Class CoupleClass
                 ' add nothing, so the strings can be shorter than round-1.
                 For i = 1 To round - 1
                     If Jr1.GetPartie(i).IsPlayed Then
-                        If Jr1.GetPartie(i).Cl = PairingsColorEnum.White Then
+                        If Jr1.GetPartie(i).Cl = PairingsColorEnum.Blanc Then
                             dossier1 &= "B"
                         End If
-                        If Jr1.GetPartie(i).Cl = PairingsColorEnum.Black Then
+                        If Jr1.GetPartie(i).Cl = PairingsColorEnum.Noir Then
                             dossier1 &= "N"
                         End If
                     End If
                     If Jr2.GetPartie(i).IsPlayed Then
-                        If Jr2.GetPartie(i).Cl = PairingsColorEnum.White Then
+                        If Jr2.GetPartie(i).Cl = PairingsColorEnum.Blanc Then
                             dossier2 &= "B"
                         End If
-                        If Jr2.GetPartie(i).Cl = PairingsColorEnum.Black Then
+                        If Jr2.GetPartie(i).Cl = PairingsColorEnum.Noir Then
                             dossier2 &= "N"
                         End If
                     End If
@@ -358,15 +358,15 @@ Public Class CoupleClass
                     ' (X), it takes the colour Jr2 had, so that Jr2 alternates.
                     If dossier1.Substring(i - 1, 1) <> "X" Then
                         If dossier1.Substring(i - 1, 1) = "B" Then
-                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
                         Else
-                            Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
                         End If
                     Else
                         If dossier2.Substring(i - 1, 1) = "B" Then
-                            Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
                         Else
-                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
                         End If
                     End If
                 Else
@@ -375,30 +375,30 @@ Public Class CoupleClass
                     ' White.
                     If Jr1.Points > Jr2.Points Then
                         If CInt(Jr1.PrefCl) > 0 Then
-                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
                         Else
-                            Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
                         End If
                     End If
                     If Jr1.Points < Jr2.Points Then
                         If CInt(Jr1.PrefCl) > 0 Then
-                            Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
                         Else
-                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                            Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
                         End If
                     End If
                     If Jr1.Points = Jr2.Points Then
                         If Jr1.NrApp < Jr2.NrApp Then
                             If CInt(Jr1.PrefCl) > 0 Then
-                                Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                                Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
                             Else
-                                Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                                Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
                             End If
                         Else
                             If CInt(Jr1.PrefCl) > 0 Then
-                                Jr1.GetPartie(round).Cl = PairingsColorEnum.White
+                                Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc
                             Else
-                                Jr1.GetPartie(round).Cl = PairingsColorEnum.Black
+                                Jr1.GetPartie(round).Cl = PairingsColorEnum.Noir
                             End If
                         End If
                     End If
@@ -408,10 +408,10 @@ Public Class CoupleClass
 
         ' Jr2 always ends with the colour opposite Jr1's. Most branches above rely on this and set
         ' only Jr1.
-        If Jr1.GetPartie(round).Cl = PairingsColorEnum.White Then
-            Jr2.GetPartie(round).Cl = PairingsColorEnum.Black
+        If Jr1.GetPartie(round).Cl = PairingsColorEnum.Blanc Then
+            Jr2.GetPartie(round).Cl = PairingsColorEnum.Noir
         Else
-            Jr2.GetPartie(round).Cl = PairingsColorEnum.White
+            Jr2.GetPartie(round).Cl = PairingsColorEnum.Blanc
         End If
     End Sub
 

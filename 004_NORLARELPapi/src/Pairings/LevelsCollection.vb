@@ -32,7 +32,7 @@ Public Class LevelsCollection
 
             ' Unrated players count in NbrJoueurs only, so a level with no rated player keeps
             ' NbrClasses = 0 and gets its estimate from CalculerEloMoyen.
-            If (fiche.GetRating.EloType <> NORLAREL.Basic.Elo.ElosTypesEnum.NoElo) Then
+            If (fiche.GetRating.EloType <> NORLAREL.Basic.Elo.ElosTypesEnum.E) Then
                 Me.Item(fiche.PointsPourElo).EloTotal += fiche.GetRating.EloValeur
                 Me.Item(fiche.PointsPourElo).NbrClasses += 1
             End If
@@ -70,7 +70,7 @@ Public Class LevelsCollection
 
             ' AndAlso binds tighter than OrElse: with readyOnly only READY players count,
             ' otherwise every player not OUT.
-            If fiche(round).State <> NORLAREL.Basic.PairingColor.PairingStateEnum.OUT AndAlso Not readyOnly OrElse fiche(round).State = NORLAREL.Basic.PairingColor.PairingStateEnum.READY Then
+            If fiche(round).State <> NORLAREL.Basic.PairingColor.PairingStateEnum.Forfait AndAlso Not readyOnly OrElse fiche(round).State = NORLAREL.Basic.PairingColor.PairingStateEnum.READY Then
                 If fiche.Points > SuisseClass.LevelMax Then SuisseClass.LevelMax = fiche.Points
 
                 'PtsNatif important pour la table niveau principal de remontée, il doit représenter l'entier supérieur ou egal
@@ -89,7 +89,7 @@ Public Class LevelsCollection
 
             ' Must keep the same test as the first pass, or a player could index a level above
             ' LevelMax.
-            If fiche(round).State <> NORLAREL.Basic.PairingColor.PairingStateEnum.OUT AndAlso Not readyOnly OrElse fiche(round).State = NORLAREL.Basic.PairingColor.PairingStateEnum.READY Then
+            If fiche(round).State <> NORLAREL.Basic.PairingColor.PairingStateEnum.Forfait AndAlso Not readyOnly OrElse fiche(round).State = NORLAREL.Basic.PairingColor.PairingStateEnum.READY Then
                 SuisseClass.Lv(fiche.Points).P.S1.Add(New FicheClass)
                 SuisseClass.Lv(fiche.Points).P.S1.GetLastJoueur.Read(fiche, round)
 

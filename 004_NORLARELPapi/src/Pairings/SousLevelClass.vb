@@ -408,7 +408,7 @@ Public Class SousLevelClass
         Dim i As Integer
         For i = 0 To Me.GetPprovIndex
             CoupleClass.AttribuerCouleur(S1(i), S2(i), round, defaultColorR1)
-            If Me.S1(i).GetPartie(round).Cl = PairingsColorEnum.BlancFaible Then
+            If Me.S1(i).GetPartie(round).Cl = PairingsColorEnum.Noir Then
                 CoupleClass.Exchange(S1(i), S2(i))
             End If
         Next
@@ -431,7 +431,7 @@ Public Class SousLevelClass
                 d.ExecuteSQL(sSql)
                 If Me.S2(i).Id = 1 Then
                     sSql = "UPDATE JOUEUR SET Rd" & Round.ToString("00") & "Res=" & _
-                    NORLAREL.Basic.Tools.ResultatsPapi(NORLAREL.Basic.Resultat.ResEnum.BYE).PapiIndex.ToString & _
+                    NORLAREL.Basic.Tools.ResultatsPapi(NORLAREL.Basic.Resultat.ResEnum.PapiExempt).PapiIndex.ToString & _
                     " WHERE Ref=" & Me.S1(i).Id.ToString
                     d.ExecuteSQL(sSql)
                 End If
@@ -441,7 +441,7 @@ Public Class SousLevelClass
                 d.ExecuteSQL(sSql)
                 If Me.S1(i).Id = 1 Then
                     sSql = "UPDATE JOUEUR SET Rd" & Round.ToString("00") & "Res=" & _
-                    NORLAREL.Basic.Tools.ResultatsPapi(NORLAREL.Basic.Resultat.ResEnum.BYE).PapiIndex.ToString & _
+                    NORLAREL.Basic.Tools.ResultatsPapi(NORLAREL.Basic.Resultat.ResEnum.PapiExempt).PapiIndex.ToString & _
                     " WHERE Ref=" & Me.S2(i).Id.ToString
                     d.ExecuteSQL(sSql)
                 End If

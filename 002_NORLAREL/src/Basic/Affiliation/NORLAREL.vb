@@ -348,6 +348,7 @@ Public Enum PairingsColorEnum
     None
     Blanc
     Noir
+    Exempt
 End Enum
 
 Public Enum PairingStateEnum
@@ -355,6 +356,7 @@ Public Enum PairingStateEnum
     Forfait
     Apparie
     Exempt
+    VirtualPairing
 End Enum
 End Namespace
 
