@@ -55,19 +55,20 @@ Public Class JetTests
     End Sub
 
     <Fact>
-    Public Sub SearchByNameIgnoresCaseAndTopLimitsTheRows()
+    Public Sub SearchByNameIgnoresCaseOfAccentedLettersAndTopLimitsTheRows()
         Dim db As dBClass = OpenBaseCopy("jet-search.mdb")
-        Insert(db, "DUPONT", "Jean")
+        Insert(db, "LEFÈVRE", "Élodie")
+        Insert(db, "DUPONT", "Élodie")
         Insert(db, "DURAND", "Paul")
         Insert(db, "MARTIN", "Luc")
 
         Dim found As New List(Of String)
-        Dim r As New DataReaderClass(db, "SELECT TOP 200 X.Ref AS Id, X.Nom FROM JOUEUR AS X WHERE X.Nom='dupont' AND Prenom='JEAN' ORDER BY X.Nom, X.Prenom")
+        Dim r As New DataReaderClass(db, "SELECT TOP 200 X.Ref AS Id, X.Nom FROM JOUEUR AS X WHERE X.Nom='lefèvre' AND Prenom='éLODIE' ORDER BY X.Nom, X.Prenom")
         While r.Read
             found.Add(r.GetString("Nom"))
         End While
         r.Close()
-        Assert.Equal({"DUPONT"}, found)
+        Assert.Equal({"LEFÈVRE"}, found)
 
         found.Clear()
         r = New DataReaderClass(db, "SELECT TOP 1 X.Ref AS Id, X.Nom FROM JOUEUR AS X WHERE X.Nom Like 'du%' ORDER BY X.Nom DESC")

@@ -4,6 +4,13 @@ Namespace Global.OleDb
 
     Friend Module JetSql
 
+        ' Jet compares and sorts text ignoring case, accented letters included; SQLite's NOCASE (which
+        ' the text columns carry) and its LIKE fold A to Z only. Both are replaced on every connection.
+        Sub New()
+            SqliteFunction.RegisterFunction(GetType(JetNoCase))
+            SqliteFunction.RegisterFunction(GetType(JetLike))
+        End Sub
+
         ''' <summary>
         ''' Opens the file. The program writes Windows paths ("folder\file.papi"), which the native
         ''' SQLite library takes as they are, so the separators are those of this system first.
@@ -71,5 +78,30 @@ Namespace Global.OleDb
         End Function
 
     End Module
+
+    <SqliteFunction(Name:="NOCASE", FuncType:=FunctionType.Collation)>
+    Friend Class JetNoCase
+        Inherits SqliteFunction
+
+        Public Overrides Function Compare(ByVal param1 As String, ByVal param2 As String) As Integer
+            Return String.Compare(param1, param2, Globalization.CultureInfo.InvariantCulture, Globalization.CompareOptions.IgnoreCase)
+        End Function
+
+    End Class
+
+    ''' <summary>
+    ''' x LIKE pattern, with the wildcards % and _ that the program sends.
+    ''' </summary>
+    <SqliteFunction(Name:="like", Arguments:=2, FuncType:=FunctionType.Scalar)>
+    Friend Class JetLike
+        Inherits SqliteFunction
+
+        Public Overrides Function Invoke(ByVal args() As Object) As Object
+            If IsDBNull(args(0)) OrElse IsDBNull(args(1)) Then Return DBNull.Value
+            Dim pattern As String = "^" & Regex.Escape(CStr(args(0))).Replace("%", ".*").Replace("_", ".") & "$"
+            Return If(Regex.IsMatch(CStr(args(1)), pattern, RegexOptions.IgnoreCase Or RegexOptions.Singleline Or RegexOptions.CultureInvariant), 1, 0)
+        End Function
+
+    End Class
 
 End Namespace
