@@ -125,7 +125,7 @@ Partial Public Class ZFormTournoi
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ApparierNoir).KeyCode 'apparier Noir
                     BoardApparierManuel(GridJr.ReadSelectedRef(), PairingsColorEnum.Noir)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.ApparierExempt).KeyCode 'Apparier Exempt
-                    BoardApparierManuel(GridJr.ReadSelectedRef(), PairingsColorEnum.None)
+                    BoardApparierManuel(GridJr.ReadSelectedRef(), PairingsColorEnum.Exempt)
                 ' The byw key is fixed to '+' and does not come from PapiClass.ShortCuts.
                 Case Keys.Oemplus ' '+'
                     ValiderBye()

@@ -77,7 +77,7 @@ Partial Public Class ZFormTournoi
         '------------------------------------------------------------------------------------------------------------------------
         Try
             'récupération du joueur selectionné
-            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.None)
+            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.Exempt)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

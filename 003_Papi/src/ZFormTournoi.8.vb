@@ -241,7 +241,7 @@ Partial Public Class ZFormTournoi
             End If
 
 
-            If Cl = PairingsColorEnum.None Then
+            If Cl = PairingsColorEnum.Exempt Then
                 PairingRef(PairingsColorEnum.Blanc) = RefJr
                 ' Ref 1 stands for the exempt, so a bye is stored as a board against player 1.
                 ' ValiderResultat refuses results on it, and the colour step below is skipped for
