@@ -2,14 +2,14 @@ Imports Xceed.Grid
 Imports Xunit
 
 ''' <summary>
-''' XGrid's reading and writing of the current and selected rows, on a player grid built as the
-''' tournament screen builds it: Ref, Nom, then an editable Bye column.
+''' XGrid's reading and writing of the current and selected rows, on a player grid with the columns
+''' of the tournament screen's that these helpers read: Ref, Nom and Bye. The grid is not given the
+''' screens' colours (InitializeModify), which would load PapiClass and its player base.
 ''' </summary>
 Public Class XGridTests
 
     Private Shared Function PlayerGrid(ByVal ParamArray noms() As String) As XGrid
         Dim Grid As New XGrid
-        Grid.InitializeModify()
         Grid.AddXColumn("Ref", "Ref", 32, False, GetType(Integer))
         Grid.Columns("Ref").ReadOnly = True
         Grid.AddXColumn("Nom", "Nom", 102, False, GetType(String))

@@ -12,7 +12,7 @@ Namespace Editors
     Public Class GridComboBox
         Inherits ComboBox
 
-        Public DisplayStyle As DisplayStyle = DisplayStyle.DisplayMember
+        Public DisplayStyle As DisplayStyle
 
         ''' <summary>The control that edits the cell: the combo box itself.</summary>
         Public ReadOnly Property Control() As Control

@@ -230,9 +230,10 @@ Public Class ColumnList
         End Get
     End Property
 
+    ''' <summary>Columns are added at the end.</summary>
     Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As Column)
-        MyBase.InsertItem(index, item)
-        Grid.ColumnAdded(item, index)
+        MyBase.InsertItem(Count, item)
+        Grid.ColumnAdded(item)
     End Sub
 End Class
 

@@ -115,12 +115,12 @@ Public Class GridControl
         Invalidate()
     End Sub
 
-    Friend Sub ColumnAdded(ByVal col As Column, ByVal index As Integer)
+    Friend Sub ColumnAdded(ByVal col As Column)
         col.Owner = Me
         Dim Shown As New DataGridViewTextBoxColumn
         Shown.SortMode = DataGridViewColumnSortMode.Programmatic
         Shown.MinimumWidth = 2
-        MyBase.Columns.Insert(index, Shown)
+        MyBase.Columns.Add(Shown)
         ShowColumn(col)
         DataRowTemplate.AddCell()
         For Each Row As DataRow In mDataRows
@@ -133,7 +133,6 @@ Public Class GridControl
         Shown.HeaderText = col.Title
         Shown.Width = Math.Max(2, col.Width)
         Shown.Visible = col.Visible AndAlso col.Width > 0
-        Shown.HeaderCell.Style.Alignment = Align(col.HorizontalAlignment)
     End Sub
 
     Friend Sub ElementChanged(ByVal element As GridElement)
@@ -288,8 +287,17 @@ Public Class GridControl
     ''' <summary>The column itself if it is shown, else the first shown one.</summary>
     Private Function ShownColumn(ByVal index As Integer) As Integer
         If index >= 0 AndAlso index < MyBase.Columns.Count AndAlso MyBase.Columns(index).Visible Then Return index
-        Dim First As DataGridViewColumn = MyBase.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-        Return If(First Is Nothing, 0, First.Index)
+        For i As Integer = 0 To MyBase.Columns.Count - 1
+            If MyBase.Columns(i).Visible Then Return i
+        Next
+        Return 0
+    End Function
+
+    Private Function LastShownColumn() As Integer
+        For i As Integer = MyBase.Columns.Count - 1 To 0 Step -1
+            If MyBase.Columns(i).Visible Then Return i
+        Next
+        Return 0
     End Function
 
     Public Shadows ReadOnly Property CurrentRow() As DataRow
@@ -628,6 +636,42 @@ Public Class GridControl
         MyBase.OnKeyDown(e)
         If Not e.Handled AndAlso e.KeyCode = Keys.F2 Then BeginCellEdit(Nothing)
     End Sub
+
+    ''' <summary>
+    ''' Left, Right and Tab go to the shown column beside, within the row; Home and End to the first
+    ''' and last shown column (with Ctrl, of the first and last row). Hidden columns are passed over.
+    ''' </summary>
+    Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+        If MyBase.CurrentCell IsNot Nothing Then
+            Dim Col As Integer = MyBase.CurrentCell.ColumnIndex
+            Select Case e.KeyCode
+                Case Keys.Home : Return MoveTo(ShownColumn(-1), If(e.Control, 0, -1))
+                Case Keys.End : Return MoveTo(LastShownColumn(), If(e.Control, MyBase.Rows.Count - 1, -1))
+                Case Keys.Left : Return MoveTo(NextShownColumn(Col, -1), -1)
+                Case Keys.Right : Return MoveTo(NextShownColumn(Col, 1), -1)
+                Case Keys.Tab : Return MoveTo(NextShownColumn(Col, If(e.Shift, -1, 1)), -1)
+            End Select
+        End If
+        Return MyBase.ProcessDataGridViewKey(e)
+    End Function
+
+    Private Function NextShownColumn(ByVal col As Integer, ByVal stepBy As Integer) As Integer
+        Dim i As Integer = col + stepBy
+        Do While i >= 0 AndAlso i < MyBase.Columns.Count
+            If MyBase.Columns(i).Visible Then Return i
+            i += stepBy
+        Loop
+        Return col
+    End Function
+
+    ''' <summary>Makes the cell current and its row the only selected one; row -1 stays on the current row.</summary>
+    Private Function MoveTo(ByVal col As Integer, ByVal row As Integer) As Boolean
+        If row < 0 Then row = MyBase.CurrentCell.RowIndex
+        MyBase.CurrentCell = MyBase.Rows(row).Cells(col)
+        ClearSelection()
+        MyBase.Rows(row).Selected = True
+        Return True
+    End Function
 
     Protected Overrides Sub OnScroll(ByVal e As ScrollEventArgs)
         CommitEditor()
