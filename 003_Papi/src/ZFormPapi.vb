@@ -16,6 +16,8 @@ Partial Public Class ZFormPapi
 
         'Positionne les Images dans la BarrOutil
         InitialiserBarOutil(False, False, False, False, False, False, False, False, False)
+        ' La barre de progression démarre vide (BarrEtat_DrawItem lit MinWidth en pourcentage)
+        Me.PanelProgress.MinWidth = 0
 
         'Ouvre un Tournoi
         Dim path As String = Command$().Replace("""", "")
