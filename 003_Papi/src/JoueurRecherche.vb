@@ -91,6 +91,8 @@ Partial Public Class JoueurRecherche
     ''' ends up here.
     ''' </summary>
     Private Sub JoueurRecherche_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Papi qui se ferme ferme aussi cette fenêtre
+        If TypeOf e Is FormClosingEventArgs AndAlso DirectCast(e, FormClosingEventArgs).CloseReason = CloseReason.MdiFormClosing Then Return
         Me.Visible = False
         e.Cancel = True
     End Sub

@@ -70,6 +70,8 @@ Public Class ZFormClubRecherche
     ''' The form is only hidden, so the loaded clubs and grid remain for the next showing.
     ''' </summary>
     Private Sub ClubRecherche_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
+        ' Papi qui se ferme ferme aussi cette fenêtre
+        If TypeOf e Is FormClosingEventArgs AndAlso DirectCast(e, FormClosingEventArgs).CloseReason = CloseReason.MdiFormClosing Then Return
         e.Cancel = True
         Me.Visible = False
 
