@@ -90,9 +90,9 @@ Partial Public Class JoueurRecherche
     ''' players and the grid are still there when it is shown again. Every Me.Close() in this form
     ''' ends up here.
     ''' </summary>
-    Private Sub JoueurRecherche_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub JoueurRecherche_Closing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Papi qui se ferme ferme aussi cette fenêtre
-        If TypeOf e Is FormClosingEventArgs AndAlso DirectCast(e, FormClosingEventArgs).CloseReason = CloseReason.MdiFormClosing Then Return
+        If e.CloseReason = CloseReason.MdiFormClosing Then Return
         Me.Visible = False
         e.Cancel = True
     End Sub

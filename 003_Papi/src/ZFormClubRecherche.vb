@@ -69,9 +69,9 @@ Public Class ZFormClubRecherche
     ''' <summary>
     ''' The form is only hidden, so the loaded clubs and grid remain for the next showing.
     ''' </summary>
-    Private Sub ClubRecherche_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
+    Private Sub ClubRecherche_Closing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Papi qui se ferme ferme aussi cette fenêtre
-        If TypeOf e Is FormClosingEventArgs AndAlso DirectCast(e, FormClosingEventArgs).CloseReason = CloseReason.MdiFormClosing Then Return
+        If e.CloseReason = CloseReason.MdiFormClosing Then Return
         e.Cancel = True
         Me.Visible = False
 
