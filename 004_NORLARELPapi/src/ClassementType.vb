@@ -20,10 +20,6 @@ Public Class ClassementsMethodesCollection
     End Sub
 End Class
 
-''' <summary>
-''' These texts are what FestivalPapiClass saves under ClassementIndividuelMethode and looks up on
-''' load. Renaming one breaks reading saved festivals.
-''' </summary>
 Public Class ClassementMethodesPapi
     Inherits ClassementsMethodesCollection
 

@@ -54,8 +54,7 @@ Public Class FestivalPapiClass
             zFestivalType = FestivalTypesEnum.GrandPrix
         End If
 
-        ' The method is stored by its text, not its index, and SaveAllparametres writes the text
-        ' back. Renaming a text in ClassementMethodesPapi stops saved festivals from matching it.
+        ' The method is stored by its key, as the club and league methods are.
         Me.zClassementIndividuel.Methode = PapiTools.ClassementsMethodes(Me("ClassementIndividuelMethode")).Index
         Me.zClassementIndividuel.PlaceMaxi = Me.GetNumericInfo("ClassementIndividuelPlaceMaxi")
         Me.zClassementIndividuel.NbrTournois = Me.GetNumericInfo("ClassementIndividuelNbrTournois")
@@ -72,7 +71,7 @@ Public Class FestivalPapiClass
         ' Classement Social
         SaveParametre(CMD, "Genre", CType(zFestivalType, System.Enum).ToString())
 
-        SaveParametre(CMD, "ClassementIndividuelMethode", PapiTools.ClassementsMethodes(zClassementIndividuel.Methode).Texte)
+        SaveParametre(CMD, "ClassementIndividuelMethode", PapiTools.ClassementsMethodes(zClassementIndividuel.Methode).Key)
         Call Me.SaveParametre(CMD, "ClassementIndividuelPlaceMaxi", zClassementIndividuel.PlaceMaxi.ToString())
         Call Me.SaveParametre(CMD, "ClassementIndividuelNbrTournois", zClassementIndividuel.NbrTournois.ToString())
 

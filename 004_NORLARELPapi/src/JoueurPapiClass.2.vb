@@ -1554,7 +1554,7 @@ Partial Public Class JoueurPapiClass
 		End Set
 	End Property
 
-	Public ReadOnly Property GetPartie(ByVal Ronde As Integer) As IRonde
+	Public ReadOnly Property GetPartie(ByVal Ronde As Integer) As IRonde Implements IFicheSuisse.GetPartie
 		Get
 			Return zParties(Ronde)
 		End Get
@@ -1636,7 +1636,7 @@ Partial Public Class JoueurPapiClass
         End Get
     End Property
 
-    Public ReadOnly Property PointsPourElo As Integer
+    Public ReadOnly Property PointsPourElo As Integer Implements IFicheSuisse.PointsPourElo
         Get
             Return zPtPourElo
         End Get
@@ -1663,7 +1663,7 @@ Partial Public Class JoueurPapiClass
 		End Set
 	End Property
 
-	Public Property NrApp As Integer
+	Public Property NrApp As Integer Implements IFicheSuisse.NrApp
 		Get
 			Return zNrApp
 		End Get
@@ -1708,7 +1708,7 @@ Partial Public Class JoueurPapiClass
         End Set
     End Property
 
-    Public Property Protection() As Integer
+    Public Property Protection() As Integer Implements IFicheSuisse.Protection
         Get
             Return zProtection
         End Get
@@ -1717,7 +1717,7 @@ Partial Public Class JoueurPapiClass
         End Set
     End Property
 
-    Public Property FlotteurB5() As Pairings.FlotteurType
+    Public Property FlotteurB5() As Pairings.FlotteurType Implements IFicheSuisse.FlotteurB5
         Get
             Return zFlotteurB5
         End Get
@@ -1726,7 +1726,7 @@ Partial Public Class JoueurPapiClass
         End Set
     End Property
 
-    Public Property FlotteurB6() As Pairings.FlotteurType
+    Public Property FlotteurB6() As Pairings.FlotteurType Implements IFicheSuisse.FlotteurB6
         Get
             Return zFlotteurB6
         End Get
@@ -1735,7 +1735,7 @@ Partial Public Class JoueurPapiClass
         End Set
     End Property
 
-    Public Property PrefCl() As Pairings.PrefClType
+    Public Property PrefCl() As Pairings.PrefClType Implements IFicheSuisse.PrefCl
         Get
             Return zPrefCl
         End Get
@@ -2353,7 +2353,7 @@ Partial Public Class JoueurPapiClass
 
         'Données rondes
         For i As Integer = 1 To rd
-            retour.Append(" " & zParties(i)(classementMaxi))
+            retour.Append(" " & zParties(i).AdvFide(classementMaxi))
         Next
         Return retour.ToString
     End Function

@@ -63,7 +63,7 @@ Public Class JoueursPapiCollection
     End Property
 
     Private zIdx As New Dictionary(Of Integer, Integer)
-    Default ReadOnly Property GetIdx(ByVal nr As Integer) As Integer
+    ReadOnly Property GetIdx(ByVal nr As Integer) As Integer
         Get
             Return zIdx(nr)
         End Get
@@ -86,12 +86,12 @@ Public Class JoueursPapiCollection
         End Get
     End Property
 
-    Private ReadOnly Property GetFiche(ByVal index As Integer) As IFicheBerger Implements ICollectionBerger.Item
+    Private ReadOnly Property GetFiche(ByVal index As Integer) As IFicheBerger Implements ICollectionBerger.Fiche
         Get
             Return CType(MyBase.Item(index), IFicheBerger)
         End Get
     End Property
-    Public ReadOnly Property Fiche(ByVal index As Integer) As IFicheSuisse Implements ICollectionSuisse.Item
+    Public ReadOnly Property Fiche(ByVal index As Integer) As IFicheSuisse Implements ICollectionSuisse.Fiche
         Get
             Return CType(MyBase.Item(index), IFicheSuisse)
         End Get

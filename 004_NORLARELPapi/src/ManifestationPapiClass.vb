@@ -945,7 +945,7 @@ Partial Public Class ManifestationPapiClass
                     sw.WriteLine(" <tr class=papi_liste_c>")
                     sw.WriteLine("  <td>&nbsp;</td>")
                     sw.WriteLine("  <td><i>" & jr.NomComplet & "</i></td>")
-                    sw.WriteLine("  <td><i>" & teams.GetRules(jr) & "</i></td>")
+                    sw.WriteLine("  <td><i>" & teams.GetRules.GetJoueurInfo(jr) & "</i></td>")
                     sw.WriteLine("  <td>&nbsp;</td>")
                     sw.WriteLine(" </tr>")
                 Next

@@ -66,7 +66,7 @@ Public Class PartieClass
 			If Adv.Value = 1 Then
 				Return 0
 			Else
-				Return Parent.Parent(Adv.Value) + 1
+				Return Parent.Parent.GetIdx(Adv.Value) + 1
 			End If
 		End Get
 	End Property

@@ -528,7 +528,7 @@ Public Class TournoiPapiClass
         SaveParametre(CMD, "PrixCatInferieur", sInclureInf)
 
         ' One key per prize place: the prize's field name followed by the place number.
-        For etPrix As PrixEnum = PrixEnum.General To PrixEnum.PrixSpecCat15Minus
+        For etPrix As PrixEnum = PrixEnum.General To PrixEnum.PetitPoussin
             For z As Integer = 1 To zPrix(etPrix).NbrPrix
                 s = zPrix(etPrix).GetFieldName & (z).ToString
 
@@ -537,7 +537,7 @@ Public Class TournoiPapiClass
         Next
 
         ' Elo prize bands store their lower and upper limits under separate keys.
-        For ettPrix As PrixEnum = PrixEnum.Elo1 To PrixEnum.ElosMollet
+        For ettPrix As PrixEnum = PrixEnum.Elo1 To PrixEnum.Elo10
             s = zPrix(ettPrix).GetFieldMiniName
             SaveParametre(CMD, s, zPrix(ettPrix).LimiteMini.ToDb)
             s = zPrix(ettPrix).GetFieldMaxiName
@@ -563,19 +563,19 @@ Public Class TournoiPapiClass
     ''' </summary>
     Protected Overrides Sub LoadAllParametres()
         MyBase.LoadAllParametres()
-        zHomologation.SetFromString(Me.Item("Homologation"))
-        zArbitre.SetFromString(Me.Item("Arbitre"))
-        If Me.Item("Genre") = "Suisse" Then
+        zHomologation.SetFromString(Me.GetStringInfo("Homologation"))
+        zArbitre.SetFromString(Me.GetStringInfo("Arbitre"))
+        If Me.GetStringInfo("Genre") = "Suisse" Then
             zTournoiType = TournoisTypesEnum.Suisse
         Else
             zTournoiType = TournoisTypesEnum.ToutesRondes
         End If
-        zPairingType = PapiTools.PairingsPapi(Me.Item("Pairing")).Index
-        zFormatSaisie = PapiTools.SaisiePapi(Me.Item("FormatSaisie")).Index
-        zProtection = PapiTools.ProtectionsPairing(Me.Item("Protection")).Index
+        zPairingType = PapiTools.PairingsPapi(Me.GetStringInfo("Pairing")).Index
+        zFormatSaisie = PapiTools.SaisiePapi(Me.GetStringInfo("FormatSaisie")).Index
+        zProtection = PapiTools.ProtectionsPairing(Me.GetStringInfo("Protection")).Index
         zEloBase(0) = GetNumericInfo("EloBase1")
         zEloBase(1) = GetNumericInfo("EloBase2")
-        zHomologation.SetFromString(Me.Item("Homologation"))
+        zHomologation.SetFromString(Me.GetStringInfo("Homologation"))
         zRondeActive = GetNumericInfo("RondeActive")
         ' A negative active round is clamped to 0 through the RondeActive property.
         If zRondeActive < 0 Then
@@ -589,50 +589,50 @@ Public Class TournoiPapiClass
         ' Keys Dep1 to Dep3 map to slots 0 to 2.
         For cpt = 0 To 2
             sKey = "Dep" & (cpt + 1).ToString
-            zDepartages(cpt) = PapiTools.Departages.FindByOldPapiKey(Me.Item(sKey)).Index
+            zDepartages(cpt) = PapiTools.Departages.FindByOldPapiKey(Me.GetStringInfo(sKey)).Index
         Next
 
-        zPrix.PrixAttribution = PapiTools.PrixPartages.FindByTexte(Me.Item("PrixAttribution")).Index
-        zPrix.PrixSpeciauxCumul = PapiTools.PrixCumuls.FindByTexte(Me.Item("PrixSpeciauxCumul")).Index
-        zPrix.PrixEloCumul = PapiTools.PrixCumuls.FindByTexte(Me.Item("PrixEloCumul")).Index
-        zPrix.PrixCatCumul = PapiTools.PrixCumuls.FindByTexte(Me.Item("PrixCatCumul")).Index
+        zPrix.PrixAttribution = PapiTools.PrixPartages.FindByTexte(Me.GetStringInfo("PrixAttribution")).Index
+        zPrix.PrixSpeciauxCumul = PapiTools.PrixCumuls.FindByTexte(Me.GetStringInfo("PrixSpeciauxCumul")).Index
+        zPrix.PrixEloCumul = PapiTools.PrixCumuls.FindByTexte(Me.GetStringInfo("PrixEloCumul")).Index
+        zPrix.PrixCatCumul = PapiTools.PrixCumuls.FindByTexte(Me.GetStringInfo("PrixCatCumul")).Index
 
-        If Me.Item("PrixCatInferieur").ToUpper = "OUI" Then
+        If Me.GetStringInfo("PrixCatInferieur").ToUpper = "OUI" Then
             zPrix.PrixCatInclureInferieur = True
         Else
             zPrix.PrixCatInclureInferieur = False
         End If
 
-        If Me.Item("DecomptePoints").ToUpper = "OUI" Then
+        If Me.GetStringInfo("DecomptePoints").ToUpper = "OUI" Then
             zVictoire3Points = True
         Else
             zVictoire3Points = False
         End If
 
-        zPrix.PrixClubChoisi = Me.Item("PrixClubChoisi")
-        zPrix.PrixLigueChoisie = Me.Item("PrixLigueChoisie")
+        zPrix.PrixClubChoisi = Me.GetStringInfo("PrixClubChoisi")
+        zPrix.PrixLigueChoisie = Me.GetStringInfo("PrixLigueChoisie")
 
-        For etPrix = PrixEnum.General To PrixEnum.PrixSpecCat17Minus
+        For etPrix = PrixEnum.General To PrixEnum.PetitPoussin
             For position = 1 To zPrix(etPrix).NbrPrix
                 sKey = zPrix(etPrix).GetFieldName & (position).ToString
-                zPrix(etPrix)(position).GetFromString(Me.Item(sKey))
+                zPrix(etPrix)(position).GetFromString(Me.GetStringInfo(sKey))
             Next
         Next
 
-        For etPrix = PrixEnum.Elo1 To PrixEnum.ElosMollet
+        For etPrix = PrixEnum.Elo1 To PrixEnum.Elo10
             sKey = zPrix(etPrix).GetFieldMiniName
-            zPrix(etPrix).LimiteMini.GetFromString(Me.Item(sKey))
+            zPrix(etPrix).LimiteMini.GetFromString(Me.GetStringInfo(sKey))
 
             sKey = zPrix(etPrix).GetFieldMaxiName
-            zPrix(etPrix).LimiteMaxi.GetFromString(Me.Item(sKey))
+            zPrix(etPrix).LimiteMaxi.GetFromString(Me.GetStringInfo(sKey))
         Next
 
         For Each Ronde In zRondes
             sKey = "DateRd" & (Ronde.GetNr).ToString
-            Ronde.RdDate.GetFromString(Me.Item(sKey))
+            Ronde.RdDate.GetFromString(Me.GetStringInfo(sKey))
         Next
 
-        If Me.Item("DecomptePoints") = "OUI" Then
+        If Me.GetStringInfo("DecomptePoints") = "OUI" Then
             zVictoire3Points = True
         Else
             zVictoire3Points = False
@@ -823,7 +823,7 @@ Public Class TournoiPapiClass
         Dim res As IO.StreamWriter = New IO.StreamWriter(sFilePath, False, System.Text.Encoding.Default)
         Try
 
-            Dim hasPts As Boolean = Rondes(rd).HasPts(zPairingType, zNbrRondes)
+            Dim hasPts As Boolean = Rondes(rd).IsAcceleree(zPairingType, zNbrRondes)
             ' Columns: 8 always, 2 more for the bracketed scores and 2 more for federations;
             ' with both options, 12. The title colspan uses this count.
             Dim nbrCols As Integer
@@ -1553,7 +1553,7 @@ Public Class TournoiPapiClass
 
         xPage = 0
 
-        For xPrix As PrixEnum = PrixEnum.General To PrixEnum.PrixSpecCat15Minus
+        For xPrix As PrixEnum = PrixEnum.General To PrixEnum.PetitPoussin
 
             Dim LePrix As PrixSpecialPapiClass = zPrix(xPrix)
 
@@ -1568,10 +1568,10 @@ Public Class TournoiPapiClass
                 End If
 
                 PrixKey = LePrix.Texte
-                If xPrix >= PrixEnum.PrixSpecCat5Plus And xPrix <= PrixEnum.PrixSpecCat17Minus Then
+                If xPrix >= PrixEnum.Junior And xPrix <= PrixEnum.PetitPoussin Then
                     If zPrix.PrixCatInclureInferieur Then PrixKey = PrixKey & " et moins"
                 End If
-                If xPrix >= PrixEnum.Elo1 And xPrix <= PrixEnum.ElosMollet Then
+                If xPrix >= PrixEnum.Elo1 And xPrix <= PrixEnum.Elo10 Then
                     PrixKey = PrixKey & " " & zPrix(xPrix).LimiteMini.ToString & " - " & zPrix(xPrix).LimiteMaxi.ToString
                 End If
                 PrixKey = PrixKey & "<br />"
@@ -1637,7 +1637,7 @@ Public Class TournoiPapiClass
         res.WriteLine("<div align=center>")
 
         Dim nbrAttributions As Integer = 0
-        For lePrix As PrixEnum = PrixEnum.General To PrixEnum.PrixSpecCat17Minus
+        For lePrix As PrixEnum = PrixEnum.General To PrixEnum.PetitPoussin
 
             For Each unPrix As PrixUnitaireClass In zPrix(lePrix).Places
 
@@ -2014,8 +2014,8 @@ Public Class TournoiPapiClass
     End Property
 
     ''' <summary>
-    ''' Returns the first round numbered above 0 that is not finished. If every round is
-    ''' finished, the loop ends without Return and the property yields 0.
+    ''' Returns the first round numbered above 0 that is not finished, or the last round when
+    ''' every round is finished.
     ''' </summary>
     ReadOnly Property GetLastRound() As Integer
         Get
@@ -2024,6 +2024,7 @@ Public Class TournoiPapiClass
                     Return Ronde.GetNr
                 End If
             Next
+            Return zRondes.Count - 1
         End Get
     End Property
 

@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports NORLAREL.Papi.SuisseClass
+Imports NORLAREL.Papi.Pairings.SuisseClass
 Imports NORLAREL.Basic.PairingColor
 Imports NORLAREL.Framework.Data
 
@@ -292,7 +292,7 @@ Public Class SousLevelClass
             End Select
         Next
         diffCouleur = Me.xBl - Me.xNr
-        Select Case Sgn(diffCouleur)
+        Select Case Math.Sign(diffCouleur)
             Case 0
                 Me.xBl = 0
                 Me.xNr = 0
@@ -354,7 +354,7 @@ Public Class SousLevelClass
                 If Not Me.FlagProtection = PairingAutorisationType.Interdit Then
                     Me.FlagProtection = PairingAutorisationType.Interdit
                     ' The level is shown as GetPtsNatif / 2, e.g. 7 prints as 3.5.
-                    NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Suppression du la Protection", NORLAREL.Papi.BreakPointType.Level)
+                    NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Suppression du la Protection", NORLAREL.Papi.Pairings.BreakPointType.Level)
                     Continue Do
                 End If
             End If
@@ -366,7 +366,7 @@ Public Class SousLevelClass
                         Me.Engine = EngineType.Fide
                     Else
                         Me.Engine = EngineType.PapiLastChance
-                        NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Moteur de combinaisons exhaustif", NORLAREL.Papi.BreakPointType.Level)
+                        NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Moteur de combinaisons exhaustif", NORLAREL.Papi.Pairings.BreakPointType.Level)
                         Continue Do
                     End If
                 End If
@@ -375,12 +375,12 @@ Public Class SousLevelClass
             ' The B6 and B5 branches have no Continue Do, but reaching Loop retries anyway.
             If Not Me.FlDescendantB6 = PairingAutorisationType.Interdit Then
                 Me.FlDescendantB6 = PairingAutorisationType.Interdit
-                NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Suppression du critère Flotteur descendant B6", NORLAREL.Papi.BreakPointType.Level)
+                NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Suppression du critère Flotteur descendant B6", NORLAREL.Papi.Pairings.BreakPointType.Level)
             ElseIf prt = PairingResultType.Ok Then
                 Return prt
             ElseIf Not Me.FlDescendantB5 = PairingAutorisationType.Interdit Then
                 Me.FlDescendantB5 = PairingAutorisationType.Interdit
-                NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Suppression du critère Flotteur descendant B5", NORLAREL.Papi.BreakPointType.Level)
+                NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Suppression du critère Flotteur descendant B5", NORLAREL.Papi.Pairings.BreakPointType.Level)
             ElseIf Not prt = PairingResultType.Echec Then
                 Return prt
             Else
@@ -391,7 +391,7 @@ Public Class SousLevelClass
                 If (sensPairing = SensPairingType.Down) Then Me.FlDescendantB6 = PairingAutorisationType.Autorise
                 If Me.CompatCl = CompatibiliteType.FortFaible Then
                     Me.CompatCl = CompatibiliteType.Standard
-                    NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Suppression des critères de couleurs fort/faible", NORLAREL.Papi.BreakPointType.Level)
+                    NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, False, "Echec du Niveau " & (Me.Parent.GetPtsNatif / 2).ToString("#0.0") & ": Suppression des critères de couleurs fort/faible", NORLAREL.Papi.Pairings.BreakPointType.Level)
                     Continue Do
                 End If
                 Exit Do
@@ -500,7 +500,7 @@ Apparier:
                 ' the loop exits.
                 defaireJoueur = True
 
-                NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Essai de " & S1(Me.GetcIndex).Info & " - " & S2(Me.GetcIndex).Info, NORLAREL.Papi.BreakPointType.Essai)
+                NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Essai de " & S1(Me.GetcIndex).Info & " - " & S2(Me.GetcIndex).Info, NORLAREL.Papi.Pairings.BreakPointType.Essai)
                 'Vérifier la compabilité
                 If Not Me.CompatibiliteCurseur() Then Exit While
                 defaireJoueur = False
@@ -540,7 +540,7 @@ Apparier:
             'Appariement réussi
 
             Me.Apparie = True
-            NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Appariement du Niveau " & Me.GetSousLevelType & " " & (Me.Parent.GetPtsNatif / 2).ToString("0.0") & " Pts Réussi", NORLAREL.Papi.BreakPointType.LevelReussi)
+            NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Appariement du Niveau " & Me.GetSousLevelType & " " & (Me.Parent.GetPtsNatif / 2).ToString("0.0") & " Pts Réussi", NORLAREL.Papi.Pairings.BreakPointType.LevelReussi)
             Return PairingResultType.Ok
         End If
 
@@ -618,7 +618,7 @@ Apparier:
         End While
         'Permuter
         Me.Pas(Me.GetcIndex) += 1
-        NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Permutation de " & S2(Me.GetcIndex).Info & " " & S2(Me.GetcIndex + Me.Pas(Me.GetcIndex)).Info, NORLAREL.Papi.BreakPointType.Essai)
+        NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Permutation de " & S2(Me.GetcIndex).Info & " " & S2(Me.GetcIndex + Me.Pas(Me.GetcIndex)).Info, NORLAREL.Papi.Pairings.BreakPointType.Essai)
         CoupleClass.Exchange(Me.S2(Me.GetcIndex), Me.S2(Me.GetcIndex + Me.Pas(Me.GetcIndex)))
         Return True
     End Function
@@ -640,7 +640,7 @@ Apparier:
                 Me.S1Echange += 1
                 Me.S2Echange = Delta - Me.S1Echange
                 CoupleClass.Exchange(Me.S1(Me.S1.Count - Me.S1Echange), Me.S2(Me.S2Echange - 1))
-                NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Echange de " & S2(Me.S2Echange - 1).Info & " - " & S1(Me.S1.Count - Me.S1Echange).Info, NORLAREL.Papi.BreakPointType.Essai)
+                NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Echange de " & S2(Me.S2Echange - 1).Info & " - " & S1(Me.S1.Count - Me.S1Echange).Info, NORLAREL.Papi.Pairings.BreakPointType.Essai)
                 Return True
             End While
             Delta += 1
@@ -692,15 +692,15 @@ Apparier:
             'réservé aux appariements de point 0 avec l'algorithme de Pascal 6
             'on place le dernier élément de S1 à la place courante de S2
             CoupleClass.Exchange(S1(Me.GetcIndex), S2(Me.GetcIndex + Math.Abs(Me.Pas(Me.GetcIndex))))
-            SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Echange de " & S1(Me.GetcIndex).Info & " " & S2(Me.GetcIndex + Math.Abs(Me.Pas(Me.c))).Info, NORLAREL.Papi.BreakPointType.Essai)
+            SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Echange de " & S1(Me.GetcIndex).Info & " " & S2(Me.GetcIndex + Math.Abs(Me.Pas(Me.c))).Info, NORLAREL.Papi.Pairings.BreakPointType.Essai)
         ElseIf Me.Pas(Me.GetcIndex) > 0 Then
             'modification pascal 6: on échange le pair (même point) et non l'impair (moins d'un pt)
             CoupleClass.Exchange(Me.S2(Me.GetcIndex), Me.S2(Me.GetcIndex + Me.Pas(Me.GetcIndex)))
-            NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Echange de " & Me.S2(Me.GetcIndex).Info & " " & Me.S2(Me.GetcIndex + Me.Pas(Me.c)).Info, NORLAREL.Papi.BreakPointType.Essai)
+            NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Echange de " & Me.S2(Me.GetcIndex).Info & " " & Me.S2(Me.GetcIndex + Me.Pas(Me.c)).Info, NORLAREL.Papi.Pairings.BreakPointType.Essai)
         Else
             'modification pascal 6: pas traité dans Pascal 5
             CoupleClass.Exchange(Me.S2(Me.GetcIndex), Me.S1(Me.GetcIndex + Math.Abs(Me.Pas(Me.GetcIndex))))
-            NORLAREL.Papi.SuisseClass.Break(DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Echange de " & Me.S2(Me.GetcIndex).Info & " " & Me.S1(Me.GetcIndex + Math.Abs(Me.Pas(Me.GetcIndex))).Info, BreakPointType.Essai)
+            NORLAREL.Papi.Pairings.SuisseClass.Break(DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Echange de " & Me.S2(Me.GetcIndex).Info & " " & Me.S1(Me.GetcIndex + Math.Abs(Me.Pas(Me.GetcIndex))).Info, BreakPointType.Essai)
         End If
         Return True
     End Function
@@ -723,7 +723,7 @@ Apparier:
         If Me.xNrFaible > 0 And Me.S1(pos).PrefCl = PrefClType.NoirFaible Then Me.xNrFaible -= 1
         If Me.xBlFaible > 0 And Me.S2(pos).PrefCl = PrefClType.BlancFaible Then Me.xBlFaible -= 1
         If Me.xNrFaible > 0 And Me.S2(pos).PrefCl = PrefClType.NoirFaible Then Me.xNrFaible -= 1
-        NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Appariement " & Me.S1(pos).Info & " - " & Me.S2(pos).Info & " conservé", NORLAREL.Papi.BreakPointType.EssaiReussi)
+        NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Appariement " & Me.S1(pos).Info & " - " & Me.S2(pos).Info & " conservé", NORLAREL.Papi.Pairings.BreakPointType.EssaiReussi)
     End Sub
 
     Private Sub DefaireJoueurs(ByVal pos As Integer)
@@ -740,7 +740,7 @@ Apparier:
         If Me.S1(pos).PrefCl = PrefClType.NoirFaible Then Me.xNrFaible += 1
         If Me.S2(pos).PrefCl = PrefClType.BlancFaible Then Me.xBlFaible += 1
         If Me.S2(pos).PrefCl = PrefClType.NoirFaible Then Me.xNrFaible += 1
-        NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Appariement " & Me.S1(pos).Info & " - " & Me.S2(pos).Info & " annulé", NORLAREL.Papi.BreakPointType.EssaiReussi)
+        NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Appariement " & Me.S1(pos).Info & " - " & Me.S2(pos).Info & " annulé", NORLAREL.Papi.Pairings.BreakPointType.EssaiReussi)
     End Sub
 
     ''' <summary>
@@ -750,7 +750,7 @@ Apparier:
     Private Function CompatibiliteFlotteurB5() As Boolean
         'Vérifier que l'on appaire pas un flotteur descendant avec le dernier joueur
         If (Me.S2.Count = Me.pProv + 1) AndAlso (Me.FlDescendantB5 = PairingAutorisationType.Autorise) AndAlso (Me.S2(Me.pProv).FlotteurB5 = FlotteurType.Down) Then
-            NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.pProv).Info & " Blocage Flotteur descendant B5", NORLAREL.Papi.BreakPointType.Essai)
+            NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.pProv).Info & " Blocage Flotteur descendant B5", NORLAREL.Papi.Pairings.BreakPointType.Essai)
             Me.c -= 1
             If Me.c > 0 Then Me.DefaireJoueurs(Me.GetcIndex)
             Return False
@@ -761,7 +761,7 @@ Apparier:
     Private Function CompatibiliteFlotteurB6() As Boolean
         'Vérifier que l'on appaire pas un flotteur descendant avec le dernier joueur
         If (Me.S2.Count = Me.pProv + 1) AndAlso (Me.FlDescendantB6 = PairingAutorisationType.Autorise) AndAlso (Me.S2(Me.pProv).FlotteurB6 = FlotteurType.Down) Then
-            NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.pProv).Info & " Blocage Flotteur descendant B6", NORLAREL.Papi.BreakPointType.Essai)
+            NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.pProv).Info & " Blocage Flotteur descendant B6", NORLAREL.Papi.Pairings.BreakPointType.Essai)
             Me.c -= 1
             If Me.c > 0 Then Me.DefaireJoueurs(Me.GetcIndex)
             Return False
@@ -779,7 +779,7 @@ Apparier:
         If Me.S2.Count = Me.S1.Count Then Return True
         If Me.S2.Count = Me.pProv + 1 And Me.Parent.GetPtsNatif <= SuisseClass.LevelMin Then
             If Not CoupleClass.CompatibiliteExempt(Me.S2.GetLastJoueur, Me.Parent.GetRound) Then
-                NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.pProv).Info & " Ne peut pas être exempt", NORLAREL.Papi.BreakPointType.Essai)
+                NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.pProv).Info & " Ne peut pas être exempt", NORLAREL.Papi.Pairings.BreakPointType.Essai)
                 Me.c -= 1
                 If Me.c > 1 Then Me.DefaireJoueurs(Me.GetcIndex)
                 Return False
@@ -787,8 +787,8 @@ Apparier:
             Me.pProv += 1
             Me.S1.Add(New FicheClass)
             Me.S1.GetLastJoueur.Id = 1
-            NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.GetPprovIndex).Info & " est exempt", NORLAREL.Papi.BreakPointType.Essai)
-            NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.GetPprovIndex).Info & " est exempt", NORLAREL.Papi.BreakPointType.Essai)
+            NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.GetPprovIndex).Info & " est exempt", NORLAREL.Papi.Pairings.BreakPointType.Essai)
+            NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, Me.S2(Me.GetPprovIndex).Info & " est exempt", NORLAREL.Papi.Pairings.BreakPointType.Essai)
         End If
         Return True
     End Function
@@ -819,7 +819,7 @@ Apparier:
         Next
         If d > Me.dMin Then
             Me.c -= 1
-            NORLAREL.Papi.SuisseClass.Break(NORLAREL.Papi.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Blocage d = " & d.ToString & " dMin = " & Me.dMin.ToString, NORLAREL.Papi.BreakPointType.Essai)
+            NORLAREL.Papi.Pairings.SuisseClass.Break(NORLAREL.Papi.Pairings.DebugInfoType.Level, Me.Parent.GetPtsNatif, Me.LevelNiveau, True, "Blocage d = " & d.ToString & " dMin = " & Me.dMin.ToString, NORLAREL.Papi.Pairings.BreakPointType.Essai)
             Me.DefaireJoueurs(Me.GetcIndex)
             Return False
         End If
