@@ -348,6 +348,7 @@ Public Enum PairingsColorEnum
     None
     Blanc
     Noir
+    Exempt
 End Enum
 
 Public Enum PairingStateEnum
@@ -355,6 +356,7 @@ Public Enum PairingStateEnum
     Forfait
     Apparie
     Exempt
+    VirtualPairing
 End Enum
 End Namespace
 
@@ -409,6 +411,7 @@ Public Enum ResEnum
     PapiGainForfait = 106
     PapiAjournee = 107
     PapiDoubleDefaite = 108
+    PapiExempt = 109
 
 End Enum
 End Namespace
