@@ -6,6 +6,7 @@ projects=(
   001_NORLARELFramework/src/NORLARELFramework.vbproj
   002_NORLAREL/src/NORLAREL.vbproj
   stubs/FideServer/FideServer.vbproj
+  004_NORLARELPapi/src/NORLARELPapi.vbproj
   tests/Papi.Tests.vbproj
 )
 for p in "${projects[@]}"; do

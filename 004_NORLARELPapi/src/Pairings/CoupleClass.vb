@@ -14,14 +14,14 @@ Namespace Pairings
 Public Class CoupleClass
 
     ''' <summary>
-    ''' Returns True when Jr1's record for a round before Round shows Jr2 as opponent with a forfeit
-    ''' result (won, lost or double forfeit). Other results are not checked here. Only Jr1's games
-    ''' are read, and a Round of 1 or less always gives False.
+    ''' Returns True when Jr1's record for a round before Round shows Jr2 as opponent with a played
+    ''' (won, drawn, lost) or forfeit result (won, lost or double forfeit). Only Jr1's games are
+    ''' read, and a Round of 1 or less always gives False.
     ''' </summary>
     Public Shared Function CompatibiliteDejaJoue(ByVal Jr1 As IFicheSuisse, ByVal Jr2 As IFicheSuisse, ByVal Round As Integer, ByVal avecMessage As Boolean) As Boolean
         For r As Integer = 1 To Round - 1
             With Jr1.GetPartie(r)
-                If (.Res = ResEnum.PapiGainForfait) Or (.Res = ResEnum.PapiDefaiteForfait) Or (.Res = ResEnum.PapiDoubleForfait) Then
+                If (.Res = ResEnum.PapiGain) Or (.Res = ResEnum.PapiNulle) Or (.Res = ResEnum.PapiDefaite) Or (.Res = ResEnum.PapiGainForfait) Or (.Res = ResEnum.PapiDefaiteForfait) Or (.Res = ResEnum.PapiDoubleForfait) Then
                     If (.Adv.ToInt = Jr2.Id) Then
                         If avecMessage Then SuisseClass.Break(DebugInfoType.Message, 0, LevelNiveauType.Principal, True, Jr1.Info & " - " & Jr2.Info & " se sont déjà rencontrés", BreakPointType.Essai)
                         Return True
