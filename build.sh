@@ -7,6 +7,7 @@ projects=(
   002_NORLAREL/src/NORLAREL.vbproj
   stubs/FideServer/FideServer.vbproj
   004_NORLARELPapi/src/NORLARELPapi.vbproj
+  003_Papi/src/Papi.vbproj
   tests/Papi.Tests.vbproj
 )
 for p in "${projects[@]}"; do
