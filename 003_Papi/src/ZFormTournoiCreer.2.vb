@@ -14,6 +14,7 @@ Partial Public Class ZFormTournoiCreer
     InitializeComponent()
 
     'Ajoutez une initialisation quelconque après l'appel InitializeComponent()
+    ZFormTournoiCreer_Addhandler()
 
   End Sub
 
