@@ -524,14 +524,12 @@ Public Class dBClass
                 zConnection.ConnectionString = "Password=" + zPassword
                 zConnection.ConnectionString += ";Persist Security Info=True"
                 zConnection.ConnectionString += ";User ID=" + zUser
-                zConnection.ConnectionString += ";Data Source=" + zServer
+                zConnection.ConnectionString += ";Data Source=tcp:" + zServer
                 ' Without Initial Catalog, the login's default database is used.
                 If zDefaultDatabase <> "" Then
                     zConnection.ConnectionString += ";Initial Catalog=" + zDefaultDatabase
                 End If
                 zConnection.ConnectionString += ";Connection Timeout=" + zTimeout.ToString
-                ' DBMSSOCN selects the TCP/IP network library.
-                zConnection.ConnectionString += ";Network Library=DBMSSOCN"
             ' dBase gets an OleDb connection with no connection string.
             Case ProvidersEnum.dBase
         End Select
