@@ -22,31 +22,42 @@ Public Class FideTests
             Dim path As String = IO.Path.Combine(dir, "fide.papi")
             Dim t As New TournoiPapiClass(path)
             t.Create()
-            AddJoueur(t, "DURAND", "20600001", 2400)
-            AddJoueur(t, "INCONNU", "20699999", 1500)
+            ' Made and opened as the program does: with its version (3.3 has the rapid and blitz
+            ' rating types), its settings read before its players.
+            t.Version.SetFromString("3.3")
+            t.SaveInfos()
+            AddJoueur(t, 2, "DURAND", "20600001", 2400)
+            AddJoueur(t, 3, "INCONNU", "20699999", 1500)
 
             Dim opened As New TournoiPapiClass(path)
+            opened.LoadInfos()
             opened.Joueurs.LoadAll()
             opened.Joueurs.FideUpdate()
 
             Dim saved As New TournoiPapiClass(path)
+            saved.LoadInfos()
             saved.Joueurs.LoadAll()
             Dim durand As JoueurPapiClass = saved.Joueurs.Find(Function(j) j.Nom = "DURAND")
             Assert.Equal(2541, durand.Elo.EloValeur)
-            Assert.Equal(ElosTypesEnum.FIDE, durand.Elo.EloType)
+            Assert.Equal(ElosTypesEnum.F, durand.Elo.EloType)
             Assert.Equal(2488, durand.Rapide.EloValeur)
-            Assert.Equal(1500, saved.Joueurs.Find(Function(j) j.Nom = "INCONNU").Elo.EloValeur)
+            Assert.Equal(ElosTypesEnum.F, durand.Rapide.EloType)
+            Dim inconnu As JoueurPapiClass = saved.Joueurs.Find(Function(j) j.Nom = "INCONNU")
+            Assert.Equal(1500, inconnu.Elo.EloValeur)
+            Assert.Equal(ElosTypesEnum.N, inconnu.Elo.EloType)
         Finally
             listener.Stop()
         End Try
     End Sub
 
-    Private Sub AddJoueur(ByVal t As TournoiPapiClass, ByVal nom As String, ByVal fideId As String, ByVal elo As Integer)
+    Private Sub AddJoueur(ByVal t As TournoiPapiClass, ByVal ref As Integer, ByVal nom As String, ByVal fideId As String, ByVal elo As Integer)
         Dim jr As New JoueurPapiClass(t.Joueurs.Db, 0, ManifestationsTypesEnum.Tournoi)
+        jr.RefNORLAREL = ref
         jr.Nom = nom
         jr.FideId.Value = fideId
         jr.Elo.EloValeur = elo
-        jr.Elo.EloType = ElosTypesEnum.FIDE
+        ' A national rating: the card's FIDE rating replaces it, with its type.
+        jr.Elo.EloType = ElosTypesEnum.N
         jr.dbSave()
     End Sub
 

@@ -8,8 +8,11 @@ Imports Xunit
 ''' </summary>
 Public Class JetPapiTests
 
-    Private Shared Sub AddJoueur(ByVal t As TournoiPapiClass, ByVal nom As String, ByVal prenom As String)
+    ' Each player carries his own base ref, as one taken from the player base does (a new one gets
+    ' the second of his making, one at a time through the player card).
+    Private Shared Sub AddJoueur(ByVal t As TournoiPapiClass, ByVal ref As Integer, ByVal nom As String, ByVal prenom As String)
         Dim jr As New JoueurPapiClass(t.Joueurs.Db, 0, ManifestationsTypesEnum.Tournoi)
+        jr.RefNORLAREL = ref
         jr.Nom = nom
         jr.Prenom = prenom
         jr.dbSave()
@@ -20,8 +23,8 @@ Public Class JetPapiTests
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, "jet.papi")
         Dim t As New TournoiPapiClass(path)
         t.Create()
-        AddJoueur(t, "DUPONT", "Élodie")
-        AddJoueur(t, "MARTIN", "Paul")
+        AddJoueur(t, 2, "DUPONT", "Élodie")
+        AddJoueur(t, 3, "MARTIN", "Paul")
 
         Dim exempt As New JoueurPapiClass(t.Joueurs.Db, JoueursPapiCollection.EXEMPT_ID, ManifestationsTypesEnum.Tournoi)
         exempt.DbLoad()
@@ -61,7 +64,8 @@ Public Class JetPapiTests
         Dim base As New JoueursPapiCollection(db)
         base.Proprietaire = ManifestationsTypesEnum.Database
         base.LoadByFiltre("lefèvre", "élodie")
-        Assert.Equal({"LEFÈVRE"}, base.ConvertAll(Function(j) j.Nom).ToArray)
+        ' Found ignoring case, and read back as the program writes names: upper case, no accents.
+        Assert.Equal({"LEFEVRE"}, base.ConvertAll(Function(j) j.Nom).ToArray)
         base.LoadByFiltre("lef*", String.Empty)
         Assert.Equal(2, base.Count)
     End Sub
