@@ -20,7 +20,10 @@ Public Class JetPapiTests
 
     <Fact>
     Public Sub CreatedTournamentKeepsItsPlayersThroughCompaction()
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, "jet.papi")
+        ' A path relative to the current folder, as one given on the command line.
+        Dim cwd As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = IO.Path.GetTempPath
+        Dim path As String = "jet.papi"
         Dim t As New TournoiPapiClass(path)
         t.Create()
         AddJoueur(t, 2, "DUPONT", "Élodie")
@@ -39,6 +42,7 @@ Public Class JetPapiTests
         Dim opened As New TournoiPapiClass(path)
         opened.Joueurs.LoadAll()
         Assert.Equal({"DUPONT", "MARTIN"}, opened.Joueurs.ConvertAll(Function(j) j.Nom).ToArray)
+        Environment.CurrentDirectory = cwd
     End Sub
 
     <Fact>

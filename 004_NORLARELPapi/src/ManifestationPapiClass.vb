@@ -84,14 +84,13 @@ Partial Public Class ManifestationPapiClass
 
     ''' <summary>
     ''' Creates an empty Access file at dbPath, replacing any existing file. Removable drives
-    ''' are rejected. The drive is taken from the first character of the path, so dbPath must
-    ''' start with a drive letter.
+    ''' are rejected. The drive is the root of the full path, so a relative path serves too.
     ''' </summary>
     Public Sub CreateDatabase()
         Dim AccessEngine As DAO.DBEngine = New DAO.DBEngine
         Dim NewDatabase As DAO.Database
         Dim di As IO.DriveInfo
-        di = New DriveInfo(dbPath.Substring(0, 1))
+        di = New DriveInfo(Path.GetPathRoot(Path.GetFullPath(dbPath)))
         If di.DriveType <> DriveType.Fixed Then
             Throw New Exception("Impossible de créer le Tournoi sur sun support Amovible")
         End If
