@@ -180,9 +180,10 @@ Partial Public Class ZFormTournoi
             Me.BufferCtrl = String.Empty
         End If
     End Sub
-    Private Sub ZFormTournoi_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
+    Private Sub ZFormTournoi_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter, Me.Activated
 
-        ' Entering the form makes it the active tournament and sends player searches to it.
+        ' Entering or activating the form (Mono gives an MDI child no Enter) makes it the active
+        ' tournament and sends player searches to it.
         ActiveTournoi = Me
 
         JoueurRecherche.Trn = Me
