@@ -188,11 +188,62 @@ Public Class TournoiTests
         Assert.Contains("300 &euro;", html)
     End Sub
 
+    ''' <summary>
+    ''' The rating report for the federation, one line a player.
+    ''' </summary>
+    <Fact>
+    Public Sub FideReportListsEachGame()
+        Dim t As TournoiPapiClass = NouveauTournoi("fide.papi", TournoisTypesEnum.Suisse, 3, {2200, 2100, 2000, 1900})
+        Pairings.SuisseClass.DefaultColorR1 = PairingsColorEnum.Blanc
+        ApparierRonde(t, 1)
+        EntrerResultat(t, 1, Joueur(t, "A"), ResEnum.PapiGain)
+        EntrerResultat(t, 1, Joueur(t, "D"), ResEnum.PapiNulle)
+        t.RondeActive = 2
+        t.LoadJoueurs()
+        t.CalculerClassement(1)
+        t.RondeActive = 1
+        Dim fide As String = Lire(t.GetBasePath & ".fide", Sub() t.ExportEloFide())
+        Dim lignes() As String = fide.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Contains("042 " & Today.ToString("yyyy.MM.dd"), lignes)
+        ' Rank, name, rating, points, then per round: the opponent's rank, colour and result.
+        Dim a As String = Array.Find(lignes, Function(l) l.Contains("JOUEURA,Test"))
+        Assert.StartsWith("001    1 ", a)
+        Assert.Contains(" 2200 FRA ", a)
+        Assert.EndsWith(" 1.0    1     4 w 1", a)
+        Assert.EndsWith(" 0.5    2     3 w =", Array.Find(lignes, Function(l) l.Contains("JOUEURD,Test")))
+    End Sub
+
+    ''' <summary>
+    ''' The norm study of the player window: one opponent under the floor counts at the floor.
+    ''' </summary>
+    <Fact>
+    Public Sub NormStudyRaisesTheWeakestOpponentToTheFloor()
+        Dim t As TournoiPapiClass = NouveauTournoi("norme.papi", TournoisTypesEnum.Suisse, 3, {2200, 2100, 2000, 1900})
+        Pairings.SuisseClass.DefaultColorR1 = PairingsColorEnum.Blanc
+        ApparierRonde(t, 1)
+        EntrerResultat(t, 1, Joueur(t, "A"), ResEnum.PapiGain)
+        t.RondeActive = 2
+        t.LoadJoueurs()
+
+        Dim c As New CandidatClass(Joueur(t, "A"), 1, NormesEnum.MI)
+        Dim etude As String = Lire(t.GetBasePath & "Etude" & c.Id & ".html", AddressOf c.ListeNormeInfo)
+        ' C (2000) counts at the IM floor, 2050; a won game then needs 1 point for the norm's 2450.
+        Assert.Contains("Etude de Norme de Maître International", etude)
+        Assert.Contains("<b>2050</b>", etude)
+        Assert.Contains("Il manque 8 partie(s)", etude)
+        Assert.Contains("Moyenne minimum 2230", etude)
+        Dim certificat As String = Lire(t.GetBasePath & "Norme" & c.Id & ".html", AddressOf c.ListeNormeDocument)
+        Assert.Contains("<td class=papi_r>2050</td>", certificat)
+        Assert.Contains("Norm sought : IM", certificat)
+        Assert.Contains("Score required : 1<", certificat)
+    End Sub
+
     <Fact>
     Public Sub RoundRobinIsPairedScoredAndListed()
         Dim t As TournoiPapiClass = NouveauTournoi("berger.papi", TournoisTypesEnum.ToutesRondes, 3, {2000, 1900, 1800, 1700})
         t.PairingType = PairingsTypesEnum.Berger
         t.SaveInfos()
+        ' As the tournament window does it: every round cleared, the arbiter's numbers, all rounds paired.
         t.DesapparierToutesLesRondes()
         t.LoadJoueurs()
         Dim nr As Integer = 0

@@ -248,8 +248,7 @@ Partial Public Class ManifestationPapiClass
         Me.SaveParametre(CMD, "Version", zVersion.ToDb)
         Me.SaveParametre(CMD, "NbrRondes", zNbrRondes.ToString())
 
-        ' Dates are written day first; GetDateInfo reads them back with CDate under the
-        ' current culture.
+        ' Dates are written day first, the form GetDateInfo reads first.
         Me.SaveParametre(CMD, "DateDebut", zDateDebut.ToString("dd/MM/yyyy"))
         Me.SaveParametre(CMD, "DateFin", zDateFin.ToString("dd/MM/yyyy"))
 
@@ -375,9 +374,11 @@ Partial Public Class ManifestationPapiClass
 
     Protected ReadOnly Property GetDateInfo(ByVal Key As String) As Date
         Get
-            ' Missing or unparsable values give Date.MinValue; parsing follows the current
-            ' culture.
+            ' Missing or unparsable values give Date.MinValue. The day-first form that
+            ' SaveAllparametres writes is read whatever the culture; other text follows it.
             If Me.zInfos.ContainsKey(Key) = False Then Return Date.MinValue
+            Dim d As Date
+            If Date.TryParseExact(Me.zInfos(Key), "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then Return d
             If IsDate(Me.zInfos(Key)) Then Return CDate(Me.zInfos(Key))
 
             Return Date.MinValue
