@@ -116,11 +116,22 @@ Public Class TournoiTests
         Assert.Equal(PairingStateEnum.Exempt, e.Parties(1).State)
         Assert.Equal(Joueur(t, "C").Id, Joueur(t, "A").Parties(1).Adv.ToInt)
         Assert.Equal(Joueur(t, "B").Id, Joueur(t, "D").Parties(1).Adv.ToInt)
+        Assert.Equal({1, 2, 0}, {Joueur(t, "A").Parties(1).Board, Joueur(t, "D").Parties(1).Board, e.Parties(1).Board})
 
         t.RondeActive = 2
         t.LoadJoueurs()
         Assert.Equal(2, Joueur(t, "E").Points)
         Assert.Equal(0, Joueur(t, "A").Points)
+    End Sub
+
+    <Fact>
+    Public Sub StatisticsCountThePlayers()
+        Dim t As TournoiPapiClass = NouveauTournoi("stats.papi", TournoisTypesEnum.Suisse, 1, {2150, 2050, 1500})
+        t.LoadJoueurs()
+        Dim html As String = Lire(t.GetBasePath & "Stats.html", Sub() t.ListeStatistiques())
+        Assert.Contains("1 fédérations représentées", html)
+        Assert.Contains("Moyenne National : 1900", html)
+        Assert.Matches("Classement entre 2000 et 2200[^0-9]*2 ", html)
     End Sub
 
     ''' <summary>

@@ -407,7 +407,7 @@ Public Class JoueursPapiCollection
         Me.SortByBoards(ronde)
         Dim Ctr As Integer = 1
         For Each Jr As JoueurPapiClass In Me
-            If Jr.Parties(ronde).Board = Integer.MaxValue Then
+            If Jr.Parties(ronde).Board >= Integer.MaxValue - 1 Then
                 Jr.Parties(ronde).Board = 0
             End If
             If Jr.Parties(ronde).Cl = PairingsColorEnum.Blanc And Jr.Parties(ronde).State <> PairingStateEnum.Exempt Then
