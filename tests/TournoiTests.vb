@@ -163,6 +163,18 @@ Public Class TournoiTests
         Assert.Equal(30, r.Prix(PrixEnum.PetitPoussin)(1).Value)
     End Sub
 
+    <Fact>
+    Public Sub FestivalRankingMethodReloadsAsSaved()
+        Dim fichier As String = IO.Path.Combine(IO.Path.GetTempPath, "festival.fapi")
+        Dim f As New FestivalPapiClass(New NORLAREL.Framework.Data.dBClass(NORLAREL.Framework.Data.ProvidersEnum.Access, fichier, String.Empty, String.Empty, String.Empty))
+        f.Create()
+        f.ClassementIndividuel.Methode = ClassementsMethodesEnum.ALaPlace
+        f.SaveInfos()
+        Dim r As New FestivalPapiClass(New NORLAREL.Framework.Data.dBClass(NORLAREL.Framework.Data.ProvidersEnum.Access, fichier, String.Empty, String.Empty, String.Empty))
+        r.LoadInfos()
+        Assert.Equal(ClassementsMethodesEnum.ALaPlace, r.ClassementIndividuel.Methode)
+    End Sub
+
     ''' <summary>
     ''' Three players tied on points share the first three prizes: evenly, Hort's way (half their
     ''' own place, half the even share) or by place.
