@@ -16,6 +16,8 @@ Partial Public Class ZFormPapi
 
         'Positionne les Images dans la BarrOutil
         InitialiserBarOutil(False, False, False, False, False, False, False, False, False)
+        ' La barre de progression démarre vide (BarrEtat_DrawItem lit MinWidth en pourcentage)
+        Me.PanelProgress.MinWidth = 0
 
         'Ouvre un Tournoi
         Dim path As String = Command$().Replace("""", "")
@@ -34,6 +36,28 @@ Partial Public Class ZFormPapi
         Me.AddOwnedForm(ZFormClubRecherche)
         ZFormClubRecherche.MdiParent = Me
         ZFormClubRecherche.Visible = False
+
+        'Affiche la base de données courante, puis à chaque changement
+        AddHandler PapiClass.LocalDb.HasChangedEvent, AddressOf Db_HasChanged
+        AddHandler PapiClass.NetDb.HasChangedEvent, AddressOf Db_HasChanged
+        Db_HasChanged(Me, EventArgs.Empty)
+    End Sub
+
+    ' Affichage de la base de données courante dans la BarrEtat
+    Private Sub Db_HasChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Select Case PapiClass.NORLARELDatabase
+            Case PapiClass.DatabasesEnum.DatabaseLocal
+                Me.PanelDataBase.Icon = Me.PanelDataLocalConnect.Icon
+                Me.PanelDataBase.Text = "Base locale sur " & IO.Path.GetFileName(PapiClass.CurrentDb.Server)
+            Case PapiClass.DatabasesEnum.DatabaseNet
+                Me.PanelDataBase.Icon = Me.PanelDataNetConnect.Icon
+                Me.PanelDataBase.Text = "Net Base sur " & PapiClass.CurrentDb.Server
+            Case Else
+                Me.PanelDataBase.Icon = Me.PanelDataNoConnect.Icon
+                Me.PanelDataBase.Text = "Pas de Base disponible"
+        End Select
+        Me.MenuCtxConnectLocal.Checked = PapiClass.NORLARELDatabase = PapiClass.DatabasesEnum.DatabaseLocal
+        Me.MenuCtxConnectNet.Checked = PapiClass.NORLARELDatabase = PapiClass.DatabasesEnum.DatabaseNet
     End Sub
 
     Private Sub ZFormPapi_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
@@ -414,7 +438,7 @@ Partial Public Class ZFormPapi
             Case "BtApparier"
                 ' Technique and complementary mode are reset on every click, so values left by
                 ' another pairing call do not carry over.
-                PapiClass.ActiveTournoi.PairingTechnique = PairingTechniqueType.All
+                PapiClass.ActiveTournoi.PairingTechnique = PairingTechniqueType.FIDE
                 PapiClass.ActiveTournoi.PairingComplementaire = False
                 PapiClass.ActiveTournoi.Apparier()
 
@@ -424,9 +448,9 @@ Partial Public Class ZFormPapi
             Case "BtExplications"
                 ' For a ToggleButton, Pushed already holds the state after this click.
                 If e.Button.Pushed Then
-                    SuisseClass.Trace = TraceType.Minimum
+                    SuisseClass.Trace = TraceType.Visual
                 Else
-                    SuisseClass.Trace = TraceType.None
+                    SuisseClass.Trace = TraceType.Debug
                 End If
 
         End Select

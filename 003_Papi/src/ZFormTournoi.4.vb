@@ -14,9 +14,6 @@ Partial Public Class ZFormTournoi
     Dim LastX As Integer = 0
     Dim LastY As Integer = 0
     Dim PairingRef() As Integer = {0, 0, 0}
-    Dim GridJr As New XGrid
-    Dim GridPairing As New XGrid
-    Dim PairingSuisse As New NORLAREL.Papi.Pairings.SuisseClass
 
     Public Sub New()
         InitializeComponent()
@@ -60,7 +57,7 @@ Partial Public Class ZFormTournoi
         '-----------------------------------------------------------------------------------------------------------------------
         Try
             'récupération du joueur selectionné
-            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.White)
+            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.Blanc)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -70,7 +67,7 @@ Partial Public Class ZFormTournoi
         '-------------------------------------------------------------------------------------------------------------------------
         Try
             'récupération du joueur selectionné
-            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.Black)
+            BoardApparierManuel(GridJr.ReadSelectedRef, PairingColor.PairingsColorEnum.Noir)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -90,7 +87,7 @@ Partial Public Class ZFormTournoi
         '----------------------------------------------------------------------------------------------------------------------------
         Try
             'on valide le résultat
-            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.GainForfait)
+            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.PapiGainForfait)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -100,7 +97,7 @@ Partial Public Class ZFormTournoi
         '----------------------------------------------------------------------------------------------------------------------------
         Try
             'on valide le résultat
-            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.Nulle)
+            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.PapiNulle)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -114,7 +111,7 @@ Partial Public Class ZFormTournoi
         '----------------------------------------------------------------------------------------------------------------------
         Try
             'on valide le résultat
-            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.None)
+            ValiderResultat(GridJr.ReadSelectedRef, 0, ResEnum.PapiNone)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -183,7 +180,7 @@ Partial Public Class ZFormTournoi
             ' Board results pass the white reference ("BRef") first and the black reference
             ' ("NRef") second. The result value is read from white's side, so GainBlanc is a white
             ' win.
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.GainBlanc)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiGain)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -192,7 +189,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingGainNoir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingGainNoir.Click
         '------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.GainNoir)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiDefaite)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -201,7 +198,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingNulle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingNulle.Click
         '------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.Nulle)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiNulle)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -211,7 +208,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingSansRes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingSansRes.Click
         '------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.None)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiNone)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -220,7 +217,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingGainBlancForfait_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingGainBlancForfait.Click
         '-----------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.GainForfait)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiGainForfait)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -231,7 +228,7 @@ Partial Public Class ZFormTournoi
         Try
             ' DefaiteForfait is the value passed for a forfeit win by black, matching the "Gain
             ' Noir Forfait" label.
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.DefaiteForfait)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiDefaiteForfait)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -240,7 +237,7 @@ Partial Public Class ZFormTournoi
     Private Sub MenuCtxPairingDoubleForfait_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxPairingDoubleForfait.Click
         '-------------------------------------------------------------------------------------------------------------------------------
         Try
-            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.DoubleForfait)
+            ValiderResultat(GridPairing.ReadSelectedField("BRef"), GridPairing.ReadSelectedField("NRef"), ResEnum.PapiDoubleForfait)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -317,7 +314,7 @@ Partial Public Class ZFormTournoi
             ' The copy list takes the current tournament's database as its source.
             PapiClass.JoueursCopie.Db = TournoiPapi.GetDb
             ' The copies are marked as owned by a tournament.
-            PapiClass.JoueursCopie.Proprietaire = ManifestationsTypesEnum.Tournament
+            PapiClass.JoueursCopie.Proprietaire = ManifestationsTypesEnum.Tournoi
             ' Each selected reference creates one entry in the copy list, in selection order.
             For i = 0 To RefJr.GetUpperBound(0)
                 PapiClass.JoueursCopie.CreateChildById(RefJr(i))
