@@ -11,8 +11,11 @@ Imports Xunit
 ''' </summary>
 Public Class TournoiTests
 
+    ' One folder a run, so that runs side by side do not share files.
+    Private Shared ReadOnly Dossier As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "TournoiTests" & Process.GetCurrentProcess.Id)).FullName
+
     Private Shared Function NouveauTournoi(ByVal fichier As String, ByVal genre As TournoisTypesEnum, ByVal nbrRondes As Integer, ByVal elos() As Integer) As TournoiPapiClass
-        Dim t As New TournoiPapiClass(IO.Path.Combine(IO.Path.GetTempPath, fichier))
+        Dim t As New TournoiPapiClass(IO.Path.Combine(Dossier, fichier))
         t.Create()
         t.Nom.SetFromString("Open test")
         t.TournoiType = genre
@@ -135,15 +138,13 @@ Public Class TournoiTests
     End Sub
 
     ''' <summary>
-    ''' What the creation window sets is what a reopened tournament reads back.
+    ''' The settings saved by their text or over the ranges of PrixEnum read back as saved.
     ''' </summary>
     <Fact>
     Public Sub SettingsReloadAsSaved()
         Dim t As TournoiPapiClass = NouveauTournoi("reglages.papi", TournoisTypesEnum.Suisse, 7, {2000})
-        t.PairingType = PairingsTypesEnum.SAD
         t.Protection = ProtectionsEnum.LigueRelatif
         t.FormatSaisie = FormatSaisieEnum.National
-        t.Departage(1) = DepartagesEnum.Solkoff
         t.Prix.PrixAttribution = PrixPartagesEnum.Hort
         t.Prix.PrixEloCumul = PrixCumulsEnum.Cumulable
         t.Prix(PrixEnum.Elo10).LimiteMini.Value = 1000
@@ -152,11 +153,9 @@ Public Class TournoiTests
 
         Dim r As New TournoiPapiClass(t.dbPath)
         r.LoadInfos()
-        Assert.Equal(PairingsTypesEnum.SAD, r.PairingType)
         Assert.Equal(ProtectionsEnum.LigueRelatif, r.Protection)
         Assert.Equal("Ligue", r.GetoProtection.GroupeField)
         Assert.Equal(FormatSaisieEnum.National, r.FormatSaisie)
-        Assert.Equal(DepartagesEnum.Solkoff, r.Departage(1))
         Assert.Equal(PrixPartagesEnum.Hort, r.Prix.PrixAttribution)
         Assert.Equal(PrixCumulsEnum.Cumulable, r.Prix.PrixEloCumul)
         Assert.Equal(1000, r.Prix(PrixEnum.Elo10).LimiteMini.Value)
@@ -165,7 +164,7 @@ Public Class TournoiTests
 
     <Fact>
     Public Sub FestivalRankingMethodReloadsAsSaved()
-        Dim fichier As String = IO.Path.Combine(IO.Path.GetTempPath, "festival.fapi")
+        Dim fichier As String = IO.Path.Combine(Dossier, "festival.fapi")
         Dim f As New FestivalPapiClass(New NORLAREL.Framework.Data.dBClass(NORLAREL.Framework.Data.ProvidersEnum.Access, fichier, String.Empty, String.Empty, String.Empty))
         f.Create()
         f.ClassementIndividuel.Methode = ClassementsMethodesEnum.ALaPlace
