@@ -1,5 +1,6 @@
 #!/usr/bin/env bash
-# Builds every part in order (001 -> 002 -> 004 -> 003, then the tests) and runs the tests under Mono.
+# Builds every part in order (001 -> 002 -> 004 -> 003, then the tests) and runs the tests under Mono,
+# on an Xvfb display (the grid tests make Windows Forms controls).
 set -eo pipefail
 cd "$(dirname "$0")"
 projects=(
@@ -17,7 +18,7 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.cons
 export MONO_IOMAP=all
 out=$(mktemp)
 set +e
-mono "$runner" tests/bin/Debug/Papi.Tests.dll -noappdomain -parallel none 2>&1 | tee "$out"
+xvfb-run -a mono "$runner" tests/bin/Debug/Papi.Tests.dll -noappdomain -parallel none 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
 set -e
 # The plain closing line: "N passed, N failed".
