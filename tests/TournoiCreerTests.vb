@@ -10,8 +10,6 @@ Public Class TournoiCreerTests
 
     <Fact>
     Public Sub NewTournamentSettingsAreSavedAndReloaded()
-        ' The program's dates are French (dd/MM/yyyy).
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, "creer.papi")
         Dim t As New TournoiPapiClass(New dBClass(ProvidersEnum.Access))
         t.Nom.SetFromString("Open d'été")
