@@ -53,9 +53,19 @@ Partial Public Class ZFormTournoiCreer
                     e.Cancel = True
                     Exit Sub
                 End If
-                ' The open tournament is closed before the saved file is opened again.
-                If Not Nouveau Then Trn.Close()
-                ZFormPapi.OuvrirManifestation(T.dbPath)
+                If Nouveau Then
+                    ZFormPapi.OuvrirManifestation(T.dbPath)
+                Else
+                    ' The open tournament is closed before the saved file is opened again. Its window
+                    ' is disabled while this dialog is shown, and Mono doesn't close a disabled window,
+                    ' so both wait until the dialog is gone.
+                    Dim Ancien As ZFormTournoi = Trn
+                    Dim Path As String = T.dbPath
+                    Trn.BeginInvoke(New MethodInvoker(Sub()
+                                                          Ancien.Close()
+                                                          ZFormPapi.OuvrirManifestation(Path)
+                                                      End Sub))
+                End If
             End If
 
         Catch ex As Exception
@@ -191,8 +201,9 @@ Partial Public Class ZFormTournoiCreer
         TextLieu.Text = T.Lieu.ToString
         TextArbitre.Text = T.Arbitre.ToString
         TextCadence.Text = T.Cadence.ToString
-        TextDateDebut.Text = T.DateDebut.ToString("dd/MM/yyyy")
-        TextDateFin.Text = T.DateFin.ToString("dd/MM/yyyy")
+        ' Dates are shown as they are read back, in the current culture's short form.
+        TextDateDebut.Text = T.DateDebut.ToShortDateString
+        TextDateFin.Text = T.DateFin.ToShortDateString
         ComboDep1.SelectedValue = T.Departage(1)
         ComboDep2.SelectedValue = T.Departage(2)
         ComboDep3.SelectedValue = T.Departage(3)
@@ -222,13 +233,13 @@ Partial Public Class ZFormTournoiCreer
         TextInscriptionDefaut.Text = T.Inscription.Defaut.ToString
         TextInscriptionJeune.Text = T.Inscription.Jeune.ToString
         TextInscriptionTitre.Text = T.Inscription.Titre.ToString
-        TextInscriptionDateMajoration.Text = T.Inscription.MajorationLe.ToString("dd/MM/yyyy")
+        TextInscriptionDateMajoration.Text = T.Inscription.MajorationLe.ToString("d")
         TextInscriptionMajoreeDefaut.Text = T.Inscription.MajoreeDefaut.ToString
         TextInscriptionMajoreeJeune.Text = T.Inscription.MajoreeJeune.ToString
         TextInscriptionMajoreeTitre.Text = T.Inscription.MajoreeTitre.ToString
         '
         For z As Integer = 1 To 24
-            SetChamp("TextDateRd" & z.ToString("00"), T.Rondes(z).RdDate.ToDateOrTime)
+            SetChamp("TextDateRd" & z.ToString("00"), T.Rondes(z).RdDate.ToDateOrTime(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern))
         Next
         '
         ComboClubMethode.SelectedValue = T.ClassementParClub.Methode
