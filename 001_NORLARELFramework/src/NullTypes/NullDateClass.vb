@@ -98,7 +98,7 @@ Public Class NullDateClass
                 ' A time is appended only when the hour is non-zero, so a value at 00:30 prints as
                 ' a date alone.
                 If zValue.Hour <> 0 Then
-                    format = format & " hh:mm"
+                    format = format & " HH:mm"
                 End If
 
                 Return Me.ToString(format)
