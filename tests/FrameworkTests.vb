@@ -26,4 +26,11 @@ Public Class FrameworkTests
         Assert.Equal("'0612345678'", t.ToDb)
     End Sub
 
+    <Fact>
+    Public Sub DateOrTimeShowsAnAfternoonHour()
+        Dim d As New NullDateClass
+        d.Value = New DateTime(2026, 7, 14, 14, 30, 0)
+        Assert.Equal("14/07/2026 14:30", d.ToDateOrTime.Replace(".", "/").Replace("-", "/"))
+    End Sub
+
 End Class
