@@ -279,11 +279,11 @@ Public Class PartieBaseClass
 	ReadOnly Property IsPlayed() As Boolean Implements IRonde.IsPlayed
 		Get
 			Select Case zRes
-				Case Resultat.ResEnum.PapiGain, Resultat.ResEnum.PapiNulle, Resultat.ResEnum.PapiDefaite
+				Case Resultat.ResEnum.PapiGain, Resultat.ResEnum.PapiDefaite
 					Return True
-				Case Resultat.ResEnum.PapiGainForfait
-					' A forfeit result counts as played for the side that received it. It does
-					' not count for the side whose state is Forfait.
+				Case Resultat.ResEnum.PapiGainForfait, Resultat.ResEnum.PapiNulle
+					' A forfeit result or a draw counts as played for the side that received it. It
+					' does not count for the side whose state is Forfait: that is a joker point.
 					Return Me.zState <> PairingColor.PairingStateEnum.Forfait
 				Case Else
 					Return False
