@@ -450,7 +450,7 @@ Public Class TournoiPapiClass
             sql = sql & "Rd" & (Rd + 1).ToString("00") & "Cl='B'"
             sql = sql & ", Rd" & (Rd + 1).ToString("00") & "Adv=[Rd" & Rd.ToString("00") & "Adv]"
 
-            sql = sql & " WHERE Rd" & Rd.ToString("00") & "Cl='N'"
+            sql = sql & " WHERE Rd" & Rd.ToString("00") & "Cl='N' AND Ref<>1" ' l'exempt (Ref 1) ne rejoue pas, comme plus bas
 
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
