@@ -408,6 +408,8 @@ Partial Public Class ZFormTournoi
     End Sub
     Private Sub ComboFiltre_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboFiltre.SelectedIndexChanged
         If Not Me.TournoiPapi Is Nothing Then
+            ' Relus, pour filtrer sur ce que la grille a écrit (Ok, droits, commentaire)
+            Me.TournoiPapi.LoadJoueurs()
             Me.GridJoueur_GetData()
         End If
     End Sub
