@@ -169,6 +169,12 @@ Partial Public Class ZFormPapi
         Me.MenuTournoiBaseJoueurs.Text = "&Base des Joueurs " & PapiClass.ShortCuts(ShortsCutsEnum.BaseJoueur).Texte
         Me.MenuTournoiBaseClubs.Text = "Base des &Clubs " & PapiClass.ShortCuts(ShortsCutsEnum.BaseClub).Texte
         Me.MenuTournoi_LastFiles()
+        ' Under Mono an open window shows a copy of this menu, merged with its own when it opened: the copy takes these texts
+        For Each copie As MenuItem In DirectCast(sender, MenuItem).MenuItems
+            For Each itm As MenuItem In Me.MenuTournoi.MenuItems
+                If copie IsNot itm AndAlso copie.MergeOrder = itm.MergeOrder Then copie.Text = itm.Text : copie.Visible = itm.Visible
+            Next
+        Next
     End Sub
 
     ' Affichage des derniers Fichiers dans le menu Fichier
@@ -243,6 +249,8 @@ Partial Public Class ZFormPapi
     ' Affichage de la fenetre des Options
     Private Sub MenuTournoiOptions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuTournoiOptions.Click
         ZFormOptions.ShowDialog()
+        ' A fresh form each time: its Load attaches the key, colour and font handlers once
+        ZFormOptions.Dispose()
     End Sub
 
     ' Menu Manifestation Nouvelle Manifestation
