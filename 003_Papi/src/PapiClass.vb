@@ -45,6 +45,7 @@ Public Class PapiClass
     Shared Sub New()
         Dim version() As String = Split(Application.ProductVersion, ".")
         PapiVersion = version(0) & "." & version(1)
+        ManifestationPapiClass.Styles = Styles
         Try
             ShortCuts.LoadFromReg()
             ZonesColor.LoadFromReg()

@@ -284,7 +284,7 @@ OUT:
         BorderSize.Value = ManifestationPapiClass.BorderSize
         EtiketNbrCols.Value = ManifestationPapiClass.EtiquettesNbrCols
         EtiketNbrLines.Value = ManifestationPapiClass.EtiquettesNbrLines
-        ComboCavaliers.Text = ManifestationPapiClass.CavalierFormat.ToString
+        ComboCavaliers.SelectedItem = PapiTools.Cavaliers.Item(ManifestationPapiClass.CavalierFormat)
 
         ' The stored value is used to look up the item, and SaveData stores the item's Index back.
         ' The lookup and Index must agree or the setting drifts on each save.

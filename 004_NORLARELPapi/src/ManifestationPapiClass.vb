@@ -461,6 +461,8 @@ Partial Public Class ManifestationPapiClass
 
     Public Shared Region As RegionsEnum = RegionsEnum.France
     Public Shared NetFormat As NetFormatsEnum = NetFormatsEnum.htm
+    ' The fonts of the lists (EnTetePage); the program hands in those of its Options
+    Public Shared Styles As New StylesPapi(String.Empty)
     Public Shared ShowFile As Boolean = True
 
     ''' <summary>
@@ -983,19 +985,19 @@ Partial Public Class ManifestationPapiClass
         sb.Append(vbCrLf)
         sb.Append("<style type=text/css>")
         sb.Append(vbCrLf)
-        sb.Append(" .papi_liste_c {font-family: Arial, Helvetica, sans-serif; font-size: 12px; font-weight: normal; color: #000000; background-color: #FFFFFF;}")
+        sb.Append(" .papi_liste_c {" & Styles(StylesEnum.BigFont).ToHtmlStyle & " color: #000000; background-color: #FFFFFF;}")
         sb.Append(vbCrLf)
-        sb.Append(" .papi_liste_f {font-family: Arial, Helvetica, sans-serif; font-size: 12px; font-weight: normal; color: #000000; background-color: #E0E0E0;}")
+        sb.Append(" .papi_liste_f {" & Styles(StylesEnum.BigFont).ToHtmlStyle & " color: #000000; background-color: #E0E0E0;}")
         sb.Append(vbCrLf)
-        sb.Append(" .papi_small_c {font-family: Arial, Helvetica, sans-serif; font-size: 10px; font-weight: normal; color: #000000; background-color: #FFFFFF;}")
+        sb.Append(" .papi_small_c {" & Styles(StylesEnum.SmallFont).ToHtmlStyle & " color: #000000; background-color: #FFFFFF;}")
         sb.Append(vbCrLf)
-        sb.Append(" .papi_small_f {font-family: Arial, Helvetica, sans-serif; font-size: 10px; font-weight: normal; color: #000000; background-color: #E0E0E0;}")
+        sb.Append(" .papi_small_f {" & Styles(StylesEnum.SmallFont).ToHtmlStyle & " color: #000000; background-color: #E0E0E0;}")
         sb.Append(vbCrLf)
-        sb.Append(" .papi_small_t {font-family: Arial, Helvetica, sans-serif; font-size: 10px; font-weight: bold; color: #000000; background-color: #FFFFFF;}")
+        sb.Append(" .papi_small_t {" & Styles(StylesEnum.SmallFont).ToHtmlStyle & " font-weight: bold; color: #000000; background-color: #FFFFFF;}")
         sb.Append(vbCrLf)
-        sb.Append(" .papi_liste_t {font-family: Arial, Helvetica, sans-serif; font-size: 12px; font-weight: bold; color: #000000; background-color: #FFFFFF;}")
+        sb.Append(" .papi_liste_t {" & Styles(StylesEnum.BigFont).ToHtmlStyle & " font-weight: bold; color: #000000; background-color: #FFFFFF;}")
         sb.Append(vbCrLf)
-        sb.Append(" .papi_titre {font-family: Arial, Helvetica, sans-serif; font-size: 18px; font-weight: bold; color: #000000; margin-bottom: 12px; border: thin none; background-color: #FFFFFF;}")
+        sb.Append(" .papi_titre {" & Styles(StylesEnum.Titre).ToHtmlStyle & " color: #000000; margin-bottom: 12px; border: thin none; background-color: #FFFFFF;}")
         sb.Append(vbCrLf)
         sb.Append(" .papi_titre_big {font-family: Arial, Helvetica, sans-serif; font-size: 24pt; font-weight: bold;}")
         sb.Append(vbCrLf)
