@@ -542,6 +542,8 @@ Partial Public Class ZFormPapi
             ' CheckFile throws for every rejected file, and the Catch shows its message. Nothing
             ' is opened in that case.
             CheckFile(TournoiPath)
+            ' The window, and the recent files, keep the full path that CheckFile compares
+            TournoiPath = IO.Path.GetFullPath(TournoiPath)
 
             ' Anything that is not .PAPI opens as a festival. This relies on CheckFile having
             ' already rejected every extension except .PAPI and .FAPI.
