@@ -21,6 +21,7 @@ Public Class ZFormAPropos
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-
+        ' Ouvre l'adresse affichée après "Site Internet : "
+        Process.Start(LinkLabel1.Text.Substring(LinkLabel1.LinkArea.Start))
     End Sub
 End Class

@@ -332,6 +332,11 @@ Partial Public Class ZFormPapi
         Me.LayoutMdi(MdiLayout.TileVertical)
     End Sub
 
+    ' Menu Aide Sommaire : l'aide du programme, comme le bouton Aide de la barre d'outils
+    Private Sub MenuAideSommaire_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuAideSommaire.Click
+        Help.ShowHelp(Me, "Papi.chm", HelpNavigator.Index)
+    End Sub
+
     ' Menu Aide A Propos
     Private Sub MenuAideAPropos_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuAideAPropos.Click
         ' Creation de La Form A Propos

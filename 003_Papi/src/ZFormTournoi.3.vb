@@ -598,6 +598,169 @@ Partial Public Class ZFormTournoi
         TournoiPapi.LoadJoueurs()
         TournoiPapi.ListeStatistiques()
     End Sub
+    Private Sub MenuListesFichesCompletes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesFichesCompletes.Click
+        ListesFiches(ManifestationPapiClass.FichesFormatEnum.Tournoi)
+    End Sub
+    Private Sub MenuListesFichesFIDE_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesFichesFIDE.Click
+        ListesFiches(ManifestationPapiClass.FichesFormatEnum.Fide)
+    End Sub
+    Private Sub MenuListesFichesAppariements_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesFichesAppariements.Click
+        ListesFiches(ManifestationPapiClass.FichesFormatEnum.Pairing)
+    End Sub
+    Public Sub ListesFiches(ByVal ficheFormat As ManifestationPapiClass.FichesFormatEnum)
+        TournoiPapi.LoadJoueurs()
+        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TournoiPapi.ListesFiches(ficheFormat)
+    End Sub
+    Private Sub MenuListesPerfsFIDE_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesPerfsFIDE.Click
+        Dim r As Integer = CalculerRondeListe()
+        TournoiPapi.Joueurs.CalculerPerfsFide(r)
+        TournoiPapi.ListePerfsFide(r)
+    End Sub
+
+#End Region
+#Region " EXPORT "
+
+    Private Sub MenuExport_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExport.Popup
+        ' paramétrer en fonction de la cadence : fichiers FIDE pour l'Elo, mise à jour par le Fide lent pour le rapide et le blitz
+        Select Case TournoiPapi.EloType
+            Case ElosTypesEnum.N
+                MenuExportFide.Visible = True
+                MenuExportFide1600.Visible = True
+                MenuExportMaJRapideNationalParFidelent.Visible = False
+            Case Else
+                MenuExportFide.Visible = False
+                MenuExportFide1600.Visible = False
+                MenuExportMaJRapideNationalParFidelent.Visible = True
+        End Select
+    End Sub
+    Private Sub MenuExportPGN_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExportPGN.Click
+        Try
+            TournoiPapi.LoadJoueurs()
+            TournoiPapi.ExportPgn(TournoiPapi.RondeActive)
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuExportElo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExportElo.Click
+        Try
+            ' Les joueurs sont numérotés dans l'ordre du classement
+            CalculerRondeListe()
+            TournoiPapi.ExportEloNORLAREL()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuExportFide_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExportFide.Click
+        Try
+            CalculerRondeListe()
+            TournoiPapi.ExportEloFide()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuExportFide1600_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExportFide1600.Click
+        Try
+            CalculerRondeListe()
+            TournoiPapi.ExportEloFide(1800)
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuExportMaJFide_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExportMaJFide.Click
+        Try
+            TournoiPapi.Joueurs.FideUpdate()
+            InitialiserRonde()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuExportMaJ_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExportMaJ.Click
+        Try
+            ' Mise à jour depuis la base de joueurs en cours (PapiClass.CurrentDb)
+            TournoiPapi.Joueurs.DataUpdate(PapiClass.CurrentDb)
+            InitialiserRonde()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+    Private Sub MenuExportMaJRapideNationalParFidelent_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExportMaJRapideNationalParFidelent.Click
+        Try
+            TournoiPapi.MaJRapideNationalParFidelent()
+            InitialiserRonde()
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+
+#End Region
+#Region " DIVERS "
+
+    Private Sub MenuDiversListePrix_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversListePrix.Click
+        TournoiPapi.ListePrix(False)
+    End Sub
+    Private Sub MenuDiversCalculPrix_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversCalculPrix.Click
+        ' Les prix suivent l'ordre du classement
+        CalculerRondeListe()
+        TournoiPapi.Prix.Calculer()
+        TournoiPapi.ListePrix(True)
+    End Sub
+    Private Sub MenuDiversRecus_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversRecus.Click
+        CalculerRondeListe()
+        TournoiPapi.Prix.Calculer()
+        TournoiPapi.ListeRecus()
+    End Sub
+    Private Sub MenuDiversCavaliers_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversCavaliers.Click
+        TournoiPapi.LoadJoueurs()
+        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TournoiPapi.ListeCavaliers()
+    End Sub
+    Private Sub MenuDiversEtiquettes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversEtiquettes.Click
+        TournoiPapi.LoadJoueurs()
+        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TournoiPapi.ListeEtiquettes()
+    End Sub
+    Private Sub MenuDiversNrTables_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversNrTables.Click
+        TournoiPapi.LoadJoueurs()
+        TournoiPapi.ListesNumeros()
+    End Sub
+    Private Sub MenuDiversPerfs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversPerfs.Click
+        TournoiPapi.LoadJoueurs()
+        TournoiPapi.Joueurs.EcrireMeilleuresPerfs(TournoiPapi.RondeActive)
+        TournoiPapi.ListeMeilleuresPerf(TournoiPapi.RondeActive)
+    End Sub
+    Private Sub MenuDiversTombola_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversTombola.Click
+        ListesTombola()
+    End Sub
+    ' Tirage au sort de l'ordre de tous les joueurs du tournoi, écrit dans baseTombola.html
+    Public Sub ListesTombola()
+        TournoiPapi.LoadJoueurs()
+        Dim Restants As New List(Of JoueurPapiClass)(TournoiPapi.Joueurs)
+        Dim Hasard As New Random
+        Dim sFilePath As String = TournoiPapi.GetBasePath & "Tombola.html"
+        Dim res As New IO.StreamWriter(sFilePath, False, System.Text.Encoding.Default)
+        res.WriteLine(TournoiPapi.EnTetePage(-1))
+        res.WriteLine("<div align=center>")
+        res.WriteLine("<table width=" & ManifestationPapiClass.LargeurPage.ToString & " cellpadding=2 cellspacing=0 style=border-collapse:collapse;>")
+        res.WriteLine(" <tr class=papi_titre>")
+        res.WriteLine("  <td colspan=3 align=center>" & TournoiPapi.Nom.ToString & "<br />" & "Tombola" & "</td>")
+        res.WriteLine(" </tr>")
+        ' Chaque tirage prend un joueur au hasard parmi ceux qui restent
+        For i As Integer = 1 To TournoiPapi.Joueurs.Count
+            Dim Jr As JoueurPapiClass = Restants(Hasard.Next(Restants.Count))
+            Restants.Remove(Jr)
+            res.WriteLine(" <tr class=papi_liste_" & Jr.GetLineColor(ManifestationPapiClass.WithLignesGrisees, i - 1) & ">")
+            res.WriteLine("  <td class=papi_r>" & i.ToString & "</td>")
+            res.WriteLine("  <td class=papi_l>" & Jr.NomComplet & "</td>")
+            res.WriteLine("  <td class=papi_l>" & Jr.GetClub.Nom & "</td>")
+            res.WriteLine(" </tr>")
+        Next
+        res.WriteLine("</table>")
+        res.WriteLine("</div>")
+        res.WriteLine(TournoiPapi.PiedPage())
+        res.Close()
+        Process.Start(sFilePath)
+    End Sub
 
 #End Region
 

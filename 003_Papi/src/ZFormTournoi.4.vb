@@ -127,6 +127,121 @@ Partial Public Class ZFormTournoi
         End Try
     End Sub
 
+    Private Sub MenuCtxJoueur_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueur.Popup
+        '--------------------------------------------------------------------------------------------------------------
+        Try
+            'Gestion des raccoucis clavier
+            MenuCtxJoueurCopier.Text = "Copier " & PapiClass.ShortCuts(ShortsCutsEnum.Copier).Texte
+            MenuCtxJoueurColler.Text = "Coller " & PapiClass.ShortCuts(ShortsCutsEnum.Coller).Texte
+            MenuCtxJoueurAjouter.Text = "Ajouter " & PapiClass.ShortCuts(ShortsCutsEnum.CreerJoueur).Texte
+            MenuCtxJoueurModifier.Text = "Modifier " & PapiClass.ShortCuts(ShortsCutsEnum.Modifier).Texte
+            MenuCtxJoueurSupprimer.Text = "Supprimer " & PapiClass.ShortCuts(ShortsCutsEnum.Supprimer).Texte
+            MenuCtxJoueurForfaitGeneral.Text = "Forfait Général " & PapiClass.ShortCuts(ShortsCutsEnum.Forfait).Texte
+            MenuCtxJoueurRappelerGeneral.Text = "Retour Définitif " & PapiClass.ShortCuts(ShortsCutsEnum.Rappeler).Texte
+            MenuCtxJoueurBlanc.Text = "Apparier Blancs " & PapiClass.ShortCuts(ShortsCutsEnum.ApparierBlanc).Texte
+            MenuCtxJoueurNoir.Text = "Apparier Noirs " & PapiClass.ShortCuts(ShortsCutsEnum.ApparierNoir).Texte
+            MenuCtxJoueurExempt.Text = "Apparier Exempt " & PapiClass.ShortCuts(ShortsCutsEnum.ApparierExempt).Texte
+            MenuCtxJoueurResGainForfait.Text = "Point Joker " & PapiClass.ShortCuts(ShortsCutsEnum.ResGainForfait).Texte
+            MenuCtxJoueurResNulleForfait.Text = "Demi point Joker " & PapiClass.ShortCuts(ShortsCutsEnum.ResNulleForfait).Texte
+            MenuCtxJoueurResNone.Text = "Annuler Joker " & PapiClass.ShortCuts(ShortsCutsEnum.ResNone).Texte
+
+            'validation ou non des menus enfants
+            ' Pasting follows the drop rule of GridJr_DragEnter: not back into the tournament the
+            ' players were copied from.
+            MenuCtxJoueurColler.Enabled = PapiClass.JoueursCopie.Count > 0 AndAlso _
+                Not (PapiClass.JoueursCopie.Proprietaire = ManifestationsTypesEnum.Tournoi AndAlso PapiClass.JoueursCopie.Db Is TournoiPapi.GetDb)
+            ' Round forfeits, manual pairing and joker points need an active round.
+            Dim ok As Boolean = TournoiPapi.RondeActive > 0
+            MenuCtxJoueurForfait.Enabled = ok
+            MenuCtxJoueurRappeler.Enabled = ok
+            MenuCtxJoueurBlanc.Enabled = ok
+            MenuCtxJoueurNoir.Enabled = ok
+            MenuCtxJoueurExempt.Enabled = ok
+            MenuCtxJoueurResGainForfait.Enabled = ok
+            MenuCtxJoueurResNulleForfait.Enabled = ok
+            MenuCtxJoueurResNone.Enabled = ok
+            MenuCtxJoueurBye.Enabled = ok
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub MenuCtxJoueurCopier_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueurCopier.Click
+        Try
+            JoueurCopier()
+        Catch ex As Exception
+            ZFormPapi.PanelJoueurCopie.Icon = Nothing
+            ZFormPapi.PanelJoueurCopie.Text = String.Empty
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub MenuCtxJoueurColler_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueurColler.Click
+        Try
+            JoueurColler()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub MenuCtxJoueurAjouter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueurAjouter.Click
+        Try
+            JoueurModifierFiche(0)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub MenuCtxJoueurModifier_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueurModifier.Click
+        Try
+            JoueurModifierFiche(GridJr.ReadSelectedRef)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub MenuCtxJoueurSupprimer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueurSupprimer.Click
+        Dim Ref(0) As Integer
+        Try
+            If Not GridJr.ReadSelectedRefs(Ref) Then Return
+            JoueurSupprimer(Ref)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub MenuCtxJoueurForfait_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueurForfait.Click
+        Dim Ref(0) As Integer
+        Try
+            If Not GridJr.ReadSelectedRefs(Ref) Then Return
+            JoueurForfait(Ref, TournoiPapi.RondeActive)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub MenuCtxJoueurForfaitGeneral_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueurForfaitGeneral.Click
+        Dim Ref(0) As Integer
+        Try
+            If Not GridJr.ReadSelectedRefs(Ref) Then Return
+            ' Round 0 withdraws the player from every round.
+            JoueurForfait(Ref, 0)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub MenuCtxJoueurRappelerGeneral_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuCtxJoueurRappelerGeneral.Click
+        Dim Ref(0) As Integer
+        Try
+            If Not GridJr.ReadSelectedRefs(Ref) Then Return
+            ' From the active round to the last one, as the Rappeler key does.
+            JoueurRappeler(Ref, TournoiPapi.RondeActive, 24)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
 #End Region
 
 #Region "Menu contextuel Pairing"

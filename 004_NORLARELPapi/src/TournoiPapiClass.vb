@@ -1895,7 +1895,7 @@ Public Class TournoiPapiClass
 
     Public Sub ListesNumeros()
 
-        Dim sFilePath As String = GetBasePath & "Pointage.html"
+        Dim sFilePath As String = GetBasePath & "Numeros.html"
         Dim res As IO.StreamWriter = New IO.StreamWriter(sFilePath, False, System.Text.Encoding.Default)
 
         res.WriteLine(EnTetePage(-1))
