@@ -1,0 +1,130 @@
+Imports NORLAREL.Basic
+Imports NORLAREL.Basic.Elo
+Imports NORLAREL.Basic.Resultat
+Imports NORLAREL.Papi
+Imports Xunit
+
+''' <summary>
+''' The lists and export files of the tournament window's menus, written through 004 as ZFormTournoi
+''' calls them, on a tournament made by TournoiPapiClass.Create with one paired and scored round:
+''' DURAND (2200) beats MARTIN (1800), PETIT (2000) and LEROY (1600) draw.
+''' </summary>
+Public Class ListesTests
+
+    Private Shared Function Tournoi(ByVal nom As String) As TournoiPapiClass
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ListesTests")
+        IO.Directory.CreateDirectory(dir)
+        Dim path As String = IO.Path.Combine(dir, nom & ".papi")
+        IO.File.Delete(path)
+        Dim t As New TournoiPapiClass(path)
+        t.Create()
+        Dim durand As Integer = AddJoueur(t, "DURAND", 2200)
+        Dim martin As Integer = AddJoueur(t, "MARTIN", 1800)
+        Dim petit As Integer = AddJoueur(t, "PETIT", 2000)
+        Dim leroy As Integer = AddJoueur(t, "LEROY", 1600)
+        Jouer(t, durand, martin, ResEnum.PapiGain)
+        Jouer(t, petit, leroy, ResEnum.PapiNulle)
+
+        ' As the window opens it and computes its lists (ZFormTournoi.CalculerRondeListe).
+        Dim opened As New TournoiPapiClass(path)
+        opened.LoadInfos()
+        opened.RondeActive = 1
+        opened.Joueurs.LoadAll()
+        opened.GetRondeActive.CalculerStatistiques()
+        opened.Joueurs.CalculerPoints(1)
+        opened.Joueurs.EcrireNumerosDappariements(1)
+        opened.CalculerClassement(1)
+        Return opened
+    End Function
+
+    Private Shared Function AddJoueur(ByVal t As TournoiPapiClass, ByVal nom As String, ByVal elo As Integer) As Integer
+        Dim jr As New JoueurPapiClass(t.Joueurs.Db, 0, ManifestationsTypesEnum.Tournoi)
+        jr.Nom = nom
+        jr.Prenom = "Jean"
+        jr.Elo.EloValeur = elo
+        jr.Elo.EloType = ElosTypesEnum.N
+        Return jr.DbInsert()
+    End Function
+
+    ' A board paired by hand and its result, as BoardApparierManuel and ValiderResultat write them.
+    Private Shared Sub Jouer(ByVal t As TournoiPapiClass, ByVal blanc As Integer, ByVal noir As Integer, ByVal res As ResEnum)
+        Dim b As New BoardPapiClass(t.GetDb)
+        b.Ronde = 1
+        b.JoueurBl.Id = blanc
+        b.JoueurNr.Id = noir
+        b.Apparier()
+        b.Result = Tools.ResultatsPapi(res)
+        b.EcrireResultat()
+    End Sub
+
+    ' The lists hand their file to the shell, which a test machine may lack: the file is the result.
+    Private Shared Function Lister(ByVal t As TournoiPapiClass, ByVal fichier As String, ByVal liste As Action) As String
+        Try
+            liste()
+        Catch ex As ComponentModel.Win32Exception
+        End Try
+        Return IO.File.ReadAllText(t.GetBasePath & fichier, Text.Encoding.Default)
+    End Function
+
+    Private Shared Sub AssertOrdre(ByVal texte As String, ByVal ParamArray noms As String())
+        For i As Integer = 1 To noms.Length - 1
+            Assert.True(texte.IndexOf(noms(i - 1)) >= 0 AndAlso texte.IndexOf(noms(i - 1)) < texte.IndexOf(noms(i)), noms(i - 1) & " avant " & noms(i))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub CrosstableAndStatisticsShowTheScoredRound()
+        Dim t As TournoiPapiClass = Tournoi("grille")
+        Dim ga As String = Lister(t, "Ga.html", Sub() t.ListeGrilleAmericaine(1))
+        Assert.Contains("Grille américaine après la ronde 1", ga)
+        AssertOrdre(ga, "DURAND", "PETIT", "MARTIN")
+
+        t.LoadJoueurs()
+        Dim stats As String = Lister(t, "Stats.html", Sub() t.ListeStatistiques())
+        Assert.Contains(": 1900</b>", stats)
+    End Sub
+
+    <Fact>
+    Public Sub PlayerCardsAndBestPerformancesCarryTheOpponents()
+        Dim t As TournoiPapiClass = Tournoi("fiches")
+        Dim fiches As String = Lister(t, "Fiches.html", Sub() t.ListesFiches(ManifestationPapiClass.FichesFormatEnum.Tournoi))
+        ' DURAND's card names MARTIN as his round 1 opponent.
+        AssertOrdre(fiches, "DURAND", "MARTIN")
+
+        t.Joueurs.EcrireMeilleuresPerfs(1)
+        Dim perfs As String = Lister(t, "Perfs.html", Sub() t.ListeMeilleuresPerf(1))
+        ' LEROY's draw against 400 points more is the best performance.
+        AssertOrdre(perfs, "LEROY", "DURAND")
+    End Sub
+
+    <Fact>
+    Public Sub RatingAndPgnExportsCarryTheResults()
+        Dim t As TournoiPapiClass = Tournoi("export")
+        ManifestationPapiClass.ShowFile = False
+        t.ExportEloFide()
+        Dim fide As String() = IO.File.ReadAllLines(t.GetBasePath & ".fide", Text.Encoding.Default)
+        Assert.Contains(fide, Function(l) l.StartsWith("001") AndAlso l.Contains("DURAND") AndAlso l.Contains(" 1.0 "))
+        Assert.Contains(fide, Function(l) l.StartsWith("001") AndAlso l.Contains("MARTIN") AndAlso l.Contains(" 0.0 "))
+
+        t.ExportEloNORLAREL()
+        Dim elo As String = IO.File.ReadAllText(t.GetBasePath & ".elo", Text.Encoding.Default)
+        Assert.Contains("Nombre de joueurs : 4", elo)
+
+        t.ExportPgn(1)
+        Dim pgn As String = IO.File.ReadAllText(t.GetBasePath & "01.pgn", Text.Encoding.Default)
+        Assert.Contains("[Result ""1-0""]", pgn)
+        Assert.Contains("[Result ""1/2-1/2""]", pgn)
+    End Sub
+
+    <Fact>
+    Public Sub TableNumbersLeaveTheCheckInList()
+        Dim t As TournoiPapiClass = Tournoi("numeros")
+        Lister(t, "Pointage.html", Sub() t.ListePointage())
+        ' 2 * (4 / 4 + 20) numbers for four players.
+        Dim numeros As String = Lister(t, "Numeros.html", Sub() t.ListesNumeros())
+        Assert.Contains(">42</h1>", numeros)
+        Assert.DoesNotContain(">43</h1>", numeros)
+        Assert.Contains("Liste de Pointage", IO.File.ReadAllText(t.GetBasePath & "Pointage.html", Text.Encoding.Default))
+    End Sub
+
+End Class
