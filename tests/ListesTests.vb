@@ -18,10 +18,16 @@ Public Class ListesTests
         IO.File.Delete(path)
         Dim t As New TournoiPapiClass(path)
         t.Create()
-        Dim durand As Integer = AddJoueur(t, "DURAND", 2200)
-        Dim martin As Integer = AddJoueur(t, "MARTIN", 1800)
-        Dim petit As Integer = AddJoueur(t, "PETIT", 2000)
-        Dim leroy As Integer = AddJoueur(t, "LEROY", 1600)
+        t.Nom.SetFromString("Open des listes")
+        t.EloType = ElosTypesEnum.N
+        t.NbrRondes = 5
+        t.DateDebut = New Date(2024, 5, 5)
+        t.DateFin = New Date(2024, 5, 5)
+        t.SaveInfos()
+        Dim durand As Integer = AddJoueur(t, 2, "DURAND", 2200)
+        Dim martin As Integer = AddJoueur(t, 3, "MARTIN", 1800)
+        Dim petit As Integer = AddJoueur(t, 4, "PETIT", 2000)
+        Dim leroy As Integer = AddJoueur(t, 5, "LEROY", 1600)
         Jouer(t, durand, martin, ResEnum.PapiGain)
         Jouer(t, petit, leroy, ResEnum.PapiNulle)
 
@@ -37,8 +43,9 @@ Public Class ListesTests
         Return opened
     End Function
 
-    Private Shared Function AddJoueur(ByVal t As TournoiPapiClass, ByVal nom As String, ByVal elo As Integer) As Integer
+    Private Shared Function AddJoueur(ByVal t As TournoiPapiClass, ByVal ref As Integer, ByVal nom As String, ByVal elo As Integer) As Integer
         Dim jr As New JoueurPapiClass(t.Joueurs.Db, 0, ManifestationsTypesEnum.Tournoi)
+        jr.RefNORLAREL = ref
         jr.Nom = nom
         jr.Prenom = "Jean"
         jr.Elo.EloValeur = elo
@@ -59,6 +66,7 @@ Public Class ListesTests
 
     ' The lists hand their file to the shell, which a test machine may lack: the file is the result.
     Private Shared Function Lister(ByVal t As TournoiPapiClass, ByVal fichier As String, ByVal liste As Action) As String
+        IO.File.Delete(t.GetBasePath & fichier)
         Try
             liste()
         Catch ex As ComponentModel.Win32Exception
@@ -76,8 +84,11 @@ Public Class ListesTests
     Public Sub CrosstableAndStatisticsShowTheScoredRound()
         Dim t As TournoiPapiClass = Tournoi("grille")
         Dim ga As String = Lister(t, "Ga.html", Sub() t.ListeGrilleAmericaine(1))
-        Assert.Contains("Grille américaine après la ronde 1", ga)
-        AssertOrdre(ga, "DURAND", "PETIT", "MARTIN")
+        Assert.Contains("Open des listes<br />Grille américaine après la ronde 1", ga)
+        ' Rows in standings order, the drawn pair between the winner and the loser; DURAND's row shows
+        ' his win with White against number 4, MARTIN.
+        AssertOrdre(ga, "<b>DURAND Jean</b>", "+&nbsp;&nbsp;4B", "<b>PETIT Jean</b>", "<b>MARTIN Jean</b>")
+        AssertOrdre(ga, "+&nbsp;&nbsp;4B", "<b>LEROY Jean</b>", "<b>MARTIN Jean</b>")
 
         t.LoadJoueurs()
         Dim stats As String = Lister(t, "Stats.html", Sub() t.ListeStatistiques())
@@ -88,13 +99,13 @@ Public Class ListesTests
     Public Sub PlayerCardsAndBestPerformancesCarryTheOpponents()
         Dim t As TournoiPapiClass = Tournoi("fiches")
         Dim fiches As String = Lister(t, "Fiches.html", Sub() t.ListesFiches(ManifestationPapiClass.FichesFormatEnum.Tournoi))
-        ' DURAND's card names MARTIN as his round 1 opponent.
-        AssertOrdre(fiches, "DURAND", "MARTIN")
+        ' DURAND's card, the first, names MARTIN as his round 1 opponent before PETIT's card starts.
+        AssertOrdre(fiches, "Jean DURAND", "MARTIN Jean", "Jean PETIT")
 
         t.Joueurs.EcrireMeilleuresPerfs(1)
         Dim perfs As String = Lister(t, "Perfs.html", Sub() t.ListeMeilleuresPerf(1))
         ' LEROY's draw against 400 points more is the best performance.
-        AssertOrdre(perfs, "LEROY", "DURAND")
+        AssertOrdre(perfs, "Meilleures performances", "LEROY Jean", "PETIT Jean", "400", "DURAND Jean")
     End Sub
 
     <Fact>
@@ -105,15 +116,20 @@ Public Class ListesTests
         Dim fide As String() = IO.File.ReadAllLines(t.GetBasePath & ".fide", Text.Encoding.Default)
         Assert.Contains(fide, Function(l) l.StartsWith("001") AndAlso l.Contains("DURAND") AndAlso l.Contains(" 1.0 "))
         Assert.Contains(fide, Function(l) l.StartsWith("001") AndAlso l.Contains("MARTIN") AndAlso l.Contains(" 0.0 "))
+        ' Round 1 takes the start date.
+        Assert.Contains(fide, Function(l) l.StartsWith("132") AndAlso l.EndsWith("  24/05/05"))
 
         t.ExportEloNORLAREL()
         Dim elo As String = IO.File.ReadAllText(t.GetBasePath & ".elo", Text.Encoding.Default)
         Assert.Contains("Nombre de joueurs : 4", elo)
 
+        ' As the PGN menu: players reloaded, boards numbered.
+        t.LoadJoueurs()
         t.ExportPgn(1)
         Dim pgn As String = IO.File.ReadAllText(t.GetBasePath & "01.pgn", Text.Encoding.Default)
         Assert.Contains("[Result ""1-0""]", pgn)
         Assert.Contains("[Result ""1/2-1/2""]", pgn)
+        Assert.Contains("[Round ""1.1""]", pgn)
     End Sub
 
     <Fact>

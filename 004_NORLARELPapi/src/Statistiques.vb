@@ -104,7 +104,7 @@ Public Class StatistiquesCollection
     ''' Renders a title row, an optional row giving the number of distinct keys, one row per tally
     ''' with a positive count, and a blank spacer row. An empty list renders nothing.
     ''' </summary>
-    ReadOnly Property GetStatsHtml(ByVal cpt As Integer) As String
+    Default Shadows ReadOnly Property GetStatsHtml(ByVal cpt As Integer) As String
         Get
             If Me.Count < 1 Then Return String.Empty
             Dim str As New StringBuilder
