@@ -7,7 +7,7 @@ Imports Xunit
 ''' <summary>
 ''' The lists and export files of the tournament window's menus, written through 004 as ZFormTournoi
 ''' calls them, on a tournament made by TournoiPapiClass.Create with one paired and scored round:
-''' DURAND (2200) beats MARTIN (1800), PETIT (2000) and LEROY (1600) draw.
+''' DURAND (2200) beats MARTIN (1800 FIDE), PETIT (2000) and LEROY (1600) draw.
 ''' </summary>
 Public Class ListesTests
 
@@ -25,7 +25,7 @@ Public Class ListesTests
         t.DateFin = New Date(2024, 5, 5)
         t.SaveInfos()
         Dim durand As Integer = AddJoueur(t, 2, "DURAND", 2200)
-        Dim martin As Integer = AddJoueur(t, 3, "MARTIN", 1800)
+        Dim martin As Integer = AddJoueur(t, 3, "MARTIN", 1800, ElosTypesEnum.F)
         Dim petit As Integer = AddJoueur(t, 4, "PETIT", 2000)
         Dim leroy As Integer = AddJoueur(t, 5, "LEROY", 1600)
         Jouer(t, durand, martin, ResEnum.PapiGain)
@@ -43,13 +43,13 @@ Public Class ListesTests
         Return opened
     End Function
 
-    Private Shared Function AddJoueur(ByVal t As TournoiPapiClass, ByVal ref As Integer, ByVal nom As String, ByVal elo As Integer) As Integer
+    Private Shared Function AddJoueur(ByVal t As TournoiPapiClass, ByVal ref As Integer, ByVal nom As String, ByVal elo As Integer, Optional ByVal eloType As ElosTypesEnum = ElosTypesEnum.N) As Integer
         Dim jr As New JoueurPapiClass(t.Joueurs.Db, 0, ManifestationsTypesEnum.Tournoi)
         jr.RefNORLAREL = ref
         jr.Nom = nom
         jr.Prenom = "Jean"
         jr.Elo.EloValeur = elo
-        jr.Elo.EloType = ElosTypesEnum.N
+        jr.Elo.EloType = eloType
         Return jr.DbInsert()
     End Function
 
@@ -74,9 +74,12 @@ Public Class ListesTests
         Return IO.File.ReadAllText(t.GetBasePath & fichier, Text.Encoding.Default)
     End Function
 
+    ' Each text is found after the one before it.
     Private Shared Sub AssertOrdre(ByVal texte As String, ByVal ParamArray noms As String())
-        For i As Integer = 1 To noms.Length - 1
-            Assert.True(texte.IndexOf(noms(i - 1)) >= 0 AndAlso texte.IndexOf(noms(i - 1)) < texte.IndexOf(noms(i)), noms(i - 1) & " avant " & noms(i))
+        Dim pos As Integer = -1
+        For Each nom As String In noms
+            pos = texte.IndexOf(nom, pos + 1)
+            Assert.True(pos >= 0, nom & " à sa place")
         Next
     End Sub
 
@@ -99,9 +102,19 @@ Public Class ListesTests
     Public Sub PlayerCardsAndBestPerformancesCarryTheOpponents()
         Dim t As TournoiPapiClass = Tournoi("fiches")
         Dim fiches As String = Lister(t, "Fiches.html", Sub() t.ListesFiches(ManifestationPapiClass.FichesFormatEnum.Tournoi))
-        ' DURAND's card, the first, names MARTIN as his round 1 opponent before PETIT's card starts.
+        ' DURAND's card, the first, names MARTIN as his round 1 opponent before the next cards.
         AssertOrdre(fiches, "Jean DURAND", "MARTIN Jean", "Jean PETIT")
+        AssertOrdre(fiches, "MARTIN Jean", "Jean LEROY")
 
+        ' As the FIDE performances menu: players reloaded, only games against FIDE-rated opponents.
+        t.LoadJoueurs()
+        t.Joueurs.CalculerPerfsFide(1)
+        Dim fide As String = Lister(t, "Fide.html", Sub() t.ListePerfsFide(1))
+        ' DURAND: 1 point from 1 game, average 1800; PETIT: no FIDE-rated game.
+        AssertOrdre(fide, "DURAND Jean", "papi_r>1</td>", "papi_r>1</td>", "papi_r>1800</td>")
+        AssertOrdre(fide, "PETIT Jean", "papi_r>0</td>", "papi_r>0</td>", "papi_r>&nbsp;</td>")
+
+        t.LoadJoueurs()
         t.Joueurs.EcrireMeilleuresPerfs(1)
         Dim perfs As String = Lister(t, "Perfs.html", Sub() t.ListeMeilleuresPerf(1))
         ' LEROY's draw against 400 points more is the best performance.

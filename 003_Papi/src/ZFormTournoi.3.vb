@@ -613,7 +613,11 @@ Partial Public Class ZFormTournoi
         TournoiPapi.ListesFiches(ficheFormat)
     End Sub
     Private Sub MenuListesPerfsFIDE_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesPerfsFIDE.Click
-        Dim r As Integer = CalculerRondeListe()
+        ' Sur des joueurs rechargés : les départages écrivent aussi les totaux FIDE que CalculerPerfsFide complète
+        JoueurPapiClass.Rupture = ComboRupture.SelectedValue
+        TournoiPapi.LoadJoueurs()
+        Dim r As Integer = TournoiPapi.RondeActive
+        If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1
         TournoiPapi.Joueurs.CalculerPerfsFide(r)
         TournoiPapi.ListePerfsFide(r)
     End Sub
