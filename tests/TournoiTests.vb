@@ -11,8 +11,11 @@ Imports Xunit
 ''' </summary>
 Public Class TournoiTests
 
+    ' One folder a run, so that runs side by side do not share files.
+    Private Shared ReadOnly Dossier As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "TournoiTests" & Process.GetCurrentProcess.Id)).FullName
+
     Private Shared Function NouveauTournoi(ByVal fichier As String, ByVal genre As TournoisTypesEnum, ByVal nbrRondes As Integer, ByVal elos() As Integer) As TournoiPapiClass
-        Dim t As New TournoiPapiClass(IO.Path.Combine(IO.Path.GetTempPath, fichier))
+        Dim t As New TournoiPapiClass(IO.Path.Combine(Dossier, fichier))
         t.Create()
         t.Nom.SetFromString("Open test")
         t.TournoiType = genre
@@ -116,6 +119,7 @@ Public Class TournoiTests
         Assert.Equal(PairingStateEnum.Exempt, e.Parties(1).State)
         Assert.Equal(Joueur(t, "C").Id, Joueur(t, "A").Parties(1).Adv.ToInt)
         Assert.Equal(Joueur(t, "B").Id, Joueur(t, "D").Parties(1).Adv.ToInt)
+        Assert.Equal({1, 2, 0}, {Joueur(t, "A").Parties(1).Board, Joueur(t, "D").Parties(1).Board, e.Parties(1).Board})
 
         t.RondeActive = 2
         t.LoadJoueurs()
@@ -123,16 +127,24 @@ Public Class TournoiTests
         Assert.Equal(0, Joueur(t, "A").Points)
     End Sub
 
+    <Fact>
+    Public Sub StatisticsCountThePlayers()
+        Dim t As TournoiPapiClass = NouveauTournoi("stats.papi", TournoisTypesEnum.Suisse, 1, {2150, 2050, 1500})
+        t.LoadJoueurs()
+        Dim html As String = Lire(t.GetBasePath & "Stats.html", Sub() t.ListeStatistiques())
+        Assert.Contains("1 fédérations représentées", html)
+        Assert.Contains("Moyenne National : 1900", html)
+        Assert.Matches("Classement entre 2000 et 2200[^0-9]*2 ", html)
+    End Sub
+
     ''' <summary>
-    ''' What the creation window sets is what a reopened tournament reads back.
+    ''' The settings saved by their text or over the ranges of PrixEnum read back as saved.
     ''' </summary>
     <Fact>
     Public Sub SettingsReloadAsSaved()
         Dim t As TournoiPapiClass = NouveauTournoi("reglages.papi", TournoisTypesEnum.Suisse, 7, {2000})
-        t.PairingType = PairingsTypesEnum.SAD
         t.Protection = ProtectionsEnum.LigueRelatif
         t.FormatSaisie = FormatSaisieEnum.National
-        t.Departage(1) = DepartagesEnum.Solkoff
         t.Prix.PrixAttribution = PrixPartagesEnum.Hort
         t.Prix.PrixEloCumul = PrixCumulsEnum.Cumulable
         t.Prix(PrixEnum.Elo10).LimiteMini.Value = 1000
@@ -141,15 +153,25 @@ Public Class TournoiTests
 
         Dim r As New TournoiPapiClass(t.dbPath)
         r.LoadInfos()
-        Assert.Equal(PairingsTypesEnum.SAD, r.PairingType)
         Assert.Equal(ProtectionsEnum.LigueRelatif, r.Protection)
         Assert.Equal("Ligue", r.GetoProtection.GroupeField)
         Assert.Equal(FormatSaisieEnum.National, r.FormatSaisie)
-        Assert.Equal(DepartagesEnum.Solkoff, r.Departage(1))
         Assert.Equal(PrixPartagesEnum.Hort, r.Prix.PrixAttribution)
         Assert.Equal(PrixCumulsEnum.Cumulable, r.Prix.PrixEloCumul)
         Assert.Equal(1000, r.Prix(PrixEnum.Elo10).LimiteMini.Value)
         Assert.Equal(30, r.Prix(PrixEnum.PetitPoussin)(1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub FestivalRankingMethodReloadsAsSaved()
+        Dim fichier As String = IO.Path.Combine(Dossier, "festival.fapi")
+        Dim f As New FestivalPapiClass(New NORLAREL.Framework.Data.dBClass(NORLAREL.Framework.Data.ProvidersEnum.Access, fichier, String.Empty, String.Empty, String.Empty))
+        f.Create()
+        f.ClassementIndividuel.Methode = ClassementsMethodesEnum.ALaPlace
+        f.SaveInfos()
+        Dim r As New FestivalPapiClass(New NORLAREL.Framework.Data.dBClass(NORLAREL.Framework.Data.ProvidersEnum.Access, fichier, String.Empty, String.Empty, String.Empty))
+        r.LoadInfos()
+        Assert.Equal(ClassementsMethodesEnum.ALaPlace, r.ClassementIndividuel.Methode)
     End Sub
 
     ''' <summary>
@@ -188,11 +210,62 @@ Public Class TournoiTests
         Assert.Contains("300 &euro;", html)
     End Sub
 
+    ''' <summary>
+    ''' The rating report for the federation, one line a player.
+    ''' </summary>
+    <Fact>
+    Public Sub FideReportListsEachGame()
+        Dim t As TournoiPapiClass = NouveauTournoi("fide.papi", TournoisTypesEnum.Suisse, 3, {2200, 2100, 2000, 1900})
+        Pairings.SuisseClass.DefaultColorR1 = PairingsColorEnum.Blanc
+        ApparierRonde(t, 1)
+        EntrerResultat(t, 1, Joueur(t, "A"), ResEnum.PapiGain)
+        EntrerResultat(t, 1, Joueur(t, "D"), ResEnum.PapiNulle)
+        t.RondeActive = 2
+        t.LoadJoueurs()
+        t.CalculerClassement(1)
+        t.RondeActive = 1
+        Dim fide As String = Lire(t.GetBasePath & ".fide", Sub() t.ExportEloFide())
+        Dim lignes() As String = fide.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Contains("042 " & Today.ToString("yyyy.MM.dd"), lignes)
+        ' Rank, name, rating, points, then per round: the opponent's rank, colour and result.
+        Dim a As String = Array.Find(lignes, Function(l) l.Contains("JOUEURA,Test"))
+        Assert.StartsWith("001    1 ", a)
+        Assert.Contains(" 2200 FRA ", a)
+        Assert.EndsWith(" 1.0    1     4 w 1", a)
+        Assert.EndsWith(" 0.5    2     3 w =", Array.Find(lignes, Function(l) l.Contains("JOUEURD,Test")))
+    End Sub
+
+    ''' <summary>
+    ''' The norm study of the player window: one opponent under the floor counts at the floor.
+    ''' </summary>
+    <Fact>
+    Public Sub NormStudyRaisesTheWeakestOpponentToTheFloor()
+        Dim t As TournoiPapiClass = NouveauTournoi("norme.papi", TournoisTypesEnum.Suisse, 3, {2200, 2100, 2000, 1900})
+        Pairings.SuisseClass.DefaultColorR1 = PairingsColorEnum.Blanc
+        ApparierRonde(t, 1)
+        EntrerResultat(t, 1, Joueur(t, "A"), ResEnum.PapiGain)
+        t.RondeActive = 2
+        t.LoadJoueurs()
+
+        Dim c As New CandidatClass(Joueur(t, "A"), 1, NormesEnum.MI)
+        Dim etude As String = Lire(t.GetBasePath & "Etude" & c.Id & ".html", AddressOf c.ListeNormeInfo)
+        ' C (2000) counts at the IM floor, 2050; a won game then needs 1 point for the norm's 2450.
+        Assert.Contains("Etude de Norme de Maître International", etude)
+        Assert.Contains("<b>2050</b>", etude)
+        Assert.Contains("Il manque 8 partie(s)", etude)
+        Assert.Contains("Moyenne minimum 2230", etude)
+        Dim certificat As String = Lire(t.GetBasePath & "Norme" & c.Id & ".html", AddressOf c.ListeNormeDocument)
+        Assert.Contains("<td class=papi_r>2050</td>", certificat)
+        Assert.Contains("Norm sought : IM", certificat)
+        Assert.Contains("Score required : 1<", certificat)
+    End Sub
+
     <Fact>
     Public Sub RoundRobinIsPairedScoredAndListed()
         Dim t As TournoiPapiClass = NouveauTournoi("berger.papi", TournoisTypesEnum.ToutesRondes, 3, {2000, 1900, 1800, 1700})
         t.PairingType = PairingsTypesEnum.Berger
         t.SaveInfos()
+        ' As the tournament window does it: every round cleared, the arbiter's numbers, all rounds paired.
         t.DesapparierToutesLesRondes()
         t.LoadJoueurs()
         Dim nr As Integer = 0

@@ -84,14 +84,13 @@ Partial Public Class ManifestationPapiClass
 
     ''' <summary>
     ''' Creates an empty Access file at dbPath, replacing any existing file. Removable drives
-    ''' are rejected. The drive is taken from the first character of the path, so dbPath must
-    ''' start with a drive letter.
+    ''' are rejected. The drive is the root of the full path, so a relative path serves too.
     ''' </summary>
     Public Sub CreateDatabase()
         Dim AccessEngine As DAO.DBEngine = New DAO.DBEngine
         Dim NewDatabase As DAO.Database
         Dim di As IO.DriveInfo
-        di = New DriveInfo(dbPath.Substring(0, 1))
+        di = New DriveInfo(Path.GetPathRoot(Path.GetFullPath(dbPath)))
         If di.DriveType <> DriveType.Fixed Then
             Throw New Exception("Impossible de créer le Tournoi sur sun support Amovible")
         End If
@@ -248,8 +247,7 @@ Partial Public Class ManifestationPapiClass
         Me.SaveParametre(CMD, "Version", zVersion.ToDb)
         Me.SaveParametre(CMD, "NbrRondes", zNbrRondes.ToString())
 
-        ' Dates are written day first; GetDateInfo reads them back with CDate under the
-        ' current culture.
+        ' Dates are written day first, the form GetDateInfo reads first.
         Me.SaveParametre(CMD, "DateDebut", zDateDebut.ToString("dd/MM/yyyy"))
         Me.SaveParametre(CMD, "DateFin", zDateFin.ToString("dd/MM/yyyy"))
 
@@ -375,9 +373,11 @@ Partial Public Class ManifestationPapiClass
 
     Protected ReadOnly Property GetDateInfo(ByVal Key As String) As Date
         Get
-            ' Missing or unparsable values give Date.MinValue; parsing follows the current
-            ' culture.
+            ' Missing or unparsable values give Date.MinValue. The day-first form that
+            ' SaveAllparametres writes is read whatever the culture; other text follows it.
             If Me.zInfos.ContainsKey(Key) = False Then Return Date.MinValue
+            Dim d As Date
+            If Date.TryParseExact(Me.zInfos(Key), "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then Return d
             If IsDate(Me.zInfos(Key)) Then Return CDate(Me.zInfos(Key))
 
             Return Date.MinValue
