@@ -704,7 +704,7 @@ Public Class ZFormFestival
         Dim TrnPath As String
         TrnPath = Me.GridTrn.ReadSelectedField("Path")
         'si c'est un path relatif
-        If Not TrnPath.Substring(1, 1).Equals(":") Then TrnPath = IO.Path.GetDirectoryName(Me.DbPath) & "\" & TrnPath
+        If Not TrnPath.Substring(1, 1).Equals(":") And Not IO.Path.IsPathRooted(TrnPath) Then TrnPath = IO.Path.GetDirectoryName(Me.DbPath) & "\" & TrnPath
         ZFormPapi.OuvrirManifestation(TrnPath)
     End Sub
     Public Sub TournoiExporter()

@@ -82,12 +82,12 @@ Public Class InfoTournoiClass
     End Property
 
     ''' <summary>
-    ''' A path counts as absolute only when its second character is ':', as in "C:\...". Any other
-    ''' path is joined to defaultPath with a backslash.
+    ''' A path counts as absolute when its second character is ':', as in "C:\...", or when it is
+    ''' rooted. Any other path is joined to defaultPath with a backslash.
     ''' </summary>
     Default Public ReadOnly Property GetFullPath(ByVal defaultPath As String) As String
         Get
-            If zPath.Length > 0 AndAlso zPath.Substring(1, 1) = ":" Then
+            If zPath.Length > 0 AndAlso (zPath.Substring(1, 1) = ":" OrElse System.IO.Path.IsPathRooted(zPath)) Then
                 Return zPath
             End If
             Return defaultPath & "\" & zPath
