@@ -84,12 +84,19 @@ Public Class ZFormFestivalCreer
                 '--------------------------------------------------------------------------------------------------
                 ' Form actions
                 '--------------------------------------------------------------------------------------------------
-                If Not Nouveau Then
-                    Fst.Close()
+                If Nouveau Then
+                    ZFormPapi.OuvrirManifestation(F.dbPath)
+                Else
+                    ' The festival window is closed and its file opened again. The window is
+                    ' disabled while this dialog is shown, and Mono doesn't close a disabled
+                    ' window, so both wait until the dialog is gone.
+                    Dim Ancien As ZFormFestival = Fst
+                    Dim Path As String = F.dbPath
+                    Fst.BeginInvoke(New MethodInvoker(Sub()
+                                                          Ancien.Close()
+                                                          ZFormPapi.OuvrirManifestation(Path)
+                                                      End Sub))
                 End If
-                ' The event is reopened from its database path once saving has finished, whether
-                ' it was just created or edited.
-                ZFormPapi.OuvrirManifestation(F.dbPath)
             End If
 
         Catch ex As Exception
