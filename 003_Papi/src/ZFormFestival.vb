@@ -114,7 +114,7 @@ Public Class ZFormFestival
         Me.LastY = Me.Top
     End Sub
 
-    Private Sub Festival_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter
+    Private Sub Festival_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter, MyBase.Activated
         ' Points the shared player search at this form while it has focus.
         JoueurRecherche.Fst = Me
         JoueurRecherche.ObjAppel = ManifestationsTypesEnum.Festival

@@ -180,7 +180,7 @@ Partial Public Class ZFormTournoi
             Me.BufferCtrl = String.Empty
         End If
     End Sub
-    Private Sub ZFormTournoi_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
+    Private Sub ZFormTournoi_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter, Me.Activated
 
         ' Entering the form makes it the active tournament and sends player searches to it.
         ActiveTournoi = Me
