@@ -264,7 +264,8 @@ Namespace Objets.Joueur
 
         Public ReadOnly Property GetoCat() As CategorieClass
             Get
-                Return Tools.Categories(zCat)
+                ' Item(String) of the list hides its Item by enum: the key is the name of the category.
+                Return Tools.Categories(zCat.ToString)
             End Get
         End Property
 
