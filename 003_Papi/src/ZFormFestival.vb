@@ -114,7 +114,7 @@ Public Class ZFormFestival
         Me.LastY = Me.Top
     End Sub
 
-    Private Sub Festival_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter
+    Private Sub Festival_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter, MyBase.Activated
         ' Points the shared player search at this form while it has focus.
         JoueurRecherche.Fst = Me
         JoueurRecherche.ObjAppel = ManifestationsTypesEnum.Festival
@@ -704,7 +704,7 @@ Public Class ZFormFestival
         Dim TrnPath As String
         TrnPath = Me.GridTrn.ReadSelectedField("Path")
         'si c'est un path relatif
-        If Not TrnPath.Substring(1, 1).Equals(":") Then TrnPath = IO.Path.GetDirectoryName(Me.DbPath) & "\" & TrnPath
+        If Not TrnPath.Substring(1, 1).Equals(":") And Not IO.Path.IsPathRooted(TrnPath) Then TrnPath = IO.Path.GetDirectoryName(Me.DbPath) & "\" & TrnPath
         ZFormPapi.OuvrirManifestation(TrnPath)
     End Sub
     Public Sub TournoiExporter()
