@@ -81,17 +81,19 @@ Public Class ZFormFestival
         AddHandler Poubelle.DragLeave, AddressOf Me.GraficZone_DragLeave
         AddHandler Poubelle.DragDrop, AddressOf Me.GrafikZone_DragDrop
 
+        ' Each window gets its own lists. Combos of MDI windows bound to one shared list share a
+        ' currency manager, so a choice here would reach the other windows, closed ones included.
         ComboTri.ValueMember = "Index"
         ComboTri.DisplayMember = "Texte"
-        ComboTri.DataSource = PapiTools.TrisPapi
+        ComboTri.DataSource = New NORLAREL.Basic.Presentation.Tri.TrisNORLAREL
 
         ComboFiltre.ValueMember = "Index"
         ComboFiltre.DisplayMember = "Texte"
-        ComboFiltre.DataSource = PapiTools.FiltresPapi
+        ComboFiltre.DataSource = New NORLAREL.Papi.FiltresPapiCollection
 
         ComboRupture.ValueMember = "Index"
         ComboRupture.DisplayMember = "Texte"
-        ComboRupture.DataSource = PapiTools.RupturesPapi
+        ComboRupture.DataSource = New NORLAREL.Papi.RupturesPapiCollection
 
         ' Setting ComboFiltre.SelectedIndex raises SelectedIndexChanged while FestivalPapi is
         ' still Nothing, because Festival_Load creates it only after this method returns. The
