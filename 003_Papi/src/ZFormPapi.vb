@@ -492,7 +492,7 @@ Partial Public Class ZFormPapi
     ' Menu Manifestation Base des Joueurs
     Private Sub TournoiBaseJoueurs()
         JoueurRecherche.Visible = True
-        JoueurRecherche.Focus()
+        JoueurRecherche.Activate()
         JoueurRecherche.FiltrePrenom.Text = ""
         ' The existing name filter is selected so typing replaces it. The first-name filter is
         ' cleared.
@@ -504,7 +504,7 @@ Partial Public Class ZFormPapi
     ' Menu Manifestation Base des Clubs
     Private Sub TournoiBaseClubs()
         ZFormClubRecherche.Visible = True
-        ZFormClubRecherche.Focus()
+        ZFormClubRecherche.Activate()
         ZFormClubRecherche.FiltreCommune.Select(0, ZFormClubRecherche.FiltreCommune.Text.Length)
         ZFormClubRecherche.FiltreCommune.Focus()
 
