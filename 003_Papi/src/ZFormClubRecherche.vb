@@ -97,8 +97,8 @@ Public Class ZFormClubRecherche
             Case Papi.PapiClass.ShortCuts(ShortsCutsEnum.Ecrire).KeyCode
                 If My.Forms.ZFormJoueurModifier Is Nothing Then Exit Sub
                 My.Forms.ZFormJoueurModifier.TextClub.Text = Me.GridClub.ReadSelectedField("Nom")
-                My.Forms.ZFormJoueurModifier.ComboLigue.Text = Me.GridClub.ReadSelectedField("Ligue")
-                My.Forms.ZFormJoueurModifier.Focus()
+                My.Forms.ZFormJoueurModifier.ComboLigue.Text = NORLAREL.Basic.Tools.Ligues(Me.GridClub.ReadSelectedField("Ligue")).Texte
+                My.Forms.ZFormJoueurModifier.Activate()
                 My.Forms.ZFormJoueurModifier.TextClub.Focus()
 
         End Select
@@ -108,7 +108,7 @@ Public Class ZFormClubRecherche
     Private Sub XGrid_DblClick(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Forms.ZFormJoueurModifier Is Nothing Then Exit Sub
         My.Forms.ZFormJoueurModifier.TextClub.Text = Me.GridClub.ReadSelectedField("Nom")
-        My.Forms.ZFormJoueurModifier.Focus()
+        My.Forms.ZFormJoueurModifier.Activate()
         My.Forms.ZFormJoueurModifier.TextClub.Focus()
 
     End Sub
