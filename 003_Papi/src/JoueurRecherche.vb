@@ -359,7 +359,8 @@ Partial Public Class JoueurRecherche
 
     '****  joueur 
     Private Sub JoueurEditerFiche(ByVal RefJr As Integer)
-        ' ZFormJoueurModifier is reused; each call replaces the player it shows.
+        ' The card open for another player closes first, as from a tournament: its instance is then made anew.
+        ZFormJoueurModifier.Close()
         ZFormJoueurModifier.Joueur = New JoueurPapiClass(PapiClass.CurrentDb, RefJr, ManifestationsTypesEnum.Database)
         ZFormJoueurModifier.MdiParent = ZFormPapi
         ZFormJoueurModifier.Show()
