@@ -57,10 +57,10 @@ Public Class ZFormJoueurModifier
                 FillGridTournoi()
                 MenuEtude.Visible = True
                 MenuFiche.Visible = True
-                ' In a rapid tournament, studies and norm documents are enabled only from 9
-                ' rounds up, and only the rapid event enables the FIDE sheet. In other
+                ' In a tournament rated by Elo (N, "Elo"), studies and norm documents are enabled
+                ' only from 9 rounds up, and only such an event enables the FIDE sheet. In other
                 ' tournaments MenuNormes is not touched here and keeps its designer state.
-                If Trn.TournoiPapi.EloType = Elo.ElosTypesEnum.R Then
+                If Trn.TournoiPapi.EloType = Elo.ElosTypesEnum.N Then
                     NumericRapide.TabStop = False
                     If Trn.TournoiPapi.NbrRondes > 8 Then
                         MenuEtude.Enabled = True

@@ -1054,10 +1054,11 @@ Partial Public Class JoueurPapiClass
 
             For i As Integer = rdeDebut To rdeFin
                 If zParties(i).State = PairingStateEnum.Forfait Then
-                    ' A forfeit round whose result is not plain Forfait, such as joker points,
-                    ' stops the loop with an error. Rounds before it in the range have already
-                    ' been reinstated in memory.
-                    If zParties(i).Res <> ResEnum.PapiNone Then
+                    ' A forfeit round whose result gives points, such as joker points, stops the
+                    ' loop with an error; a double forfeit (no points, as the player card writes it
+                    ' before a recall) does not. Rounds before it in the range have already been
+                    ' reinstated in memory.
+                    If zParties(i).Res <> ResEnum.PapiNone AndAlso zParties(i).Res <> ResEnum.PapiDoubleForfait Then
                         Throw New Exception("Il faut d'abord annuler les points Jokers de la ronde " & i.ToString)
                     End If
                     zParties(i).EcrireReintegration()
