@@ -199,6 +199,11 @@ Public Class ZFormJoueurModifier
         If e.KeyCode = Keys.Delete Then CType(sender, ComboBox).SelectedIndex = -1
     End Sub
 
+    ' Any edit marks the card changed, so that closing without saving asks first (see Closing).
+    Private Sub Field_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextNrNORLAREL.TextChanged, TextRefNORLAREL.TextChanged, TextNom.TextChanged, TextPrenom.TextChanged, TextNeLe.TextChanged, TextFideCode.TextChanged, TextClub.TextChanged, TextTableFixe.TextChanged, TextInscriptionDu.TextChanged, TextInscriptionRegle.TextChanged, TextAdresse.TextChanged, TextCP.TextChanged, TextTel.TextChanged, TextEMail.TextChanged, TextCommentaire.TextChanged, CheckPointe.CheckStateChanged, NumericElo.ValueChanged, NumericRapide.ValueChanged, NumericBlitz.ValueChanged, ComboFederation.SelectedIndexChanged, ComboSexe.SelectedIndexChanged, ComboCat.SelectedIndexChanged, ComboFide.SelectedIndexChanged, ComboRapideFide.SelectedIndexChanged, ComboBlitzFide.SelectedIndexChanged, ComboFideTitre.SelectedIndexChanged, ComboAffType.SelectedIndexChanged, ComboLigue.SelectedIndexChanged
+        HasChanged = True
+    End Sub
+
     Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
         MustSave = True
         Me.Close()
