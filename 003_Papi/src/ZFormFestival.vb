@@ -741,6 +741,8 @@ Public Class ZFormFestival
             Trn.RondeActive = Trn.NbrRondes
             Trn.LoadJoueurs()
 
+            ' Loading counts the rounds before the active one; the last round counts too.
+            Trn.Joueurs.CalculerPoints(Trn.RondeActive)
             Trn.CalculerClassement(Trn.RondeActive)
             Me.FestivalPapi.Joueurs.ImportFrom(Trn.Joueurs, TrnInfo.Id)
         Next
