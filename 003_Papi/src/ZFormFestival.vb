@@ -332,9 +332,10 @@ Public Class ZFormFestival
     End Sub
     Private Sub ComboTournoi_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         ' Delete clears the selected tournament, and Jr_LeaveEdit then writes Nothing to that
-        ' field.
+        ' field. No index is set rather than no item: under Mono a bound combo given no item
+        ' takes its first one.
         If e.KeyCode <> Keys.Delete Then Exit Sub
-        CType(sender, Xceed.Grid.Editors.GridComboBox).SelectedItem = Nothing
+        CType(sender, Xceed.Grid.Editors.GridComboBox).SelectedIndex = -1
     End Sub
     Private Sub GridJr_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GridJr.MouseMove
         Try
