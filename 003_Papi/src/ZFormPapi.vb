@@ -169,6 +169,12 @@ Partial Public Class ZFormPapi
         Me.MenuTournoiBaseJoueurs.Text = "&Base des Joueurs " & PapiClass.ShortCuts(ShortsCutsEnum.BaseJoueur).Texte
         Me.MenuTournoiBaseClubs.Text = "Base des &Clubs " & PapiClass.ShortCuts(ShortsCutsEnum.BaseClub).Texte
         Me.MenuTournoi_LastFiles()
+        ' Under Mono an open window shows a copy of this menu, merged with its own when it opened: the copy takes these texts
+        For Each copie As MenuItem In DirectCast(sender, MenuItem).MenuItems
+            For Each itm As MenuItem In Me.MenuTournoi.MenuItems
+                If copie IsNot itm AndAlso copie.MergeOrder = itm.MergeOrder Then copie.Text = itm.Text : copie.Visible = itm.Visible
+            Next
+        Next
     End Sub
 
     ' Affichage des derniers Fichiers dans le menu Fichier
@@ -243,6 +249,8 @@ Partial Public Class ZFormPapi
     ' Affichage de la fenetre des Options
     Private Sub MenuTournoiOptions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuTournoiOptions.Click
         ZFormOptions.ShowDialog()
+        ' A fresh form each time: its Load attaches the key, colour and font handlers once
+        ZFormOptions.Dispose()
     End Sub
 
     ' Menu Manifestation Nouvelle Manifestation
@@ -332,6 +340,11 @@ Partial Public Class ZFormPapi
     ' Réorganiser les fenêtres à la Vertical
     Private Sub MenuFenetreVertical_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFenetreVertical.Click
         Me.LayoutMdi(MdiLayout.TileVertical)
+    End Sub
+
+    ' Menu Aide Sommaire : l'aide du programme, comme le bouton Aide de la barre d'outils
+    Private Sub MenuAideSommaire_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuAideSommaire.Click
+        Help.ShowHelp(Me, "Papi.chm", HelpNavigator.Index)
     End Sub
 
     ' Menu Aide A Propos
@@ -492,7 +505,7 @@ Partial Public Class ZFormPapi
     ' Menu Manifestation Base des Joueurs
     Private Sub TournoiBaseJoueurs()
         JoueurRecherche.Visible = True
-        JoueurRecherche.Focus()
+        JoueurRecherche.Activate()
         JoueurRecherche.FiltrePrenom.Text = ""
         ' The existing name filter is selected so typing replaces it. The first-name filter is
         ' cleared.
@@ -504,7 +517,7 @@ Partial Public Class ZFormPapi
     ' Menu Manifestation Base des Clubs
     Private Sub TournoiBaseClubs()
         ZFormClubRecherche.Visible = True
-        ZFormClubRecherche.Focus()
+        ZFormClubRecherche.Activate()
         ZFormClubRecherche.FiltreCommune.Select(0, ZFormClubRecherche.FiltreCommune.Text.Length)
         ZFormClubRecherche.FiltreCommune.Focus()
 
@@ -534,6 +547,8 @@ Partial Public Class ZFormPapi
             ' CheckFile throws for every rejected file, and the Catch shows its message. Nothing
             ' is opened in that case.
             CheckFile(TournoiPath)
+            ' The window, and the recent files, keep the full path that CheckFile compares
+            TournoiPath = IO.Path.GetFullPath(TournoiPath)
 
             ' Anything that is not .PAPI opens as a festival. This relies on CheckFile having
             ' already rejected every extension except .PAPI and .FAPI.

@@ -180,9 +180,10 @@ Partial Public Class ZFormTournoi
             Me.BufferCtrl = String.Empty
         End If
     End Sub
-    Private Sub ZFormTournoi_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
+    Private Sub ZFormTournoi_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter, Me.Activated
 
-        ' Entering the form makes it the active tournament and sends player searches to it.
+        ' Entering or activating the form (Mono gives an MDI child no Enter) makes it the active
+        ' tournament and sends player searches to it.
         ActiveTournoi = Me
 
         JoueurRecherche.Trn = Me
@@ -325,6 +326,20 @@ Partial Public Class ZFormTournoi
             Me.GridPairing_GetData()
         End If
         Me.InitialiserBarrEtat()
+        Me.RefaireMenuFusionne()
+    End Sub
+
+    ' Mono garde le menu fusionné d'une fenêtre MDI tel qu'à sa première activation : on lui fait
+    ' refaire pour qu'il montre l'état de la ronde (Windows le tient à jour de lui-même).
+    Private Sub RefaireMenuFusionne()
+        Const Prive As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
+        Dim f As Reflection.FieldInfo = GetType(Form).GetField("window_manager", Prive)
+        Dim wm As Object = Nothing
+        If f IsNot Nothing AndAlso Me.MdiParent IsNot Nothing Then wm = f.GetValue(Me)
+        If wm Is Nothing OrElse wm.GetType.GetField("merged_menu", Prive) Is Nothing Then Return
+        wm.GetType.GetField("merged_menu", Prive).SetValue(wm, Nothing)
+        ' puis la barre de menus de la fenêtre principale est redessinée
+        GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("RequestNCRecalc", Prive).Invoke(Nothing, New Object() {Me.MdiParent.Handle})
     End Sub
 
 #End Region
@@ -393,6 +408,8 @@ Partial Public Class ZFormTournoi
     End Sub
     Private Sub ComboFiltre_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboFiltre.SelectedIndexChanged
         If Not Me.TournoiPapi Is Nothing Then
+            ' Relus, pour filtrer sur ce que la grille a écrit (Ok, droits, commentaire)
+            Me.TournoiPapi.LoadJoueurs()
             Me.GridJoueur_GetData()
         End If
     End Sub
