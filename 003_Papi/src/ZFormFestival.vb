@@ -81,17 +81,19 @@ Public Class ZFormFestival
         AddHandler Poubelle.DragLeave, AddressOf Me.GraficZone_DragLeave
         AddHandler Poubelle.DragDrop, AddressOf Me.GrafikZone_DragDrop
 
+        ' Each window gets its own lists. Combos of MDI windows bound to one shared list share a
+        ' currency manager, so a choice here would reach the other windows, closed ones included.
         ComboTri.ValueMember = "Index"
         ComboTri.DisplayMember = "Texte"
-        ComboTri.DataSource = PapiTools.TrisPapi
+        ComboTri.DataSource = New NORLAREL.Basic.Presentation.Tri.TrisNORLAREL
 
         ComboFiltre.ValueMember = "Index"
         ComboFiltre.DisplayMember = "Texte"
-        ComboFiltre.DataSource = PapiTools.FiltresPapi
+        ComboFiltre.DataSource = New NORLAREL.Papi.FiltresPapiCollection
 
         ComboRupture.ValueMember = "Index"
         ComboRupture.DisplayMember = "Texte"
-        ComboRupture.DataSource = PapiTools.RupturesPapi
+        ComboRupture.DataSource = New NORLAREL.Papi.RupturesPapiCollection
 
         ' Setting ComboFiltre.SelectedIndex raises SelectedIndexChanged while FestivalPapi is
         ' still Nothing, because Festival_Load creates it only after this method returns. The
@@ -114,7 +116,7 @@ Public Class ZFormFestival
         Me.LastY = Me.Top
     End Sub
 
-    Private Sub Festival_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter
+    Private Sub Festival_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter, MyBase.Activated
         ' Points the shared player search at this form while it has focus.
         JoueurRecherche.Fst = Me
         JoueurRecherche.ObjAppel = ManifestationsTypesEnum.Festival
@@ -330,9 +332,10 @@ Public Class ZFormFestival
     End Sub
     Private Sub ComboTournoi_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         ' Delete clears the selected tournament, and Jr_LeaveEdit then writes Nothing to that
-        ' field.
+        ' field. No index is set rather than no item: under Mono a bound combo given no item
+        ' takes its first one.
         If e.KeyCode <> Keys.Delete Then Exit Sub
-        CType(sender, Xceed.Grid.Editors.GridComboBox).SelectedItem = Nothing
+        CType(sender, Xceed.Grid.Editors.GridComboBox).SelectedIndex = -1
     End Sub
     Private Sub GridJr_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GridJr.MouseMove
         Try
@@ -704,7 +707,7 @@ Public Class ZFormFestival
         Dim TrnPath As String
         TrnPath = Me.GridTrn.ReadSelectedField("Path")
         'si c'est un path relatif
-        If Not TrnPath.Substring(1, 1).Equals(":") Then TrnPath = IO.Path.GetDirectoryName(Me.DbPath) & "\" & TrnPath
+        If Not TrnPath.Substring(1, 1).Equals(":") And Not IO.Path.IsPathRooted(TrnPath) Then TrnPath = IO.Path.GetDirectoryName(Me.DbPath) & "\" & TrnPath
         ZFormPapi.OuvrirManifestation(TrnPath)
     End Sub
     Public Sub TournoiExporter()
@@ -739,6 +742,8 @@ Public Class ZFormFestival
             Trn.RondeActive = Trn.NbrRondes
             Trn.LoadJoueurs()
 
+            ' Loading counts the rounds before the active one; the last round counts too.
+            Trn.Joueurs.CalculerPoints(Trn.RondeActive)
             Trn.CalculerClassement(Trn.RondeActive)
             Me.FestivalPapi.Joueurs.ImportFrom(Trn.Joueurs, TrnInfo.Id)
         Next

@@ -57,10 +57,10 @@ Public Class ZFormJoueurModifier
                 FillGridTournoi()
                 MenuEtude.Visible = True
                 MenuFiche.Visible = True
-                ' In a rapid tournament, studies and norm documents are enabled only from 9
-                ' rounds up, and only the rapid event enables the FIDE sheet. In other
+                ' In a tournament rated by Elo (N, "Elo"), studies and norm documents are enabled
+                ' only from 9 rounds up, and only such an event enables the FIDE sheet. In other
                 ' tournaments MenuNormes is not touched here and keeps its designer state.
-                If Trn.TournoiPapi.EloType = Elo.ElosTypesEnum.R Then
+                If Trn.TournoiPapi.EloType = Elo.ElosTypesEnum.N Then
                     NumericRapide.TabStop = False
                     If Trn.TournoiPapi.NbrRondes > 8 Then
                         MenuEtude.Enabled = True
@@ -197,6 +197,11 @@ Public Class ZFormJoueurModifier
         ' Delete clears the selection. This handler is attached only to the title, licence and
         ' league combos in Initialiser.
         If e.KeyCode = Keys.Delete Then CType(sender, ComboBox).SelectedIndex = -1
+    End Sub
+
+    ' Any edit marks the card changed, so that closing without saving asks first (see Closing).
+    Private Sub Field_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextNrNORLAREL.TextChanged, TextRefNORLAREL.TextChanged, TextNom.TextChanged, TextPrenom.TextChanged, TextNeLe.TextChanged, TextFideCode.TextChanged, TextClub.TextChanged, TextTableFixe.TextChanged, TextInscriptionDu.TextChanged, TextInscriptionRegle.TextChanged, TextAdresse.TextChanged, TextCP.TextChanged, TextTel.TextChanged, TextEMail.TextChanged, TextCommentaire.TextChanged, CheckPointe.CheckStateChanged, NumericElo.ValueChanged, NumericRapide.ValueChanged, NumericBlitz.ValueChanged, ComboFederation.SelectedIndexChanged, ComboSexe.SelectedIndexChanged, ComboCat.SelectedIndexChanged, ComboFide.SelectedIndexChanged, ComboRapideFide.SelectedIndexChanged, ComboBlitzFide.SelectedIndexChanged, ComboFideTitre.SelectedIndexChanged, ComboAffType.SelectedIndexChanged, ComboLigue.SelectedIndexChanged
+        HasChanged = True
     End Sub
 
     Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
