@@ -89,17 +89,19 @@ Partial Public Class ZFormTournoi
         AddHandler Me.Cafe.DragLeave, AddressOf GraficZone_DragLeave
         AddHandler Me.Cafe.DragDrop, AddressOf GrafikZone_DragDrop
 
+        ' Chaque fenêtre a ses listes : sous Mono, des fenêtres MDI liées à une même liste partagent
+        ' sa position, et le choix fait dans l'une passerait aux autres.
         Me.ComboTri.ValueMember = "Index"
         Me.ComboTri.DisplayMember = "Texte"
-        Me.ComboTri.DataSource = PapiTools.TrisPapi
+        Me.ComboTri.DataSource = New NORLAREL.Basic.Presentation.Tri.TrisNORLAREL
 
         Me.ComboFiltre.ValueMember = "Index"
         Me.ComboFiltre.DisplayMember = "Texte"
-        Me.ComboFiltre.DataSource = PapiTools.FiltresPapi
+        Me.ComboFiltre.DataSource = New FiltresPapiCollection
 
         Me.ComboRupture.ValueMember = "Index"
         Me.ComboRupture.DisplayMember = "Texte"
-        Me.ComboRupture.DataSource = PapiTools.RupturesPapi
+        Me.ComboRupture.DataSource = New RupturesPapiCollection
 
         Dim Li As New List(Of String)
         Li.Add("Points")
