@@ -59,9 +59,10 @@ Partial Public Class ZFormPairing
 
     Private Sub PairingForm_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.SizeChanged
 
-        ' The width is fixed and the height only grows. Setting them here raises SizeChanged
-        ' again, but the second pass changes nothing.
-        Me.Width = MIN_WIDTH
+        ' The width is fixed, wide enough for the buttons however the system font scales them,
+        ' and the height only grows. Setting them here raises SizeChanged again, but the second
+        ' pass changes nothing.
+        Me.Width = Max(MIN_WIDTH, CmdAnnuler.Right + Me.Width - Me.ClientSize.Width + 4)
         Me.Height = Max(Me.Height, MIN_HEIGHT)
         ' At the minimum height of 552, the panel gets 552 - 184 = 368 and the bottom row sits at
         ' 552 - 50 = 502, matching the designer layout.

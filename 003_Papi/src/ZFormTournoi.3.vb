@@ -304,7 +304,7 @@ Partial Public Class ZFormTournoi
         Catch ex As System.Exception
             ' An aborted pairing thread shows no message. Other errors are shown from the pairing
             ' thread itself.
-            If ex.Message = "Le thread a été abandonné." Then
+            If TypeOf ex Is ThreadAbortException Then
             Else
                 MessageBox.Show(ex.Message)
             End If
