@@ -786,9 +786,10 @@ Public Class ZFormFestival
     End Sub
 
     'Evènements menu Tournoi
-    Private Sub MenuTournoi_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuTournoi.Popup
+    Private Sub MenuTournoi_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuTournoi.Popup, MyBase.Activated
         Me.MenuTournoiCreerJoueur.Text = "Créer un &Joueur " & PapiClass.ShortCuts(ShortsCutsEnum.CreerJoueur).Texte
         ZFormPapi.MenuTournoi_LastFiles()
+        ZFormTournoi.RefaireMenuFusionne(Me)
     End Sub
     Private Sub MenuTournoiEditer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuTournoiEditer.Click
         ZFormFestivalCreer.Nouveau = False

@@ -328,22 +328,22 @@ Partial Public Class ZFormTournoi
             Me.GridPairing_GetData()
         End If
         Me.InitialiserBarrEtat()
-        Me.RefaireMenuFusionne()
+        RefaireMenuFusionne(Me)
     End Sub
 
     ' Mono garde le menu fusionné d'une fenêtre MDI (et celui de la fenêtre agrandie) tel qu'à sa
     ' première activation : on les lui fait refaire pour qu'ils montrent l'état de la ronde (Windows
     ' le tient à jour de lui-même).
-    Private Sub RefaireMenuFusionne()
+    Friend Shared Sub RefaireMenuFusionne(ByVal fenetre As Form)
         Const Prive As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
         Dim f As Reflection.FieldInfo = GetType(Form).GetField("window_manager", Prive)
         Dim wm As Object = Nothing
-        If f IsNot Nothing AndAlso Me.MdiParent IsNot Nothing Then wm = f.GetValue(Me)
+        If f IsNot Nothing AndAlso fenetre.MdiParent IsNot Nothing Then wm = f.GetValue(fenetre)
         If wm Is Nothing OrElse wm.GetType.GetField("merged_menu", Prive) Is Nothing Then Return
         wm.GetType.GetField("merged_menu", Prive).SetValue(wm, Nothing)
         If wm.GetType.GetField("maximized_menu", Prive) IsNot Nothing Then wm.GetType.GetField("maximized_menu", Prive).SetValue(wm, Nothing)
         ' puis la barre de menus de la fenêtre principale est redessinée
-        GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("RequestNCRecalc", Prive).Invoke(Nothing, New Object() {Me.MdiParent.Handle})
+        GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("RequestNCRecalc", Prive).Invoke(Nothing, New Object() {fenetre.MdiParent.Handle})
     End Sub
 
 #End Region
