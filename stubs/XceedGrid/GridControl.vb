@@ -626,7 +626,9 @@ Public Class GridControl
 
     Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
         MyBase.OnKeyPress(e)
-        If Not e.Handled AndAlso Not Char.IsControl(e.KeyChar) AndAlso CurrentColumn IsNot Nothing AndAlso Not CurrentColumn.ReadOnly Then
+        ' A check box cell toggles on Space only: other keys stay with the grid's own key handlers.
+        If Not e.Handled AndAlso Not Char.IsControl(e.KeyChar) AndAlso CurrentColumn IsNot Nothing AndAlso Not CurrentColumn.ReadOnly _
+            AndAlso (e.KeyChar = " "c OrElse CurrentColumn.DataType IsNot GetType(Boolean)) Then
             e.Handled = True
             BeginCellEdit(If(e.KeyChar = " "c, Nothing, CStr(e.KeyChar)))
         End If
