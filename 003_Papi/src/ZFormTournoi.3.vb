@@ -69,9 +69,10 @@ Partial Public Class ZFormTournoi
         End Try
 
     End Sub
-    Private Sub MenuTournoi_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoi.Popup
+    Private Sub MenuTournoi_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoi.Popup, MyBase.Activated
         MenuTournoiCreerJoueur.Text = "Créer un &Joueur " & ShortCuts(ShortsCutsEnum.CreerJoueur).Texte
         ZFormPapi.MenuTournoi_LastFiles()
+        RefaireMenuFusionne(Me)
     End Sub
     Private Sub MenuTournoiEditer_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTournoiEditer.Click
         ' The shared creation form is reused here for editing this tournament rather than creating
