@@ -390,6 +390,8 @@ Public Class GridControl
         ' An edit ends before the click moves the current cell; a refused value keeps it.
         If mEditor IsNot Nothing AndAlso Not CommitEditor() Then Return
         MyBase.OnMouseDown(e)
+        ' Mono's click doesn't focus the grid once a modal dialog has taken the focus from its form.
+        If Not Focused Then Focus()
     End Sub
 
     Protected Overrides Sub OnCellDoubleClick(ByVal e As DataGridViewCellEventArgs)
@@ -620,8 +622,9 @@ Public Class GridControl
         Return MyBase.ProcessDialogKey(keyData)
     End Function
 
+    ''' <summary>The focus leaving the editor ends the edit, but for a click on the grid: OnMouseDown ends it, once.</summary>
     Private Sub Editor_Leave(ByVal sender As Object, ByVal e As EventArgs)
-        If sender Is mEditor Then CommitEditor()
+        If sender Is mEditor AndAlso (MouseButtons = MouseButtons.None OrElse Not ClientRectangle.Contains(PointToClient(MousePosition))) Then CommitEditor()
     End Sub
 
     Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
