@@ -25,6 +25,7 @@ Public Class GridControl
     Private mEditor As Control
     Private mEditCell As Cell
     Private mLeaving As Boolean
+    Private mClickOnCurrent As Boolean
     Private ReadOnly mHooked As New List(Of Control)
 
     Public Sub New()
@@ -381,12 +382,15 @@ Public Class GridControl
             If GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False).Left + e.X - GetRowDisplayRectangle(e.RowIndex, False).Left < 14 Then
                 If Header.Group.Collapsed Then Header.Group.Expand() Else Header.Group.Collapse()
             End If
-        ElseIf Control.ModifierKeys = Keys.None Then
+        ElseIf Control.ModifierKeys = Keys.None AndAlso (mClickOnCurrent OrElse CurrentColumn.DataType Is GetType(Boolean)) Then
+            ' A click on the current cell edits it (a check box at once): a double-click elsewhere stays a double-click.
             BeginCellEdit(Nothing)
         End If
     End Sub
 
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        Dim Hit As HitTestInfo = HitTest(e.X, e.Y)
+        mClickOnCurrent = MyBase.CurrentCell IsNot Nothing AndAlso Hit.RowIndex = MyBase.CurrentCell.RowIndex AndAlso Hit.ColumnIndex = MyBase.CurrentCell.ColumnIndex
         ' An edit ends before the click moves the current cell; a refused value keeps it.
         If mEditor IsNot Nothing AndAlso Not CommitEditor() Then Return
         MyBase.OnMouseDown(e)
