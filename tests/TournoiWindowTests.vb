@@ -3,6 +3,8 @@ Imports NORLAREL.Basic.Elo
 Imports NORLAREL.Basic.PairingColor
 Imports NORLAREL.Basic.Resultat
 Imports NORLAREL.Papi
+Imports Papi
+Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
@@ -129,6 +131,27 @@ Public Class TournoiWindowTests
         planche.Apparier()
         t.LoadJoueurs()
         Assert.Equal(a.Id, Joueur(t, "E").Parties(2).Adv.ToInt)
+    End Sub
+
+    <Fact>
+    Public Sub EditingTheSettingsKeepsTheActiveRoundAndItsPoints()
+        Dim t As TournoiPapiClass = NouveauTournoi("editer.papi", 6)
+        Apparier(t, 1)
+        Resultat(t, Joueur(t, "A"), ResEnum.PapiGain)
+        ' Tournoi > Editer: the settings form reads the window's live tournament.
+        Dim fenetre As New ZFormTournoi
+        fenetre.TournoiPapi = t
+        Using f As New ZFormTournoiCreer
+            GetType(ZFormTournoiCreer).GetField("Trn", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, fenetre)
+            GetType(ZFormTournoiCreer).GetMethod("TournoiCreer_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f, EventArgs.Empty})
+        End Using
+        Assert.Equal(1, t.RondeActive)
+        t.Joueurs.LoadAll()
+        t.Joueurs.CalculerPoints(t.RondeActive)
+        Assert.Equal(2, Joueur(t, "A").Points)
+        Dim rouvert As New TournoiPapiClass(t.dbPath)
+        rouvert.LoadInfos()
+        Assert.Equal(1, rouvert.RondeActive)
     End Sub
 
 End Class

@@ -181,7 +181,9 @@ Partial Public Class ZFormTournoiCreer
             Me.Text = "Création d'un Tournoi"
         Else
             ' Only an existing tournament is loaded from its file. A new one keeps the values set
-            ' by its constructor.
+            ' by its constructor. Its window writes the active round only when disposed, so the
+            ' round is saved first, and LoadInfos doesn't read an older one back.
+            T.SaveRondeActive()
             T.LoadInfos()
             Me.Text = T.Nom.ToString
             For Each s As String In T.LoadClubs()
