@@ -89,6 +89,37 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub ListsAlternateGreyRowsOnlyWithTheOption()
+        Using f As New ZFormOptions
+            f.Show()
+            f.LignesGrisees.Checked = False
+            f.CmdOk.PerformClick()
+        End Using
+        Try
+            Dim t As New TournoiPapiClass(IO.Path.Combine(IO.Path.GetTempPath, "options-grisees.papi"))
+            t.Create()
+            For Each nom As String In {"ALPHA", "BRAVO"}
+                Dim jr As New JoueurPapiClass(t.GetDb, 0, ManifestationsTypesEnum.Tournoi)
+                jr.Nom = nom
+                jr.RefNORLAREL = Asc(nom)
+                jr.dbSave()
+            Next
+            t.LoadInfos()
+            t.LoadJoueurs()
+            Try
+                t.ListeClassement(1)
+            Catch ex As System.ComponentModel.Win32Exception
+                ' The list is handed to the shell once written; there is none here.
+            End Try
+            Dim html As String = IO.File.ReadAllText(t.GetBasePath & "Cl.html", System.Text.Encoding.Default)
+            Assert.Contains("class=papi_liste_c>", html)
+            Assert.DoesNotContain("class=papi_liste_f>", html)
+        Finally
+            ManifestationPapiClass.LignesGrisees = True
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RecentFilesAreTheLastFourOpenedMostRecentFirst()
         For Each fichier As String In {"/t/a.papi", "/t/b.papi", "/t/c.fapi", "/t/d.papi", "/t/b.papi", "/t/e.papi"}
             PapiClass.LastFiles.Save(fichier)

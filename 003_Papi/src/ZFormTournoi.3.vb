@@ -754,7 +754,7 @@ Partial Public Class ZFormTournoi
         For i As Integer = 1 To TournoiPapi.Joueurs.Count
             Dim Jr As JoueurPapiClass = Restants(Hasard.Next(Restants.Count))
             Restants.Remove(Jr)
-            res.WriteLine(" <tr class=papi_liste_" & Jr.GetLineColor(ManifestationPapiClass.WithLignesGrisees, i - 1) & ">")
+            res.WriteLine(" <tr class=papi_liste_" & Jr.GetLineColor(ManifestationPapiClass.LignesGrisees, i - 1) & ">")
             res.WriteLine("  <td class=papi_r>" & i.ToString & "</td>")
             res.WriteLine("  <td class=papi_l>" & Jr.NomComplet & "</td>")
             res.WriteLine("  <td class=papi_l>" & Jr.GetClub.Nom & "</td>")

@@ -355,7 +355,7 @@ Public Class FestivalPapiClass
                 Call sW.WriteLine(" </tr>")
             End If
 
-            Call sW.WriteLine(" <tr class=papi_liste_" & Joueur.GetLineColor(ManifestationPapiClass.WithLignesGrisees) & ">")
+            Call sW.WriteLine(" <tr class=papi_liste_" & Joueur.GetLineColor(ManifestationPapiClass.LignesGrisees) & ">")
             Call sW.WriteLine("  <td class=papi_r>" & Joueur.GetNr.ToString() & "</td>")
             Call sW.WriteLine("  <td class=papi_r>" & Joueur.GetoTitre.ToHtml & "</td>")
             Call sW.WriteLine("  <td class=papi_l><b>" & Joueur.NomComplet & "</b></td>")

@@ -2696,7 +2696,7 @@ Partial Public Class JoueurPapiClass
 
         For rd = 1 To rd
             par = Parties(rd).AdvJr
-            retour.Append("        <tr class=papi_small_" & GetLineColor(ManifestationPapiClass.WithLignesGrisees, rd) & ">" & vbCrLf)
+            retour.Append("        <tr class=papi_small_" & GetLineColor(ManifestationPapiClass.LignesGrisees, rd) & ">" & vbCrLf)
             retour.Append("          <td>" & rd.ToString & "</td>" & vbCrLf)
             retour.Append("          <td>" & Parties(rd).GetoCl.ToString & "</td>" & vbCrLf)
             retour.Append("          <td>" & Parties(rd).GetRes.DisplayFiche & "</td>" & vbCrLf)

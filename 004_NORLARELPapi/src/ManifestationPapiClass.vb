@@ -535,7 +535,7 @@ Partial Public Class ManifestationPapiClass
                     End If
                     ' compteur feeds GetLineColor, so alternate shading counts only the rows
                     ' actually listed.
-                    sw.WriteLine(" <tr class=papi_liste_" & jr.GetLineColor(WithLignesGrisees, compteur) & ">")
+                    sw.WriteLine(" <tr class=papi_liste_" & jr.GetLineColor(LignesGrisees, compteur) & ">")
                     sw.WriteLine("  <td class=papi_r>" & jr.GetNr.ToString & "</td>")
                     sw.WriteLine("  <td class=papi_r>" & jr.GetoTitre.ToHtml & "</td>")
                     sw.WriteLine("  <td class=papi_l>" & jr.NomComplet & "</td>")
@@ -609,7 +609,7 @@ Partial Public Class ManifestationPapiClass
                     sw.WriteLine("  <td class=papi_l>" & colonneInfo & "</td>")
                     sw.WriteLine(" </tr>")
                 End If
-                sw.WriteLine(" <tr class=papi_liste_" & jr.GetLineColor(WithLignesGrisees, compteur) & ">")
+                sw.WriteLine(" <tr class=papi_liste_" & jr.GetLineColor(LignesGrisees, compteur) & ">")
                 sw.WriteLine("  <td class=papi_r>" & jr.Id.ToString & "</td>")
                 sw.WriteLine("  <td class=papi_r>" & jr.NrNORLAREL.ToHtml & "</td>")
                 sw.WriteLine("  <td class=papi_l>" & jr.NomComplet & "</td>")

@@ -769,7 +769,7 @@ Public Class TournoiPapiClass
         For Each j In zJoueurs
             Dim Adv As JoueurPapiClass = j.Parties(rd).AdvJr
             If j.Parties(rd).IsApparie Then
-                res.WriteLine(" <tr class=papi_small_" & j.GetLineColor(WithLignesGrisees, InfoPair) & ">")
+                res.WriteLine(" <tr class=papi_small_" & j.GetLineColor(LignesGrisees, InfoPair) & ">")
                 res.WriteLine("  <td class=papi_r>" & j.GetoTitre.ToHtml & "</td>")
                 res.WriteLine("  <td class=papi_l>" & j.NomComplet & "</td>")
                 res.WriteLine("  <td class=papi_r>" & j.GetRating.Description & "</td>")
@@ -873,7 +873,7 @@ Public Class TournoiPapiClass
             For Each j In zJoueurs
                 Dim Adv As JoueurPapiClass = j.Parties(rd).AdvJr
                 If j.Parties(rd).Cl = PairingsColorEnum.Blanc And (Not Adv Is Nothing) Then
-                    res.WriteLine(" <tr class=papi_liste_" & j.GetLineColor(WithLignesGrisees, InfoPair) & ">")
+                    res.WriteLine(" <tr class=papi_liste_" & j.GetLineColor(LignesGrisees, InfoPair) & ">")
                     res.WriteLine("  <td class=papi_r>" & j.Parties(rd).GetBoardFixe.ToString & "</td>")
                     res.WriteLine("  <td class=papi_c>" & j.GetPtfHtml & "</td>")
                     If hasPts Then
@@ -1156,7 +1156,7 @@ Public Class TournoiPapiClass
                 res.WriteLine(" </tr>")
             End If
 
-            res.WriteLine(" <tr class=papi_liste_" & joueur.GetLineColor(WithLignesGrisees, -1) & ">")
+            res.WriteLine(" <tr class=papi_liste_" & joueur.GetLineColor(LignesGrisees, -1) & ">")
             res.WriteLine("  <td class=papi_r>" & joueur.GetNr.ToString & "</td>")
 
             If Not CHR Then
@@ -1272,7 +1272,7 @@ Public Class TournoiPapiClass
                 res.WriteLine(" </tr>")
             End If
 
-            res.WriteLine(" <tr class=papi_small_" & joueur.GetLineColor(WithLignesGrisees, i) & ">")
+            res.WriteLine(" <tr class=papi_small_" & joueur.GetLineColor(LignesGrisees, i) & ">")
             res.WriteLine("  <td class=papi_r>" & joueur.GetNr.ToString & "</td>")
             res.WriteLine("  <td class=papi_r>" & joueur.GetoTitre.ToHtml & "</td>")
             If GrillesDynamiques Then
@@ -1492,7 +1492,7 @@ Public Class TournoiPapiClass
                 res.WriteLine(" </tr>")
             End If
 
-            res.WriteLine(" <tr class=papi_liste_" & joueur.GetLineColor(WithLignesGrisees, i) & ">")
+            res.WriteLine(" <tr class=papi_liste_" & joueur.GetLineColor(LignesGrisees, i) & ">")
             res.WriteLine("  <td class=papi_r>" & joueur.Id.ToString & "</td>")
             res.WriteLine("  <td class=papi_r>" & joueur.GetoTitre.ToHtml & "</td>")
             res.WriteLine("  <td class=papi_l>" & joueur.NomComplet & "</td>")
@@ -1700,7 +1700,7 @@ Public Class TournoiPapiClass
         i = 1
         For Each j As JoueurPapiClass In zJoueurs
             If j.Parties(rd).IsPlayed Then
-                res.WriteLine(" <tr class=papi_liste_" & j.GetLineColor(WithLignesGrisees, i) & ">")
+                res.WriteLine(" <tr class=papi_liste_" & j.GetLineColor(LignesGrisees, i) & ">")
                 res.WriteLine("  <td class=papi_r>" & j.GetNr.ToString & "</td>")
                 res.WriteLine("  <td class=papi_l>" & j.NomComplet & "</td>")
                 res.WriteLine("  <td class=papi_r>" & j.GetRating.EloValeur.ToString & "</td>")
