@@ -12,6 +12,19 @@ Partial Public Class ZFormOptions
 
         ' The lists must be bound before LoadData selects items in them.
         ZFormOptions_Initialize()
+        Dim itmA, itm As Control
+        ' Handlers go only one GroupBox deep; controls nested further are not tracked.
+        For Each tab As TabPage In TabOptions.TabPages
+            For Each itm In tab.Controls
+                If itm.GetType.Name = "GroupBox" Then
+                    For Each itmA In itm.Controls
+                        InitializeControlChanged(itmA)
+                    Next
+                Else
+                    InitializeControlChanged(itm)
+                End If
+            Next
+        Next
         LoadData()
         ' Cleared last so the dialog opens with no pending edits.
         HasChanged = False
@@ -184,6 +197,22 @@ Partial Public Class ZFormOptions
 
     Private Sub Field_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
         HasChanged = True
+    End Sub
+
+    Private Sub InitializeControlChanged(ByVal c As Control)
+        ' Matching is by exact type name, so subclasses of these controls are not tracked.
+        Select Case c.GetType.Name
+            Case "TextBox"
+                AddHandler DirectCast(c, TextBox).TextChanged, AddressOf Field_Changed
+            Case "CheckBox"
+                AddHandler DirectCast(c, CheckBox).CheckStateChanged, AddressOf Field_Changed
+            Case "NumericUpDown"
+                AddHandler DirectCast(c, NumericUpDown).ValueChanged, AddressOf Field_Changed
+            Case "ComboBox"
+                AddHandler DirectCast(c, ComboBox).SelectedIndexChanged, AddressOf Field_Changed
+            Case "Button"
+                AddHandler DirectCast(c, Button).TextChanged, AddressOf Field_Changed
+        End Select
     End Sub
 
     Private Sub CmdKb_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
