@@ -123,6 +123,40 @@ Public Class BaseTests
         Assert.Equal(PairingStateEnum.Forfait, t.Joueurs.Find(Function(j) j.Nom.ToString = "BRAVO").Parties(2).State)
     End Sub
 
+    ' A tournament player's card as the tournament window opens it, checked as its save checks it
+    ' (CheckIntegrity); the message box of a refusal is closed as it opens.
+    Private Shared Function FicheAcceptee(ByVal t As TournoiPapiClass, ByVal elo As Integer, ByVal eloType As ElosTypesEnum, ByVal rapide As Integer, ByVal rapideType As ElosTypesEnum) As Boolean
+        Dim jr As New JoueurPapiClass(t.GetDb, 0, ManifestationsTypesEnum.Tournoi)
+        jr.Nom = "ALPHA"
+        jr.RefNORLAREL = elo + rapide
+        jr.Elo.EloValeur = elo : jr.Elo.EloType = eloType
+        jr.Rapide.EloValeur = rapide : jr.Rapide.EloType = rapideType
+        Using fiche As New Papi.ZFormJoueurModifier, minuteur As New Windows.Forms.Timer With {.Interval = 100}
+            fiche.Joueur = New JoueurPapiClass(t.GetDb, jr.DbInsert(), ManifestationsTypesEnum.Tournoi)
+            fiche.Show()
+            AddHandler minuteur.Tick, Sub()
+                                          For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToArray
+                                              If f IsNot fiche Then f.Close()
+                                          Next
+                                      End Sub
+            minuteur.Start()
+            Return CBool(GetType(Papi.ZFormJoueurModifier).GetMethod("CheckIntegrity", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fiche, Nothing))
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The player card's checks of a rating against its type: an estimated rating ends in 9, and a
+    ''' FIDE rapid rating is not under 1000.
+    ''' </summary>
+    <Fact>
+    Public Sub CardRefusesRatingsThatDoNotFitTheirType()
+        Dim t As New TournoiPapiClass(IO.Path.Combine(IO.Path.GetTempPath, "base-fiche.papi"))
+        t.Create()
+        Assert.True(FicheAcceptee(t, 1859, ElosTypesEnum.E, 1200, ElosTypesEnum.F))
+        Assert.False(FicheAcceptee(t, 1850, ElosTypesEnum.E, 1200, ElosTypesEnum.F))
+        Assert.False(FicheAcceptee(t, 1859, ElosTypesEnum.E, 900, ElosTypesEnum.F))
+    End Sub
+
     ''' <summary>
     ''' The norm rules on a nine-round round robin: the counts of rated, titled and foreign opponents
     ''' and federations, the titles that count for each norm, and the score each norm requires.

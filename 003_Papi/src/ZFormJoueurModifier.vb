@@ -420,7 +420,7 @@ Public Class ZFormJoueurModifier
                     R.Cells("AdvElo").Value = J.GetRating.EloValeur
                     R.Cells("AdvFede").Value = CType(J.Federation, System.Enum).ToString
                 End If
-                R.Cells("Res").Value = zJoueur.Parties(I).GetRes.DisplayIndiv
+                R.Cells("Res").Value = zJoueur.Parties(I).GetRes.Display
             Next
 
             ' A blank row is added after the 24 rounds.
@@ -656,14 +656,14 @@ Public Class ZFormJoueurModifier
             If NumericElo.Value = 0 Then NumericElo.Value = NumericRapide.Value
             ' A code starting with "T" skips the Elo-type and foreign-player checks below.
             If TextNrNORLAREL.Text.Length > 0 AndAlso TextNrNORLAREL.Text.Substring(0, 1) = "T" Then Return True
-            If NumericElo.Value < 1000 And ComboFide.Text = "F" Then Throw New Exception("Type de Elo et Elo incompatibles")
+            If NumericElo.Value < 1000 And CType(ComboFide.SelectedItem, Elo.EloTypeClass).Index = Elo.ElosTypesEnum.F Then Throw New Exception("Type de Elo et Elo incompatibles")
             ' An "E" rating must end in 9. For example 1509 passes and 1500 fails.
-            If NumericElo.Value Mod 10 <> 9 And ComboFide.Text = "E" Then Throw New Exception("Type de Elo et Elo incompatibles")
+            If NumericElo.Value Mod 10 <> 9 And CType(ComboFide.SelectedItem, Elo.EloTypeClass).Index = Elo.ElosTypesEnum.E Then Throw New Exception("Type de Elo et Elo incompatibles")
             ' Below 1000, only type "P" is accepted.
             If NumericElo.Value < 1000 And ComboFide.Text <> "P" Then Throw New Exception("Type de Elo et Elo incompatibles")
 
-            If NumericRapide.Value < 1000 And ComboRapideFide.Text = "F" Then Throw New Exception("Type de Elo et Elo incompatibles")
-            If NumericBlitz.Value < 1000 And ComboBlitzFide.Text = "F" Then Throw New Exception("Type de Elo et Elo incompatibles")
+            If NumericRapide.Value < 1000 And CType(ComboRapideFide.SelectedItem, Elo.EloTypeClass).Index = Elo.ElosTypesEnum.F Then Throw New Exception("Type de Elo et Elo incompatibles")
+            If NumericBlitz.Value < 1000 And CType(ComboBlitzFide.SelectedItem, Elo.EloTypeClass).Index = Elo.ElosTypesEnum.F Then Throw New Exception("Type de Elo et Elo incompatibles")
 
             ' Any federation other than "France" requires a valid birth date and a FIDE code
             ' of at least 6 characters.
