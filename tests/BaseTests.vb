@@ -61,6 +61,31 @@ Public Class BaseTests
     End Sub
 
     ''' <summary>
+    ''' A club found in the club base and taken into the card of a player of the base, as the club
+    ''' window and the card do, is his club once the card is saved and read again.
+    ''' </summary>
+    <Fact>
+    Public Sub ClubTakenIntoACardOfTheBaseIsKept()
+        Dim db As dBClass = Base("base-club.mdb")
+        Dim club As New DbCommandClass(db, "CLUB", "Ref")
+        club("NrNORLAREL") = "C00202" : club("Nom") = "Cercle de Caluire" : club("Commune") = "Caluire" : club("Ligue") = "ARA"
+        club.ExecuteInsert()
+        Dim clubs As New ClubsBaseCollection(db)
+        clubs.LoadPapiByCommune("Caluire")
+
+        Dim fiche As New JoueurPapiClass(db, 2, ManifestationsTypesEnum.Database)
+        fiche.DbLoad()
+        fiche.GetClub.Id = clubs(0).Id
+        fiche.GetClub.Nom = clubs(0).Nom
+        fiche.GetClub.Ligue = clubs(0).Ligue
+        fiche.dbSave(False)
+
+        Dim relu As New JoueurPapiClass(db, 2, ManifestationsTypesEnum.Database)
+        relu.DbLoad()
+        Assert.Equal("Cercle de Caluire", relu.GetClub.Nom)
+    End Sub
+
+    ''' <summary>
     ''' Registration from the base: copied as JoueurRecherche does (the base's players by their refs),
     ''' pasted as the tournament window does (a new row of the tournament), then read back with his
     ''' base data, his category among them.

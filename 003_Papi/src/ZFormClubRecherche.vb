@@ -16,8 +16,7 @@ Public Class ZFormClubRecherche
         Me.FiltreCommune.BackColor = Papi.PapiClass.ZonesColor(ZonesColorEnum.SearchBackColor).Cl
         Me.FiltreCommune.ForeColor = Papi.PapiClass.ZonesColor(ZonesColorEnum.SearchForeColor).Cl
 
-        ' Créer la collection et la grille
-        Clubs = New NORLAREL.Objets.Club.ClubsBaseCollection(Papi.PapiClass.CurrentDb)
+        ' Créer la grille
         Me.GridClub_Initialiser()
         Me.PanelClub.Controls.Add(GridClub)
 
@@ -82,6 +81,8 @@ Public Class ZFormClubRecherche
         ' An empty filter is ignored and the grid keeps its previous results.
         If Me.FiltreCommune.Text.Length = 0 Then Exit Sub
 
+        ' Each search loads a new collection from the base current at that moment.
+        Me.Clubs = New NORLAREL.Objets.Club.ClubsBaseCollection(Papi.PapiClass.CurrentDb)
         Me.Clubs.LoadPapiByCommune(Me.FiltreCommune.Text)
         Me.GridClub_GetData()
         Me.GridClub.Focus()
@@ -89,7 +90,8 @@ Public Class ZFormClubRecherche
     End Sub
 
     ''' <summary>
-    ''' The Ecrire shortcut copies the club name and league. A double-click copies only the name.
+    ''' The Ecrire shortcut copies the club name and league, a double-click only the name; both give
+    ''' the card's player the club's ref, which saving writes.
     ''' </summary>
     Private Sub XGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Select Case e.KeyCode
@@ -98,6 +100,7 @@ Public Class ZFormClubRecherche
                 If My.Forms.ZFormJoueurModifier Is Nothing Then Exit Sub
                 My.Forms.ZFormJoueurModifier.TextClub.Text = Me.GridClub.ReadSelectedField("Nom")
                 My.Forms.ZFormJoueurModifier.ComboLigue.Text = NORLAREL.Basic.Tools.Ligues(Me.GridClub.ReadSelectedField("Ligue")).Texte
+                My.Forms.ZFormJoueurModifier.Joueur.GetClub.Id = CInt(Me.GridClub.ReadSelectedField("Ref"))
                 My.Forms.ZFormJoueurModifier.Activate()
                 My.Forms.ZFormJoueurModifier.TextClub.Focus()
 
@@ -108,6 +111,7 @@ Public Class ZFormClubRecherche
     Private Sub XGrid_DblClick(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Forms.ZFormJoueurModifier Is Nothing Then Exit Sub
         My.Forms.ZFormJoueurModifier.TextClub.Text = Me.GridClub.ReadSelectedField("Nom")
+        My.Forms.ZFormJoueurModifier.Joueur.GetClub.Id = CInt(Me.GridClub.ReadSelectedField("Ref"))
         My.Forms.ZFormJoueurModifier.Activate()
         My.Forms.ZFormJoueurModifier.TextClub.Focus()
 

@@ -880,6 +880,7 @@ Partial Public Class JoueurPapiClass
 
             s.Append(", Club='" & zClub.Nom.Replace("'", "''") & "'")
             s.Append(", Ligue='" & zClub.Ligue.Replace("'", "''") & "'")
+            s.Append(", ClubRef=" & zClub.Id.ToString)
 
             s.Append(", InscriptionRegle=" & zInscriptionRegle.ToDb)
             s.Append(", InscriptionDu=" & zInscriptionDu.ToDb)
