@@ -74,6 +74,7 @@ Public Class FestivalTests
 
     ''' <summary>As TournoiImporter: each tournament ranked at its last round, its players read back.</summary>
     Private Shared Sub Importer(ByVal f As FestivalPapiClass)
+        f.LoadJoueurs()
         For Each info As InfoTournoiClass In f.Tournois
             JoueurPapiClass.Rupture = RupturesEnum.None
             Dim t As TournoiPapiClass = Tournoi(f, info.Id)
@@ -154,6 +155,38 @@ Public Class FestivalTests
         html = Liste(f.GetBasePath & "Equipe.html", Sub() f.ListeClassementEquipe(equipes))
         EnOrdre(html, "Club Un", "Club Deux")
         Assert.DoesNotContain("Club Trois", html)
+    End Sub
+
+    ''' <summary>
+    ''' Each individual ranking method, as the Classement list computes it: in a A beats C and D beats B,
+    ''' then A and D, moved to b in the grid, play there and D wins.
+    ''' </summary>
+    <Fact>
+    Public Sub EachRankingMethodCountsEveryTournamentPlayed()
+        Dim f As FestivalPapiClass = NouveauFestival("methodes.fapi", "A2000Un1 B1900Un1 C1800Un1 D1700Un1")
+        Exporter(f)
+        For Each jr As JoueurPapiClass In f.Joueurs.FindAll(Function(j) j.Nom = "JOUEURA" OrElse j.Nom = "JOUEURD")
+            ' As Jr_LeaveEdit writes the Attribué cell.
+            Call New JoueurPapiClass(f.GetDb, jr.Id, ManifestationsTypesEnum.Festival).UpdateField("TournoiRef", "System.Int32", "2")
+        Next
+        Exporter(f)
+        JouerRonde1(Tournoi(f, 1), ResEnum.PapiGain)
+        JouerRonde1(Tournoi(f, 2), ResEnum.PapiDefaite)
+        Importer(f)
+
+        JoueurPapiClass.Rupture = RupturesEnum.None
+        Dim classements As New List(Of String)
+        For Each methode As ClassementsMethodesEnum In {ClassementsMethodesEnum.SommeDesPoints, ClassementsMethodesEnum.MoyenneDesPoints, ClassementsMethodesEnum.ALaPlace, ClassementsMethodesEnum.xPremiers}
+            f.ClassementIndividuel.Methode = methode
+            f.LoadJoueurs()
+            f.CalculerPoints()
+            f.Joueurs.SortByDepartages()
+            f.Joueurs.EcrirePlace()
+            classements.Add(String.Join(" ", f.Joueurs.Select(Function(j) j.Nom.Substring(6) & j.Points & "/" & j.GetFestivalTournoisJoues)))
+        Next
+        ' Half points / tournaments played. D is first in both, A second in both, C third and B fourth
+        ' in a: A la Place sums the places (shown negative), Dans les 6 Premiers gives 7 - place.
+        Assert.Equal({"D4/2 A2/2 B0/1 C0/1", "D2/2 A1/2 B0/1 C0/1", "D-4/2 C-6/1 A-8/2 B-8/1", "D24/2 A20/2 C8/1 B6/1"}, classements.ToArray)
     End Sub
 
     ''' <summary>

@@ -2,6 +2,8 @@ Imports NORLAREL.Basic
 Imports NORLAREL.Basic.Elo
 Imports NORLAREL.Basic.Resultat
 Imports NORLAREL.Papi
+Imports Papi
+Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
@@ -35,7 +37,7 @@ Public Class ListesTests
         Dim opened As New TournoiPapiClass(path)
         opened.LoadInfos()
         opened.RondeActive = 1
-        opened.Joueurs.LoadAll()
+        opened.LoadJoueurs()
         opened.GetRondeActive.CalculerStatistiques()
         opened.Joueurs.CalculerPoints(1)
         opened.Joueurs.EcrireNumerosDappariements(1)
@@ -96,6 +98,22 @@ Public Class ListesTests
         t.LoadJoueurs()
         Dim stats As String = Lister(t, "Stats.html", Sub() t.ListeStatistiques())
         Assert.Contains(": 1900</b>", stats)
+    End Sub
+
+    <Fact>
+    Public Sub StandingsGroupedByRatingBandPutEachPlayerInHisBand()
+        Dim t As TournoiPapiClass = Tournoi("tranches")
+        ' The window's standings menu, "Tranche Elo" chosen in its grouping list.
+        Using fenetre As New ZFormTournoi
+            Dim rupture As Windows.Forms.ComboBox = CType(GetType(ZFormTournoi).GetProperty("ComboRupture", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fenetre), Windows.Forms.ComboBox)
+            rupture.ValueMember = "Index"
+            rupture.DataSource = New RupturesPapiCollection
+            rupture.SelectedValue = RupturesEnum.Tranche
+            fenetre.TournoiPapi = t
+            Dim cl As String = Lister(t, "Cl.html", Sub() fenetre.ListesClassement())
+            JoueurPapiClass.Rupture = RupturesEnum.None
+            AssertOrdre(cl, "entre 1400 et 1600", "LEROY Jean", "entre 1600 et 1800", "MARTIN Jean", "entre 1800 et 2000", "PETIT Jean", "entre 2000 et 2200", "DURAND Jean")
+        End Using
     End Sub
 
     <Fact>

@@ -730,6 +730,7 @@ Public Class ZFormFestival
         Dim TrnInfo As NORLAREL.Papi.InfoTournoiClass
         Dim TrnRefs(0) As Integer
         Me.GridTrn.ReadSelectedRefs(TrnRefs)
+        Me.FestivalPapi.LoadJoueurs()
         For idx As Integer = 0 To TrnRefs.GetUpperBound(0)
             TrnInfo = Me.FestivalPapi.Tournois.GetById(TrnRefs(idx))
             ' Rupture is a shared setting on JoueurPapiClass. It is set to Sans before ranking and
@@ -860,7 +861,7 @@ Public Class ZFormFestival
         Me.FestivalPapi.ListePointage()
     End Sub
     Private Sub MenuListesClassement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuListesClassement.Click
-        Me.FestivalPapi.Joueurs.LoadAll()
+        Me.FestivalPapi.LoadJoueurs()
         NORLAREL.Papi.JoueurPapiClass.Rupture = ComboRupture.SelectedValue
         Me.FestivalPapi.CalculerPoints()
         ' Order matters here: points, then a sort by tie-breaks, then EcrirePlace, whose places

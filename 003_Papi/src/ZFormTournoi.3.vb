@@ -496,7 +496,7 @@ Partial Public Class ZFormTournoi
         End If
 
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
-        TournoiPapi.Joueurs.LoadAll()
+        TournoiPapi.LoadJoueurs()
         TournoiPapi.GetRondeActive.CalculerStatistiques()
 
         Dim r As Integer
@@ -583,7 +583,7 @@ Partial Public Class ZFormTournoi
     ' Points, numéros et départages jusqu'à la ronde active si elle est appariée, sinon jusqu'à la précédente
     Private Function CalculerRondeListe() As Integer
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
-        TournoiPapi.Joueurs.LoadAll()
+        TournoiPapi.LoadJoueurs()
         TournoiPapi.GetRondeActive.CalculerStatistiques()
         Dim r As Integer = TournoiPapi.RondeActive
         If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1

@@ -391,6 +391,7 @@ Public Class FestivalPapiClass
         ' Clearing first stops a reload from appending duplicates.
         zJoueurs.Clear()
         zJoueurs.LoadAll()
+        CalculerTranchesElo()
     End Sub
 
 #End Region

@@ -93,7 +93,7 @@ Partial Public Class JoueurPapiClass
 	''' <summary>
 	''' Festival ranking from per-tournament results. Arrays are sorted ascending, then reversed for
 	''' SommeDesPoints, so the largest scores come first and only the best rule.NbrTournois of them
-	''' are summed.
+	''' are summed. ALaPlace takes the best places as a negative total, so the lowest sum ranks first.
 	''' </summary>
 	Public Sub CalculerPointsFestival(rule As TeamRuleClass)
 		' The two arrays are sorted independently, so afterwards an index no longer pairs one
@@ -106,7 +106,7 @@ Partial Public Class JoueurPapiClass
 		End If
 
 		zPts = 0
-		For cpt As Integer = 0 To 23
+		For cpt As Integer = 0 To 24
 			' A place of 0 marks a tournament the player did not play.
 			If zFestivalPlace(cpt) > 0 Then
 				zNbrTournoisJoues += 1
@@ -117,19 +117,22 @@ Partial Public Class JoueurPapiClass
 							Continue For
 						End If
 						zPts += zFestivalPoints(cpt)
+					Case ClassementsMethodesEnum.MoyenneDesPoints
+						zPts += zFestivalPoints(cpt)
 					Case ClassementsMethodesEnum.ALaPlace
-						If cpt > rule.NbrTournois Then
+						If zNbrTournoisJoues > rule.NbrTournois Then
 							Continue For
 						End If
-						zPts += zFestivalPlace(cpt) * 2
+						zPts -= zFestivalPlace(cpt) * 2
 					Case ClassementsMethodesEnum.xPremiers
 						If zFestivalPlace(cpt) > rule.PlaceMaxi Then
 							Continue For
 						End If
-						zPts = (zPlace + rule.PlaceMaxi + 1 - zFestivalPlace(cpt)) * 2
+						zPts += (rule.PlaceMaxi + 1 - zFestivalPlace(cpt)) * 2
 				End Select
 			End If
 		Next
+		If rule.Methode = ClassementsMethodesEnum.MoyenneDesPoints AndAlso zNbrTournoisJoues > 0 Then zPts = CInt(zPts / zNbrTournoisJoues)
 	End Sub
 
 	''' <summary>
@@ -2411,8 +2414,7 @@ Partial Public Class JoueurPapiClass
         F.WriteLine("   <tr>")
         'Colonne 1: Card Nr
         If ficheFormat = ManifestationPapiClass.FichesFormatEnum.Pairing Then
-            ' NrApp is zero-based, so the card shows it plus one.
-            texte = (zNrApp + 1).ToString
+            texte = zNrApp.ToString
         Else
             texte = "&nbsp;"
         End If
