@@ -38,7 +38,6 @@ Public Class ListesTests
         opened.LoadInfos()
         opened.RondeActive = 1
         opened.LoadJoueurs()
-        opened.GetRondeActive.CalculerStatistiques()
         opened.Joueurs.CalculerPoints(1)
         opened.Joueurs.EcrireNumerosDappariements(1)
         opened.CalculerClassement(1)

@@ -497,7 +497,6 @@ Partial Public Class ZFormTournoi
 
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
         TournoiPapi.LoadJoueurs()
-        TournoiPapi.GetRondeActive.CalculerStatistiques()
 
         Dim r As Integer
         r = TournoiPapi.RondeActive
@@ -584,7 +583,6 @@ Partial Public Class ZFormTournoi
     Private Function CalculerRondeListe() As Integer
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
         TournoiPapi.LoadJoueurs()
-        TournoiPapi.GetRondeActive.CalculerStatistiques()
         Dim r As Integer = TournoiPapi.RondeActive
         If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1
         TournoiPapi.Joueurs.CalculerPoints(r)
