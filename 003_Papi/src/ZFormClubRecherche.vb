@@ -97,7 +97,7 @@ Public Class ZFormClubRecherche
         Select Case e.KeyCode
 
             Case Papi.PapiClass.ShortCuts(ShortsCutsEnum.Ecrire).KeyCode
-                If My.Forms.ZFormJoueurModifier Is Nothing Then Exit Sub
+                If My.Forms.ZFormJoueurModifier.Joueur Is Nothing Then Exit Sub
                 My.Forms.ZFormJoueurModifier.TextClub.Text = Me.GridClub.ReadSelectedField("Nom")
                 My.Forms.ZFormJoueurModifier.ComboLigue.Text = NORLAREL.Basic.Tools.Ligues(Me.GridClub.ReadSelectedField("Ligue")).Texte
                 My.Forms.ZFormJoueurModifier.Joueur.GetClub.Id = CInt(Me.GridClub.ReadSelectedField("Ref"))
@@ -109,7 +109,7 @@ Public Class ZFormClubRecherche
     End Sub
 
     Private Sub XGrid_DblClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        If My.Forms.ZFormJoueurModifier Is Nothing Then Exit Sub
+        If My.Forms.ZFormJoueurModifier.Joueur Is Nothing Then Exit Sub
         My.Forms.ZFormJoueurModifier.TextClub.Text = Me.GridClub.ReadSelectedField("Nom")
         My.Forms.ZFormJoueurModifier.Joueur.GetClub.Id = CInt(Me.GridClub.ReadSelectedField("Ref"))
         My.Forms.ZFormJoueurModifier.Activate()

@@ -730,8 +730,9 @@ Public Class ZFormFestival
         Dim TrnInfo As NORLAREL.Papi.InfoTournoiClass
         Dim TrnRefs(0) As Integer
         Me.GridTrn.ReadSelectedRefs(TrnRefs)
-        Me.FestivalPapi.LoadJoueurs()
         For idx As Integer = 0 To TrnRefs.GetUpperBound(0)
+            ' Reloaded for each tournament, so that a player inserted by the one before is found
+            Me.FestivalPapi.LoadJoueurs()
             TrnInfo = Me.FestivalPapi.Tournois.GetById(TrnRefs(idx))
             ' Rupture is a shared setting on JoueurPapiClass. It is set to Sans before ranking and
             ' stays so afterwards.

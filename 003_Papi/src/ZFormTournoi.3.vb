@@ -574,14 +574,15 @@ Partial Public Class ZFormTournoi
         ListesGrilleBerger()
     End Sub
     Public Sub ListesGrilleAmericaine()
-        TournoiPapi.ListeGrilleAmericaine(CalculerRondeListe())
+        TournoiPapi.ListeGrilleAmericaine(CalculerRondeListe(True))
     End Sub
     Public Sub ListesGrilleBerger()
-        TournoiPapi.ListeGrilleBerger(CalculerRondeListe())
+        TournoiPapi.ListeGrilleBerger(CalculerRondeListe(True))
     End Sub
-    ' Points, numéros et départages jusqu'à la ronde active si elle est appariée, sinon jusqu'à la précédente
-    Private Function CalculerRondeListe() As Integer
-        JoueurPapiClass.Rupture = ComboRupture.SelectedValue
+    ' Points, numéros et départages jusqu'à la ronde active si elle est appariée, sinon jusqu'à la précédente ;
+    ' groupés selon ComboRupture pour les grilles seules (prix, reçus et exports suivent le classement sans rupture)
+    Private Function CalculerRondeListe(Optional ByVal AvecRupture As Boolean = False) As Integer
+        JoueurPapiClass.Rupture = If(AvecRupture, ComboRupture.SelectedValue, RupturesEnum.None)
         TournoiPapi.LoadJoueurs()
         Dim r As Integer = TournoiPapi.RondeActive
         If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1
@@ -607,6 +608,7 @@ Partial Public Class ZFormTournoi
         ListesFiches(ManifestationPapiClass.FichesFormatEnum.Pairing)
     End Sub
     Public Sub ListesFiches(ByVal ficheFormat As ManifestationPapiClass.FichesFormatEnum)
+        JoueurPapiClass.Rupture = RupturesEnum.None
         TournoiPapi.LoadJoueurs()
         TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
         TournoiPapi.ListesFiches(ficheFormat)
@@ -714,11 +716,13 @@ Partial Public Class ZFormTournoi
         TournoiPapi.ListeRecus()
     End Sub
     Private Sub MenuDiversCavaliers_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversCavaliers.Click
+        JoueurPapiClass.Rupture = RupturesEnum.None
         TournoiPapi.LoadJoueurs()
         TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
         TournoiPapi.ListeCavaliers()
     End Sub
     Private Sub MenuDiversEtiquettes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversEtiquettes.Click
+        JoueurPapiClass.Rupture = RupturesEnum.None
         TournoiPapi.LoadJoueurs()
         TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
         TournoiPapi.ListeEtiquettes()

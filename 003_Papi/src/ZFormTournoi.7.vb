@@ -126,8 +126,9 @@ Partial Public Class ZFormTournoi
             ' The entry was added keyed by dbPath, so it is removed with the same key.
             PapiClass.Tournois.Remove(TournoiPapi.dbPath)
         End If
-        ' Closing disables every toolbar button. Activation of another tournament window sets them
-        ' again.
+        ' Closing disables every toolbar button and stops the window being the active tournament.
+        ' Activation of another tournament window, or its round display, sets them again.
+        If ActiveTournoi Is Me Then ActiveTournoi = Nothing
         ZFormPapi.InitialiserBarOutil(False, False, False, False, False, False, False, False, False)
         LastX = Me.Left
         LastY = Me.Top
@@ -258,7 +259,9 @@ Partial Public Class ZFormTournoi
         Me.PanelMoyenneElo.Text = "Moyenne Elo : " & Me.TournoiPapi.MoyenneElo.ToString
     End Sub
     Public Sub InitialiserRonde()
-        ' Remplissage des controles de la fiche 
+        ' Remplissage des controles de la fiche, numérotés sans rupture ; la fenêtre qui règle la barre d'outils en devient le tournoi actif
+        ActiveTournoi = Me
+        JoueurPapiClass.Rupture = RupturesEnum.None
         Me.TournoiPapi.LoadJoueurs()
         If Me.TournoiPapi.RondeActive = 0 Then
             Me.MenuAppariements.Enabled = False

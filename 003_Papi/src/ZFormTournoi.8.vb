@@ -403,7 +403,8 @@ Partial Public Class ZFormTournoi
             TmpBrd.JoueurNr.Id = NRef
             'Changer Lautre Board
             TmpBrd.PermuterCouleur()
-            ' The players are reloaded so the grid shows the swapped colours.
+            ' The players are reloaded so the grid shows the swapped colours, on boards numbered without grouping.
+            NORLAREL.Papi.JoueurPapiClass.Rupture = NORLAREL.Papi.RupturesEnum.None
             TournoiPapi.LoadJoueurs()
             Me.GridPairing_GetData()
             GridPairing.SelectValue(NewEchId.ToString, "Ech", "Ech")

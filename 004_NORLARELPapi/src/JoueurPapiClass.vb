@@ -369,6 +369,11 @@ Partial Public Class JoueurPapiClass
 				Return -1
 			End If
 
+			' In a festival, a player who played no tournament ranks after those who did
+			If (p1.zNbrTournoisJoues = 0) <> (p2.zNbrTournoisJoues = 0) Then
+				Return If(p1.zNbrTournoisJoues = 0, 1, -1)
+			End If
+
 			'Points
 			If p1.zPts > p2.zPts Then
 				Return -1
