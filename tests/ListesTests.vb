@@ -99,19 +99,45 @@ Public Class ListesTests
         Assert.Contains(": 1900</b>", stats)
     End Sub
 
+    ' The window's control of that name.
+    Private Shared Function Controle(ByVal fenetre As ZFormTournoi, ByVal nom As String) As Object
+        Return GetType(ZFormTournoi).GetProperty(nom, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fenetre)
+    End Function
+
+    ' The tournament window on t, "Tranche Elo" chosen in its grouping list.
+    Private Shared Function FenetreParTranche(ByVal t As TournoiPapiClass) As ZFormTournoi
+        Dim fenetre As New ZFormTournoi
+        Dim rupture As Windows.Forms.ComboBox = CType(Controle(fenetre, "ComboRupture"), Windows.Forms.ComboBox)
+        rupture.ValueMember = "Index"
+        rupture.DataSource = New RupturesPapiCollection
+        rupture.SelectedValue = RupturesEnum.Tranche
+        fenetre.TournoiPapi = t
+        Return fenetre
+    End Function
+
     <Fact>
     Public Sub StandingsGroupedByRatingBandPutEachPlayerInHisBand()
         Dim t As TournoiPapiClass = Tournoi("tranches")
-        ' The window's standings menu, "Tranche Elo" chosen in its grouping list.
-        Using fenetre As New ZFormTournoi
-            Dim rupture As Windows.Forms.ComboBox = CType(GetType(ZFormTournoi).GetProperty("ComboRupture", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fenetre), Windows.Forms.ComboBox)
-            rupture.ValueMember = "Index"
-            rupture.DataSource = New RupturesPapiCollection
-            rupture.SelectedValue = RupturesEnum.Tranche
-            fenetre.TournoiPapi = t
+        ' The window's standings menu.
+        Using fenetre As ZFormTournoi = FenetreParTranche(t)
             Dim cl As String = Lister(t, "Cl.html", Sub() fenetre.ListesClassement())
             JoueurPapiClass.Rupture = RupturesEnum.None
             AssertOrdre(cl, "entre 1400 et 1600", "LEROY Jean", "entre 1600 et 1800", "MARTIN Jean", "entre 1800 et 2000", "PETIT Jean", "entre 2000 et 2200", "DURAND Jean")
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Divers > Calcul des Prix ranks without the lists' grouping: the prize goes to the leader,
+    ''' DURAND, not to the head of the lowest band, LEROY.
+    ''' </summary>
+    <Fact>
+    Public Sub PrizesGoToTheLeadersWhateverTheListsGrouping()
+        Dim t As TournoiPapiClass = Tournoi("prix")
+        t.Prix(PrixEnum.General)(1).Value = 100
+        Using fenetre As ZFormTournoi = FenetreParTranche(t)
+            Dim prix As String = Lister(t, "Prix.html", Sub() CType(Controle(fenetre, "MenuDiversCalculPrix"), Windows.Forms.MenuItem).PerformClick())
+            Assert.Equal("DURAND", t.Prix(PrixEnum.General).Places(1).Joueur.Nom)
+            AssertOrdre(prix, "DURAND", "100 ")
         End Using
     End Sub
 
