@@ -86,6 +86,19 @@ Public Class BaseTests
     End Sub
 
     ''' <summary>
+    ''' Once the card is closed (its default instance disposed), a double-click in the club window
+    ''' finds no card to fill and raises no error.
+    ''' </summary>
+    <Fact>
+    Public Sub ClubWindowWithNoCardOpenRaisesNoError()
+        Dim forms As Object = GetType(Papi.ZFormClubRecherche).Assembly.GetType("Papi.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        CType(forms.GetType.GetProperty("ZFormJoueurModifier").GetValue(forms), Windows.Forms.Form).Dispose()
+        Using f As New Papi.ZFormClubRecherche
+            GetType(Papi.ZFormClubRecherche).GetMethod("XGrid_DblClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f, EventArgs.Empty})
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Registration from the base: copied as JoueurRecherche does (the base's players by their refs),
     ''' pasted as the tournament window does (a new row of the tournament), then read back with his
     ''' base data, his category among them.
