@@ -641,6 +641,7 @@ Partial Public Class ZFormTournoi
     End Sub
     Private Sub MenuExportPGN_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuExportPGN.Click
         Try
+            JoueurPapiClass.Rupture = RupturesEnum.None
             TournoiPapi.LoadJoueurs()
             TournoiPapi.ExportPgn(TournoiPapi.RondeActive)
         Catch ex As System.Exception
