@@ -4,6 +4,8 @@ Imports NORLAREL.Basic.PairingColor
 Imports NORLAREL.Basic.Resultat
 Imports NORLAREL.Framework.Data
 Imports NORLAREL.Papi
+Imports Papi
+Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
@@ -12,6 +14,8 @@ Imports Xunit
 ''' imported back and the standings written, each step as the festival window runs it.
 ''' </summary>
 Public Class FestivalTests
+    ' The festival window's grids start PapiClass: at its defaults, as OptionsTests expects it.
+    Implements IClassFixture(Of PapiDemarre)
 
     Private Shared ReadOnly Dossier As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "FestivalTests" & Process.GetCurrentProcess.Id)).FullName
 
@@ -213,6 +217,46 @@ Public Class FestivalTests
         Dim x As JoueurPapiClass = f.Joueurs.Find(Function(j) j.Nom = "JOUEURX")
         Assert.Equal(3, f.Joueurs.Count)
         Assert.Equal(1, x.TournoiAttribue)
+    End Sub
+
+    ''' <summary>
+    ''' Importer in the festival window, both tournaments selected: X and three others, new to the
+    ''' festival, play in both and come in once, X with both scores; I, entered in the festival
+    ''' only, ranks last A la Place.
+    ''' </summary>
+    <Fact>
+    Public Sub WindowImportsAPlayerOfTwoTournamentsOnce()
+        Dim f As FestivalPapiClass = NouveauFestival("fenetre.fapi", "I1500Un1")
+        For Each id As Integer In {1, 2}
+            Dim t As TournoiPapiClass = Tournoi(f, id)
+            For Each nom As String In {"W", "X", "Y", "Z"}
+                Dim jr As New JoueurPapiClass(t.GetDb, 0, ManifestationsTypesEnum.Tournoi)
+                jr.RefNORLAREL = 100 + Asc(nom)
+                jr.Nom = "JOUEUR" & nom
+                jr.Rapide.EloValeur = If(nom = "X", 1400, 1600)
+                jr.dbSave()
+            Next
+            ' X, seeded last, is white on board 2: he wins in a and draws in b.
+            JouerRonde1(t, If(id = 1, ResEnum.PapiGain, ResEnum.PapiNulle))
+        Next
+        Dim fenetre As New ZFormFestival
+        Dim prive As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        GetType(ZFormFestival).GetMethod("ZFormFestival_Initialiser", prive).Invoke(fenetre, Nothing)
+        fenetre.FestivalPapi = f
+        GetType(ZFormFestival).GetMethod("Initialiser_Data", prive).Invoke(fenetre, Nothing)
+        Dim grille As XGrid = CType(GetType(ZFormFestival).GetProperty("GridTrn", prive).GetValue(fenetre), XGrid)
+        grille.Rows(0).Selected = True
+        grille.Rows(1).Selected = True
+        fenetre.TournoiImporter()
+
+        f.CalculerPoints()
+        Dim x As JoueurPapiClass = f.Joueurs.Single(Function(j) j.Nom = "JOUEURX")
+        Assert.Equal({3, 2}, {x.Points, x.GetFestivalTournoisJoues})
+        f.ClassementIndividuel.Methode = ClassementsMethodesEnum.ALaPlace
+        f.LoadJoueurs()
+        f.CalculerPoints()
+        f.Joueurs.SortByDepartages()
+        Assert.Equal("JOUEURI", f.Joueurs.Last.Nom)
     End Sub
 
 End Class
