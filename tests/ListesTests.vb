@@ -141,6 +141,24 @@ Public Class ListesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Listes > Fiches > Appariements with "Classement" in the window's sort list: the cards come
+    ''' in the standings' order, DURAND, LEROY (his draw against 400 more), PETIT, MARTIN, each with the number it was paired
+    ''' under.
+    ''' </summary>
+    <Fact>
+    Public Sub CardsSortedByStandingsComeInTheStandingsOrder()
+        Dim t As TournoiPapiClass = Tournoi("tri")
+        Using fenetre As ZFormTournoi = FenetreParTranche(t)
+            Dim tri As Windows.Forms.ComboBox = CType(Controle(fenetre, "ComboTri"), Windows.Forms.ComboBox)
+            tri.ValueMember = "Index"
+            tri.DataSource = New Presentation.Tri.TrisNORLAREL
+            tri.SelectedValue = Presentation.Tri.TrisEnum.Classement
+            Dim fiches As String = Lister(t, "Fiches.html", Sub() CType(Controle(fenetre, "MenuListesFichesAppariements"), Windows.Forms.MenuItem).PerformClick())
+            AssertOrdre(fiches, "center>1</td>", "Jean DURAND", "center>4</td>", "Jean LEROY", "center>2</td>", "Jean PETIT", "center>3</td>", "Jean MARTIN")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PlayerCardsAndBestPerformancesCarryTheOpponents()
         Dim t As TournoiPapiClass = Tournoi("fiches")

@@ -851,25 +851,33 @@ Public Class ZFormFestival
         ' follows. They remain set for later lists and grid refreshes.
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
         JoueurPapiClass.Filtre = ComboFiltre.SelectedValue
-        Me.FestivalPapi.Joueurs.SortByTri(CType(ComboTri.SelectedValue, NORLAREL.Basic.Presentation.Tri.TrisEnum))
+        TrierJoueurs()
         Me.FestivalPapi.ListeParticipants(False, True)
     End Sub
     Private Sub MenuListesPointage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuListesPointage.Click
         Me.FestivalPapi.LoadJoueurs()
         NORLAREL.Papi.JoueurPapiClass.Rupture = ComboRupture.SelectedValue
         JoueurPapiClass.Filtre = ComboFiltre.SelectedValue
-        Me.FestivalPapi.Joueurs.SortByTri(CType(ComboTri.SelectedValue, NORLAREL.Basic.Presentation.Tri.TrisEnum))
+        TrierJoueurs()
         Me.FestivalPapi.ListePointage()
     End Sub
     Private Sub MenuListesClassement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuListesClassement.Click
         Me.FestivalPapi.LoadJoueurs()
         NORLAREL.Papi.JoueurPapiClass.Rupture = ComboRupture.SelectedValue
+        EcrirePlaces()
+        Me.FestivalPapi.ListeClassement()
+    End Sub
+    Private Sub EcrirePlaces()
         Me.FestivalPapi.CalculerPoints()
         ' Order matters here: points, then a sort by tie-breaks, then EcrirePlace, whose places
         ' follow the current order of the list.
         Me.FestivalPapi.Joueurs.SortByDepartages()
         Me.FestivalPapi.Joueurs.EcrirePlace()
-        Me.FestivalPapi.ListeClassement()
+    End Sub
+    ' Sorting by Classement follows the festival's places, as Listes > Classement writes them.
+    Private Sub TrierJoueurs()
+        If ComboTri.SelectedValue = NORLAREL.Basic.Presentation.Tri.TrisEnum.Classement Then EcrirePlaces()
+        Me.FestivalPapi.Joueurs.SortByTri(CType(ComboTri.SelectedValue, NORLAREL.Basic.Presentation.Tri.TrisEnum))
     End Sub
     Private Sub MenuListesClassementClubs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuListesClassementClubs.Click
         Me.FestivalPapi.Joueurs.LoadAll()
@@ -919,12 +927,12 @@ Public Class ZFormFestival
 
     Private Sub MenuDiversCavaliers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuDiversCavaliers.Click
         Me.FestivalPapi.LoadJoueurs()
-        Me.FestivalPapi.Joueurs.SortByTri(CType(ComboTri.SelectedValue, NORLAREL.Basic.Presentation.Tri.TrisEnum))
+        TrierJoueurs()
         Me.FestivalPapi.ListeCavaliers()
     End Sub
     Private Sub MenuDiversEtiquettes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuDiversEtiquettes.Click
         Me.FestivalPapi.LoadJoueurs()
-        Me.FestivalPapi.Joueurs.SortByTri(CType(ComboTri.SelectedValue, NORLAREL.Basic.Presentation.Tri.TrisEnum))
+        TrierJoueurs()
         Me.FestivalPapi.ListeEtiquettes()
     End Sub
 

@@ -435,14 +435,14 @@ Partial Public Class ZFormTournoi
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
         TournoiPapi.LoadJoueurs()
         JoueurPapiClass.Filtre = ComboFiltre.SelectedValue
-        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TrierJoueurs(True)
         TournoiPapi.ListeParticipants(False, True)
     End Sub
     Private Sub MenuListesPointage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesPointage.Click
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
         TournoiPapi.LoadJoueurs()
         JoueurPapiClass.Filtre = ComboFiltre.SelectedValue
-        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TrierJoueurs(True)
         TournoiPapi.ListePointage()
     End Sub
     Private Sub MenuListesAppariementsParTable_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesAppariementsParTable.Click
@@ -591,6 +591,16 @@ Partial Public Class ZFormTournoi
         TournoiPapi.CalculerClassement(r)
         Return r
     End Function
+    ' Trie les joueurs chargés selon ComboTri ; par Classement, sur les places de CalculerRondeListe,
+    ' les points et numéros d'appariement restant ceux du chargement
+    Private Sub TrierJoueurs(Optional ByVal AvecRupture As Boolean = False)
+        If ComboTri.SelectedValue = Tri.TrisEnum.Classement Then
+            CalculerRondeListe(AvecRupture)
+            TournoiPapi.Joueurs.CalculerPoints(TournoiPapi.RondeActive - 1)
+            TournoiPapi.Joueurs.EcrireNumerosDappariements(TournoiPapi.RondeActive)
+        End If
+        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+    End Sub
     Private Sub MenuListesStatistiques_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesStatistiques.Click
         ListesStatistiques()
     End Sub
@@ -610,7 +620,7 @@ Partial Public Class ZFormTournoi
     Public Sub ListesFiches(ByVal ficheFormat As ManifestationPapiClass.FichesFormatEnum)
         JoueurPapiClass.Rupture = RupturesEnum.None
         TournoiPapi.LoadJoueurs()
-        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TrierJoueurs()
         TournoiPapi.ListesFiches(ficheFormat)
     End Sub
     Private Sub MenuListesPerfsFIDE_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesPerfsFIDE.Click
@@ -719,13 +729,13 @@ Partial Public Class ZFormTournoi
     Private Sub MenuDiversCavaliers_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversCavaliers.Click
         JoueurPapiClass.Rupture = RupturesEnum.None
         TournoiPapi.LoadJoueurs()
-        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TrierJoueurs()
         TournoiPapi.ListeCavaliers()
     End Sub
     Private Sub MenuDiversEtiquettes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversEtiquettes.Click
         JoueurPapiClass.Rupture = RupturesEnum.None
         TournoiPapi.LoadJoueurs()
-        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
+        TrierJoueurs()
         TournoiPapi.ListeEtiquettes()
     End Sub
     Private Sub MenuDiversNrTables_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuDiversNrTables.Click
