@@ -222,7 +222,7 @@ Public Class FestivalTests
     ''' <summary>
     ''' Importer in the festival window, both tournaments selected: X and three others, new to the
     ''' festival, play in both and come in once, X with both scores; I, entered in the festival
-    ''' only, ranks last A la Place.
+    ''' only, ranks last A la Place, last in the window's list sorted by Classement.
     ''' </summary>
     <Fact>
     Public Sub WindowImportsAPlayerOfTwoTournamentsOnce()
@@ -252,11 +252,11 @@ Public Class FestivalTests
         f.CalculerPoints()
         Dim x As JoueurPapiClass = f.Joueurs.Single(Function(j) j.Nom = "JOUEURX")
         Assert.Equal({3, 2}, {x.Points, x.GetFestivalTournoisJoues})
+        ' Listes > Participants with "Classement" in the window's sort list.
         f.ClassementIndividuel.Methode = ClassementsMethodesEnum.ALaPlace
-        f.LoadJoueurs()
-        f.CalculerPoints()
-        f.Joueurs.SortByDepartages()
-        Assert.Equal("JOUEURI", f.Joueurs.Last.Nom)
+        CType(GetType(ZFormFestival).GetProperty("ComboTri", prive).GetValue(fenetre), Windows.Forms.ComboBox).SelectedValue = Presentation.Tri.TrisEnum.Classement
+        Dim html As String = Liste(f.GetBasePath & "Ls.html", Sub() CType(GetType(ZFormFestival).GetProperty("MenuListesParticipants", prive).GetValue(fenetre), Windows.Forms.MenuItem).PerformClick())
+        Assert.Equal(html.LastIndexOf("JOUEUR"), html.IndexOf("JOUEURI"))
     End Sub
 
 End Class
