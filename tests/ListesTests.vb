@@ -104,13 +104,18 @@ Public Class ListesTests
         Return GetType(ZFormTournoi).GetProperty(nom, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fenetre)
     End Function
 
+    ' The window's list of that name, filled from source as the window fills it, on valeur.
+    Private Shared Sub Choisir(ByVal fenetre As ZFormTournoi, ByVal nom As String, ByVal source As Object, ByVal valeur As Object)
+        Dim liste As Windows.Forms.ComboBox = CType(Controle(fenetre, nom), Windows.Forms.ComboBox)
+        liste.ValueMember = "Index"
+        liste.DataSource = source
+        liste.SelectedValue = valeur
+    End Sub
+
     ' The tournament window on t, "Tranche Elo" chosen in its grouping list.
     Private Shared Function FenetreParTranche(ByVal t As TournoiPapiClass) As ZFormTournoi
         Dim fenetre As New ZFormTournoi
-        Dim rupture As Windows.Forms.ComboBox = CType(Controle(fenetre, "ComboRupture"), Windows.Forms.ComboBox)
-        rupture.ValueMember = "Index"
-        rupture.DataSource = New RupturesPapiCollection
-        rupture.SelectedValue = RupturesEnum.Tranche
+        Choisir(fenetre, "ComboRupture", New RupturesPapiCollection, RupturesEnum.Tranche)
         fenetre.TournoiPapi = t
         Return fenetre
     End Function
@@ -143,17 +148,14 @@ Public Class ListesTests
 
     ''' <summary>
     ''' Listes > Fiches > Appariements with "Classement" in the window's sort list: the cards come
-    ''' in the standings' order, DURAND, LEROY (his draw against 400 more), PETIT, MARTIN, each with the number it was paired
-    ''' under.
+    ''' in the standings' order, DURAND, LEROY (his draw against 400 more), PETIT, MARTIN, each
+    ''' with the number it was paired under.
     ''' </summary>
     <Fact>
     Public Sub CardsSortedByStandingsComeInTheStandingsOrder()
         Dim t As TournoiPapiClass = Tournoi("tri")
         Using fenetre As ZFormTournoi = FenetreParTranche(t)
-            Dim tri As Windows.Forms.ComboBox = CType(Controle(fenetre, "ComboTri"), Windows.Forms.ComboBox)
-            tri.ValueMember = "Index"
-            tri.DataSource = New Presentation.Tri.TrisNORLAREL
-            tri.SelectedValue = Presentation.Tri.TrisEnum.Classement
+            Choisir(fenetre, "ComboTri", New Presentation.Tri.TrisNORLAREL, Presentation.Tri.TrisEnum.Classement)
             Dim fiches As String = Lister(t, "Fiches.html", Sub() CType(Controle(fenetre, "MenuListesFichesAppariements"), Windows.Forms.MenuItem).PerformClick())
             AssertOrdre(fiches, "center>1</td>", "Jean DURAND", "center>4</td>", "Jean LEROY", "center>2</td>", "Jean PETIT", "center>3</td>", "Jean MARTIN")
         End Using
