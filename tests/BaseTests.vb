@@ -15,6 +15,8 @@ Imports Xunit
 ''' rules of its studies.
 ''' </summary>
 Public Class BaseTests
+    ' The player card and the club search start PapiClass: at its defaults, as OptionsTests expects it.
+    Implements IClassFixture(Of PapiDemarre)
 
     Private Shared Function Base(ByVal fichier As String) As dBClass
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, fichier)
