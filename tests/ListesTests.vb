@@ -169,10 +169,14 @@ Public Class ListesTests
         AssertOrdre(fiches, "Jean DURAND", "MARTIN Jean", "Jean PETIT")
         AssertOrdre(fiches, "MARTIN Jean", "Jean LEROY")
 
-        ' As the FIDE performances menu: players reloaded, only games against FIDE-rated opponents.
-        t.LoadJoueurs()
-        t.Joueurs.CalculerPerfsFide(1)
-        Dim fide As String = Lister(t, "Fide.html", Sub() t.ListePerfsFide(1))
+        ' The window's FIDE performances menu sorted by Classement: the standings' order, only games
+        ' against FIDE-rated opponents.
+        Dim fide As String
+        Using fenetre As New ZFormTournoi With {.TournoiPapi = t}
+            Choisir(fenetre, "ComboTri", New Presentation.Tri.TrisNORLAREL, Presentation.Tri.TrisEnum.Classement)
+            fide = Lister(t, "Fide.html", Sub() CType(Controle(fenetre, "MenuListesPerfsFIDE"), Windows.Forms.MenuItem).PerformClick())
+        End Using
+        AssertOrdre(fide, "DURAND Jean", "LEROY Jean", "PETIT Jean", "MARTIN Jean")
         ' DURAND: 1 point from 1 game, average 1800; PETIT: no FIDE-rated game.
         AssertOrdre(fide, "DURAND Jean", "papi_r>1</td>", "papi_r>1</td>", "papi_r>1800</td>")
         AssertOrdre(fide, "PETIT Jean", "papi_r>0</td>", "papi_r>0</td>", "papi_r>&nbsp;</td>")

@@ -624,12 +624,17 @@ Partial Public Class ZFormTournoi
         TournoiPapi.ListesFiches(ficheFormat)
     End Sub
     Private Sub MenuListesPerfsFIDE_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuListesPerfsFIDE.Click
-        ' Sur des joueurs rechargés : les départages écrivent aussi les totaux FIDE que CalculerPerfsFide complète
+        ' Sur des joueurs rechargés : les départages écrivent aussi les totaux FIDE que CalculerPerfsFide complète ;
+        ' par Classement, les places sont reprises d'un premier chargement classé (CalculerRondeListe)
+        Dim classes As New List(Of JoueurPapiClass)
+        If ComboTri.SelectedValue = Tri.TrisEnum.Classement Then CalculerRondeListe(True) : classes.AddRange(TournoiPapi.Joueurs)
         JoueurPapiClass.Rupture = ComboRupture.SelectedValue
         TournoiPapi.LoadJoueurs()
         Dim r As Integer = TournoiPapi.RondeActive
         If TournoiPapi.GetRondeActive.GetRoundState < RondeStateEnum.Apparie Then r -= 1
         TournoiPapi.Joueurs.CalculerPerfsFide(r)
+        classes.ForEach(Sub(j) TournoiPapi.Joueurs.GetJrById(j.Id).Place = j.Place)
+        TournoiPapi.Joueurs.SortByTri(ComboTri.SelectedValue)
         TournoiPapi.ListePerfsFide(r)
     End Sub
 
