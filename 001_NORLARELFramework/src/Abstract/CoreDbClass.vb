@@ -31,20 +31,23 @@ Namespace Abstract
         End Property
 
         Protected Sub LoadBySQL(ByVal sql As String)
-            Dim CMD As System.Data.IDbCommand
-            Dim dR As DataReaderClass
+            Dim CMD As System.Data.IDbCommand = Nothing
+            Dim dR As DataReaderClass = Nothing
 
             zDb.Open()
-            If zDb.Provider = NORLAREL.Framework.Data.ProvidersEnum.SqlServer Then
-                CMD = zDb.CreateSQLCommand(sql)
-            Else
-                CMD = zDb.GetCommand(sql)
-            End If
-            dR = New DataReaderClass(CMD.ExecuteReader)
-            If dR.Read Then LoadReader(dR)
-            dR.Dispose()
-            CMD.Dispose()
-            zDb.Close()
+            Try
+                If zDb.Provider = NORLAREL.Framework.Data.ProvidersEnum.SqlServer Then
+                    CMD = zDb.CreateSQLCommand(sql)
+                Else
+                    CMD = zDb.GetCommand(sql)
+                End If
+                dR = New DataReaderClass(CMD.ExecuteReader)
+                If dR.Read Then LoadReader(dR)
+            Finally
+                If dR IsNot Nothing Then dR.Dispose()
+                If CMD IsNot Nothing Then CMD.Dispose()
+                zDb.Close()
+            End Try
         End Sub
 
         Public Function ExecuteCommand(ByVal SQL As String) As Integer
@@ -57,12 +60,14 @@ Namespace Abstract
             CMDId = zDb.GetCommand("SELECT @@IDENTITY")
             Try
                 CMD.ExecuteNonQuery()
-                Id = CType(CMDId.ExecuteScalar, Integer)
+                Dim oId As Object = CMDId.ExecuteScalar
+                If oId IsNot Nothing AndAlso Not IsDBNull(oId) Then Id = CType(oId, Integer)
                 Return Id
             Catch ex As Exception
                 Throw New Exception(ex.Message)
             Finally
                 CMD.Dispose()
+                CMDId.Dispose()
                 zDb.Close()
             End Try
 
@@ -86,7 +91,18 @@ Namespace Abstract
         End Sub
 
         Public Function dbExists() As Boolean
-            ExecuteCommand(SQLInsert)
+            Dim CMD As System.Data.IDbCommand
+            Dim result As Object
+
+            zDb.Open()
+            CMD = zDb.GetCommand(SQLExists)
+            Try
+                result = CMD.ExecuteScalar
+                Return result IsNot Nothing AndAlso Not IsDBNull(result) AndAlso Convert.ToInt32(result) <> 0
+            Finally
+                CMD.Dispose()
+                zDb.Close()
+            End Try
         End Function
 
         Public Sub dbDelete()
