@@ -48,13 +48,17 @@ Namespace Abstract
             End If
 
             ' The wrapper gives CreateChild typed getters that return defaults for DB nulls.
-            Dim dr As DataReaderClass = New DataReaderClass(cmd.ExecuteReader())
-            While dr.Read
-                CreateChild(dr)
-            End While
-            dr.Dispose()
-            cmd.Dispose()
-            zDb.Close()
+            Dim dr As DataReaderClass = Nothing
+            Try
+                dr = New DataReaderClass(cmd.ExecuteReader())
+                While dr.Read
+                    CreateChild(dr)
+                End While
+            Finally
+                If dr IsNot Nothing Then dr.Dispose()
+                cmd.Dispose()
+                zDb.Close()
+            End Try
 
         End Sub
 
@@ -130,7 +134,7 @@ Namespace Abstract
             srcFrom = sql.Substring(p, sql.Length - p)
             srcTable = sql.Substring(0, p)
 
-            p = sql.IndexOf(",")
+            p = srcTable.IndexOf(",")
             If (p > 0) Then
                 srcChamp = sql.Substring(0, p)
             Else
@@ -156,48 +160,57 @@ Namespace Abstract
 
             cmd = zDb.CreateCommand(sql)
 
-            r = cmd.ExecuteReader
+            r = Nothing
+            Try
+                r = cmd.ExecuteReader
 
-            Dim x As Integer = 0
-            zNbrPages = 0
+                Dim x As Integer = 0
+                zNbrPages = 0
 
-            While r.Read
-                x = x + 1
+                While r.Read
+                    x = x + 1
 
-                ' With TaillePages 20, rows 1, 21 and 41 open pages 1, 2 and 3. So 45 rows give
-                ' GetNbrPages 3, and page 2 holds rows 21 to 40.
-                If (x Mod zTaillePages = 1) Then
-                    zNbrPages += 1
-                End If
-
-                If (zNbrPages = pageIndex) Then
-                    ' Text keys are quoted with embedded quotes doubled. Numeric keys must be
-                    ' Int32.
-                    If (Not refIsNumeric) Then
-                        sIds.Append("'")
-                        sIds.Append(r.GetString(0).Replace("'", "''"))
-                        sIds.Append("'")
-                    Else
-                        sIds.Append(r.GetInt32(0).ToString)
+                    ' With TaillePages 20, rows 1, 21 and 41 open pages 1, 2 and 3. So 45 rows give
+                    ' GetNbrPages 3, and page 2 holds rows 21 to 40.
+                    If ((x - 1) Mod zTaillePages = 0) Then
+                        zNbrPages += 1
                     End If
-                    sIds.Append(",")
-                End If
+
+                    If (zNbrPages = pageIndex) Then
+                        ' Text keys are quoted with embedded quotes doubled. Numeric keys must be
+                        ' Int32.
+                        If (Not refIsNumeric) Then
+                            sIds.Append("'")
+                            sIds.Append(r.GetString(0).Replace("'", "''"))
+                            sIds.Append("'")
+                        Else
+                            sIds.Append(r.GetInt32(0).ToString)
+                        End If
+                        sIds.Append(",")
+                    End If
 
 
-            End While
+                End While
 
-            r.Close()
-            cmd.Dispose()
-            zDb.Close()
+            Finally
+                If r IsNot Nothing Then r.Close()
+                cmd.Dispose()
+                zDb.Close()
+            End Try
 
             ' Drops the trailing comma and keeps the first word after SELECT as the key column.
-            ' The original WHERE is left out because the listed keys already satisfy it.
+            ' The original WHERE is kept alongside the key list so grouped and joined rows stay filtered.
             If (sIds.Length > 0) Then
                 sIds.Remove(sIds.Length - 1, 1)
                 srcChamp = srcChamp.Replace("SELECT ", "")
                 p = srcChamp.IndexOf(" ")
                 srcChamp = srcChamp.Substring(0, p)
-                sqlIds = srcTable & srcFrom & " WHERE " & srcChamp & " IN (" & sIds.ToString & ") " & srcGroup & srcHaving & srcOrder
+                If (srcWhere.Length > 0) Then
+                    srcWhere = " WHERE (" & srcWhere.Substring(6) & ") AND "
+                Else
+                    srcWhere = " WHERE "
+                End If
+                sqlIds = srcTable & srcFrom & srcWhere & srcChamp & " IN (" & sIds.ToString & ") " & srcGroup & srcHaving & srcOrder
             Else
                 ' An empty page still runs a query, but it returns no rows, so nothing is added.
                 sqlIds = srcTable & srcFrom & " WHERE 1=2"
