@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Globalization
 
 Namespace Data
     Public Class DbCommandClass : Implements IDbCommand
@@ -140,23 +141,35 @@ Namespace Data
                 Return zFields.Item(FieldName)
             End Get
             Set(ByVal Value As Object)
+                If Value Is Nothing Then
+                    zFields.Item(FieldName) = "NULL"
+                    Exit Property
+                End If
                 Select Case Value.GetType.Name
                     Case "String"
                         zFields.Item(FieldName) = "'" & CStr(Value).Replace("'", "''") & "'"
                     Case "NullStringClass"
                         zFields.Item(FieldName) = DirectCast(Value, NullTypes.NullStringClass).ToDb
                     Case "Int32", "Int16", "Int64"
-                        zFields.Item(FieldName) = CInt(Value).ToString
+                        zFields.Item(FieldName) = CLng(Value).ToString(CultureInfo.InvariantCulture)
                     Case "NullIntClass"
                         zFields.Item(FieldName) = DirectCast(Value, NullTypes.NullIntClass).ToDb
                     Case "Single"
-                        zFields.Item(FieldName) = CSng(Value).ToString
+                        zFields.Item(FieldName) = CSng(Value).ToString(CultureInfo.InvariantCulture)
+                    Case "Double"
+                        zFields.Item(FieldName) = CDbl(Value).ToString("R", CultureInfo.InvariantCulture)
+                    Case "Decimal"
+                        zFields.Item(FieldName) = CDec(Value).ToString(CultureInfo.InvariantCulture)
                     Case "NullSingleClass"
                         zFields.Item(FieldName) = DirectCast(Value, NullTypes.NullSingleClass).ToDb
                     Case "Boolean"
                         zFields.Item(FieldName) = CBool(Value).ToString()
                     Case "DateTime"
-                        zFields.Item(FieldName) = "'" & CDate(Value).ToString & "'"
+                        If zDb.Provider = ProvidersEnum.SqlServer Then
+                            zFields.Item(FieldName) = "'" & CDate(Value).ToString("yyyyMMdd HH:mm:ss", CultureInfo.InvariantCulture) & "'"
+                        Else
+                            zFields.Item(FieldName) = "'" & CDate(Value).ToString & "'"
+                        End If
                     Case "NullDateClass"
                         zFields.Item(FieldName) = DirectCast(Value, NullTypes.NullDateClass).ToDb
                     Case "StringExClass"
@@ -189,10 +202,13 @@ Namespace Data
             str.Append("]=")
             str.Append(KeyParameterMarker())
             If MustOpenDb Then zDb.Open()
-            zDbCommand = zDb.GetCommand(str.ToString)
-            AddKeyParameter(zDbCommand)
-            zDbCommand.ExecuteNonQuery()
-            If MustOpenDb Then zDb.Close()
+            Try
+                zDbCommand = zDb.GetCommand(str.ToString)
+                AddKeyParameter(zDbCommand)
+                zDbCommand.ExecuteNonQuery()
+            Finally
+                If MustOpenDb Then zDb.Close()
+            End Try
         End Sub
 
         Public Function ExecuteInsert() As Integer
