@@ -424,7 +424,7 @@ Public Class dBClass
             regKey = Registry.CurrentUser.OpenSubKey(RegPath, True)
 
             If regKey Is Nothing Then
-                Registry.CurrentUser.CreateSubKey(RegPath)
+                Registry.CurrentUser.CreateSubKey(RegPath).Close()
                 regKey = Registry.CurrentUser.OpenSubKey(RegPath, True)
             End If
 
@@ -446,12 +446,12 @@ Public Class dBClass
     ''' Procédure de Chargement depuis de la la Base de Registres 
     ''' </summary>
     Public Sub LoadFromReg()
+        Dim regKey As RegistryKey = Nothing
         Try
-            Dim regKey As RegistryKey
             regKey = Registry.CurrentUser.OpenSubKey(RegPath, True)
 
             If regKey Is Nothing Then
-                Registry.CurrentUser.CreateSubKey(RegPath)
+                Registry.CurrentUser.CreateSubKey(RegPath).Close()
                 regKey = Registry.CurrentUser.OpenSubKey(RegPath, True)
             End If
 
@@ -493,6 +493,10 @@ Public Class dBClass
             CalculerConnectionString()
         Catch ex As Exception
             Throw Erreurs.ErrListe(ErreursEnum.RegistryAccess)
+        Finally
+            If regKey IsNot Nothing Then
+                regKey.Close()
+            End If
         End Try
     End Sub
 
