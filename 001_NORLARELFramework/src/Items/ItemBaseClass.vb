@@ -114,12 +114,18 @@ Namespace Items
                 filePath &= "\" & Key & ".GIF"
                 If Not File.Exists(filePath) And Not zPicture Is Nothing Then
                     bmp = New Bitmap(zPicture.Width, zPicture.Height)
-                    g = Graphics.FromImage(bmp)
-                    g.Clear(Color.White)
-                    g.DrawImage(zPicture, 0, 0)
-                    bmp.Save(filePath, System.Drawing.Imaging.ImageFormat.Gif)
-                    g.Dispose()
-                    bmp.Dispose()
+                    Try
+                        g = Graphics.FromImage(bmp)
+                        Try
+                            g.Clear(Color.White)
+                            g.DrawImage(zPicture, 0, 0)
+                            bmp.Save(filePath, System.Drawing.Imaging.ImageFormat.Gif)
+                        Finally
+                            g.Dispose()
+                        End Try
+                    Finally
+                        bmp.Dispose()
+                    End Try
                 End If
                 Return True
             Catch ex As Exception
