@@ -26,22 +26,25 @@ Public MustInherit Class ListeDb(Of T)
     ''' </summary>
     Public Overridable Sub Load(ByVal SQL As String, ByVal db As dBClass)
 
-        Dim cmd As IDbCommand
-        Dim dR As DataReaderClass
+        Dim cmd As IDbCommand = Nothing
+        Dim dR As DataReaderClass = Nothing
 
         db.Open()
-        If db.Provider = ProvidersEnum.SqlServer Then
-            cmd = db.CreateSQLCommand(SQL)
-        Else
-            cmd = db.GetCommand(SQL)
-        End If
-        dR = New DataReaderClass(cmd.ExecuteReader)
-        While dR.Read
-            Create(dR)
-        End While
-        dR.Dispose()
-        cmd.Dispose()
-        db.Close()
+        Try
+            If db.Provider = ProvidersEnum.SqlServer Then
+                cmd = db.CreateSQLCommand(SQL)
+            Else
+                cmd = db.GetCommand(SQL)
+            End If
+            dR = New DataReaderClass(cmd.ExecuteReader)
+            While dR.Read
+                Create(dR)
+            End While
+        Finally
+            If dR IsNot Nothing Then dR.Dispose()
+            If cmd IsNot Nothing Then cmd.Dispose()
+            db.Close()
+        End Try
 
     End Sub
 
@@ -52,10 +55,10 @@ Public MustInherit Class ListeDb(Of T)
     Public Overridable Function LoadByPage(ByVal SQL As String, ByVal db As dBClass, Optional ByVal pageIndex As Integer = 1) As String
 
         Dim SBr As New StringBuilder
-        Dim cmd As IDbCommand
+        Dim cmd As IDbCommand = Nothing
         Dim count As Integer
         Dim i As Integer
-        Dim R As IDataReader
+        Dim R As IDataReader = Nothing
         Dim SQLs As String = String.Empty
         Dim piecesSQL() As String
         Dim s_Sql As String = String.Empty
@@ -95,7 +98,7 @@ Public MustInherit Class ListeDb(Of T)
         f_Sql = SQL.Substring(i, SQL.Length - i)
         s_Sql = SQL.Substring(0, i)
         ' select
-        i = SQL.IndexOf(",")
+        i = s_Sql.IndexOf(",")
         If i > 0 Then
             SQLs = SQL.Substring(0, i)
         Else
@@ -115,33 +118,36 @@ Public MustInherit Class ListeDb(Of T)
 
         '' Execute le SQL: liste d'IDs
         db.Open()
-        cmd = db.CreateCommand(SQL)
-        R = cmd.ExecuteReader
-        count = 0
-        Me.zNbrPages = 0
-        ' All rows are read, even past the wanted page, so zNbrPages counts every page.
-        Do While R.Read
-            count += 1
-            ' Défini le nombre de pages
-            If count Mod Me.zTaillePages = 1 Then Me.zNbrPages += 1
-            ' Est-ce que cette ligne appartient à cette page ?      
-            If Me.zNbrPages = pageIndex Then
-                ' Oui -> récupère l'ID
-                If Not Me.zRefIsNumeric Then
-                    ' Text keys are quoted with inner quotes doubled. When zRefIsNumeric is
-                    ' set, the first column must be an Int32, or GetInt32 throws.
-                    SBr.Append("'")
-                    SBr.Append(R.GetString(0).Replace("'", "''"))
-                    SBr.Append("'")
-                Else
-                    SBr.Append(R.GetInt32(0).ToString)
+        Try
+            cmd = db.CreateCommand(SQL)
+            R = cmd.ExecuteReader
+            count = 0
+            Me.zNbrPages = 0
+            ' All rows are read, even past the wanted page, so zNbrPages counts every page.
+            Do While R.Read
+                count += 1
+                ' Défini le nombre de pages
+                If count Mod Me.zTaillePages = 1 Then Me.zNbrPages += 1
+                ' Est-ce que cette ligne appartient à cette page ?      
+                If Me.zNbrPages = pageIndex Then
+                    ' Oui -> récupère l'ID
+                    If Not Me.zRefIsNumeric Then
+                        ' Text keys are quoted with inner quotes doubled. When zRefIsNumeric is
+                        ' set, the first column must be an Int32, or GetInt32 throws.
+                        SBr.Append("'")
+                        SBr.Append(R.GetString(0).Replace("'", "''"))
+                        SBr.Append("'")
+                    Else
+                        SBr.Append(R.GetInt32(0).ToString)
+                    End If
+                    SBr.Append(",")
                 End If
-                SBr.Append(",")
-            End If
-        Loop
-        R.Close()
-        cmd.Dispose()
-        db.Close()
+            Loop
+        Finally
+            If R IsNot Nothing Then R.Close()
+            If cmd IsNot Nothing Then cmd.Dispose()
+            db.Close()
+        End Try
 
         If SBr.Length > 0 Then
             ' retire la derniere virgule
