@@ -57,7 +57,7 @@ Public Class ListeRegistrable(Of T, E)
         Dim rkBase As RegistryKey
         rkBase = Registry.CurrentUser.OpenSubKey(Me.zRegPath, True)
         If rkBase Is Nothing Then
-            Registry.CurrentUser.CreateSubKey(Me.zRegPath)
+            Registry.CurrentUser.CreateSubKey(Me.zRegPath).Close()
             rkBase = Registry.CurrentUser.OpenSubKey(Me.zRegPath, True)
         End If
         For Each itm As T In Me
@@ -71,7 +71,7 @@ Public Class ListeRegistrable(Of T, E)
         ' Opened writable and created if missing, even when only reading.
         rkBase = Registry.CurrentUser.OpenSubKey(Me.zRegPath, True)
         If rkBase Is Nothing Then
-            Registry.CurrentUser.CreateSubKey(Me.zRegPath)
+            Registry.CurrentUser.CreateSubKey(Me.zRegPath).Close()
             rkBase = Registry.CurrentUser.OpenSubKey(Me.zRegPath, True)
         End If
         ' Only fills items already in the list and never adds any, so the list must be
