@@ -83,7 +83,11 @@ Namespace NullTypes
 #Region "Méthodes"
         Public Sub GetFromString(ByVal str As String)
             If Information.IsNumeric(str) Then
-                zValue = CType(str, Int32)
+                Try
+                    zValue = CType(str, Int32)
+                Catch ex As OverflowException
+                    zValue = Int32.MinValue
+                End Try
             Else
                 zValue = Int32.MinValue
             End If
