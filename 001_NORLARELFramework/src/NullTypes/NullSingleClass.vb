@@ -131,7 +131,7 @@ Namespace NullTypes
             If value.zValue = Single.MinValue Then
                 Exit Sub
             ElseIf zValue = Single.MinValue Then
-                zValue = value.zValue
+                zValue = sens * value.zValue
             Else
                 zValue += sens * value.zValue
             End If
