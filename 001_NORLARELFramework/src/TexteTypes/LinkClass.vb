@@ -49,7 +49,7 @@ Public Class LinkClass
     Public ReadOnly Property IsValid() As Boolean
         Get
             If zURL = String.Empty Then Return False
-            If Not zURL.StartsWith("http://") Then Return False
+            If Not zURL.StartsWith("http://") AndAlso Not zURL.StartsWith("https://") Then Return False
 
             Return True
         End Get
