@@ -177,7 +177,7 @@ Namespace TexteTypes
         Public WriteOnly Property SetCP() As String
             Set(ByVal Value As String)
                 Me.Clear()
-                zTexte.Append(Value.ToLower)
+                zTexte.Append(Value.ToLower.Replace("/", " sur "))
 
                 Me.SupprNonASCII()
                 Me.SupprAccent()
@@ -468,7 +468,7 @@ Namespace TexteTypes
             If Value = String.Empty Then
                 Return "&nbsp;"
             Else
-                Return Value.Replace(ControlChars.CrLf, "<br />")
+                Return System.Net.WebUtility.HtmlEncode(Value).Replace(ControlChars.CrLf, "<br />")
             End If
         End Function
 
