@@ -113,19 +113,19 @@ Public Class CategorieClass
 
     ' Any category not listed below requires an age of 21 or more.
     Select Case Index
-      Case CategoriesEnum.Ppo, CategoriesEnum.PpoF
+      Case CategoriesEnum.Ppo, CategoriesEnum.PpoF, CategoriesEnum.PpoM
         If age <= 8 Then Return True
-      Case CategoriesEnum.Pou, CategoriesEnum.PouF
+      Case CategoriesEnum.Pou, CategoriesEnum.PouF, CategoriesEnum.PouM
         If age >= 9 And age <= 10 Then Return True
-      Case CategoriesEnum.Pup, CategoriesEnum.PupF
+      Case CategoriesEnum.Pup, CategoriesEnum.PupF, CategoriesEnum.PupM
         If age >= 11 And age <= 12 Then Return True
-      Case CategoriesEnum.Ben, CategoriesEnum.BenF
+      Case CategoriesEnum.Ben, CategoriesEnum.BenF, CategoriesEnum.BenM
         If age >= 13 And age <= 14 Then Return True
-      Case CategoriesEnum.Min, CategoriesEnum.MinF
+      Case CategoriesEnum.Min, CategoriesEnum.MinF, CategoriesEnum.MinM
         If age >= 15 And age <= 16 Then Return True
-      Case CategoriesEnum.Cad, CategoriesEnum.CadF
+      Case CategoriesEnum.Cad, CategoriesEnum.CadF, CategoriesEnum.CadM
         If age >= 17 And age <= 18 Then Return True
-      Case CategoriesEnum.Jun, CategoriesEnum.JunF
+      Case CategoriesEnum.Jun, CategoriesEnum.JunF, CategoriesEnum.JunM
         If age >= 19 And age <= 20 Then Return True
       Case Else
         If age >= 21 Then Return True
