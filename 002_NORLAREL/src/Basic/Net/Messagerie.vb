@@ -38,14 +38,14 @@ Public Class EMailMessageClass
 
   Public Sub Send()
     ' Only the host is set: no port or credentials are given to this client.
-    Dim Smtp As New SmtpClient(zSmtpServer)
-    Dim Mail As New MailMessage(zSender, zDestinataire)
+    Using Smtp As New SmtpClient(zSmtpServer), Mail As New MailMessage(zSender, zDestinataire)
 
     Mail.Body = zBody
     Mail.Subject = zSubject
     Mail.IsBodyHtml = False
 
     Smtp.Send(Mail)
+    End Using
   End Sub
 
 End Class
@@ -86,7 +86,7 @@ Public Class EMailAdvancedClass
     ' the caller.
     Try
 
-      Dim Mail As New MailMessage
+      Using Mail As New MailMessage
       Mail.From = zMailSender
       Mail.Sender = zMailSender
       ' Replies go to the sender when no Reply-To was set.
@@ -113,6 +113,7 @@ Public Class EMailAdvancedClass
       End If
 
       zSmtp.Send(Mail)
+      End Using
     Catch ex As Exception
       'forcer le traitement (bug technique)
       Dim rc As String = ex.Message
@@ -128,7 +129,7 @@ Public Class EMailAdvancedClass
   Public Sub SendMail(ByVal destinataires As NORLAREL.Objets.Joueur.JoueursBaseCollection, ByVal objet As String, ByVal message As String, Optional ByVal path As String = "")
 
     Try
-      Dim Mail As New MailMessage
+      Using Mail As New MailMessage
       Mail.From = zMailSender
       Mail.Sender = zMailSender
       If zReplyTo Is Nothing Then
@@ -153,6 +154,7 @@ Public Class EMailAdvancedClass
       End If
 
       zSmtp.Send(Mail)
+      End Using
 
     Catch ex As Exception
       'forcer le traitement (bug technique)
