@@ -201,7 +201,7 @@ Public Class BoardBaseClass
         SB.Append("[BlackElo """ & Me.JoueurNr.Elo.EloValeur.ToString & """]" & vbCrLf)
 
         SB.Append("[WhiteTeam """ & whiteTeam & """]" & vbCrLf)
-        SB.Append("[BlackTeam """ & blackTeam & """]" & vbCrLf)
+        SB.Append("[BlackTeam """ & blackTeam & """]" & vbCrLf & vbCrLf)
 
         ' After the tag pairs, the result is repeated as the game's termination marker.
         SB.Append(Me.Result.DisplayPgn & vbCrLf)
