@@ -204,6 +204,7 @@ Namespace Objets.Joueur
             End Get
             Set(ByVal value As NullDateClass)
                 Me.zNeLe = value
+                MarkDirty()
             End Set
         End Property
 
