@@ -33,7 +33,7 @@ Public Class JoueursBaseCollection : Inherits Framework.Abstract.CoreSqlCollecti
             SQL &= "FROM JOUEUR AS X "
         End If
         SQL &= "INNER JOIN CLUB AS C ON X.ClubRef=C.Ref WHERE " & CalculerFiltre(var1, var2) & " ORDER BY X.Nom, X.Prenom"
-        LoadByPage(SQL, 1, True)
+        LoadByPage(SQL, page, True)
     End Sub
 
     Public Sub LoadByFiltreSansClub(ByVal var1 As String, ByVal var2 As String, Optional ByVal page As Integer = 1, Optional ByVal licenciesOnly As Boolean = True)
@@ -44,7 +44,7 @@ Public Class JoueursBaseCollection : Inherits Framework.Abstract.CoreSqlCollecti
             SQL &= "FROM JOUEUR AS X "
         End If
         SQL &= "LEFT JOIN CLUB AS C ON X.ClubRef=C.Ref WHERE " & CalculerFiltre(var1, var2) & " ORDER BY X.Nom, X.Prenom"
-        LoadByPage(SQL, 1, True)
+        LoadByPage(SQL, page, True)
     End Sub
 
     Shared Function CalculerFiltre(ByVal var1 As String, ByVal Var2 As String) As String
