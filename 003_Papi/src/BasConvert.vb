@@ -19,7 +19,7 @@ Module BasConvert
         'Retourne un espace insécable si un element HTML est vide
         'Necessaire pour l'affichage correct des italiques dans un navigateur
 
-        If Phrase = Nothing Then 'Pour les dates ?
+        If IsDBNull(Phrase) OrElse Phrase = Nothing Then 'Pour les dates ?
             Return "&nbsp;"
         End If
 
@@ -63,7 +63,7 @@ Module BasConvert
         Phrase = FormaterNom(Phrase)
         ' FormaterNom returns all capitals, so everything after the first letter is lowered here
         ' and word starts are raised again below.
-        Phrase = Left(Phrase, 1) & LCase(Right(Phrase, Len(Phrase) - 1))
+        Phrase = Left(Phrase, 1) & LCase(Mid(Phrase, 2))
         Dim Indice As Integer
         Dim LeSep As String
         ' The loop stops one short of the end, so a following character always exists.
