@@ -77,7 +77,7 @@ Public Class Connect
                 If dbProv.Provider = "SQL SERVER" Then
                     User.Text = dbProv.User
                 Else
-                    Password.Text = ""
+                    User.Text = ""
                 End If
 
                 Me.LbPassword.Visible = True
