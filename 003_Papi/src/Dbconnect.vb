@@ -131,7 +131,7 @@ Public Class DbConnect
             'exemple : CURRENT_USER\Software\VB and VBA Program Settings\Papi\0.1.0\DbConnect\"
             regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Me.RegPath, True)
             If regkey Is Nothing Then
-                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Me.RegPath)
+                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Me.RegPath).Close()
                 regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Me.RegPath, True)
             End If
             regkey.SetValue("Fournisseur", Me.Fournisseur)
@@ -153,7 +153,7 @@ Public Class DbConnect
             'exemple : CURRENT_USER\Software\VB and VBA Program Settings\Papi\0.1.0\DbConnect\"
             regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Me.RegPath, True)
             If regkey Is Nothing Then
-                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Me.RegPath)
+                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Me.RegPath).Close()
                 regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Me.RegPath, True)
             End If
             ' Each missing value is first written from the current field, then read back. After
