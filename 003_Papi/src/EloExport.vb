@@ -406,6 +406,7 @@ Public Module EloExport
                         End If
                     End If
                 Next
+                Return (True)
 
             Catch ex As Exception
                 MsgBox(ex.Message)
