@@ -350,7 +350,8 @@ Public Class Festival
         ComboTournoi.ValueMember = "MyRef"
         ComboTournoi.DropDownStyle = ComboBoxStyle.DropDownList
         ComboTournoi.DisplayStyle = Xceed.Grid.Editors.DisplayStyle.Text
-        ' Call this only once: each call adds one more KeyDown handler to the shared combo.
+        ' The handler is removed first, so each call leaves a single KeyDown handler on the shared combo.
+        RemoveHandler ComboTournoi.KeyDown, AddressOf Me.ComboTournoi_KeyDown
         AddHandler ComboTournoi.KeyDown, AddressOf Me.ComboTournoi_KeyDown
     End Sub
 
@@ -793,6 +794,7 @@ Public Class Festival
             Next
             'Remplir le grid des Tournois
             GridTrn.ReadData(DbFst)
+            InitialiseComboTournoi()
         Catch
         End Try
     End Sub
@@ -813,6 +815,7 @@ Public Class Festival
             Next
             'Remplir le grid des Tournois
             GridTrn.ReadData(DbFst)
+            InitialiseComboTournoi()
         Catch Err As Exception
         End Try
     End Sub
