@@ -25,7 +25,7 @@ Module FestivalClass
             DirT = System.IO.Path.GetDirectoryName(Me.Db.Server)
 
             'Enléve le premier répertoire si c'est celui de Festival.mdb
-            If Not Left$(path, Len(DirT)) <> DirT Then
+            If Left$(path, Len(DirT) + 1) = DirT & "\" Then
                 ' When the path lies in the festival database's folder, that folder and the
                 ' following separator are dropped, so "C:\Fest\T1.mdb" with folder "C:\Fest" is
                 ' kept as "T1.mdb".
@@ -94,7 +94,7 @@ Module FestivalClass
                 MsgBox(ex.Message)
             Finally
                 infoT.CloseIfOpen()
-                Db_Tournoi.CloseIfOpen()
+                If Not Db_Tournoi Is Nothing Then Db_Tournoi.CloseIfOpen()
                 TournoiF.CloseIfOpen()
 
                 infoT = Nothing
@@ -125,7 +125,7 @@ Module FestivalClass
                 ' Cancel raises an exception with an empty message, so the function ends through
                 ' the Catch and returns False.
                 If MsgBox("Confirmez-vous la suppression du " & TournoiF.GetStr("Nom"), MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then _
-                    Throw New System.Exception()
+                    Throw New System.Exception("")
                 TournoiF.Delete()
                 Return True
             Catch ex As System.Exception
