@@ -160,10 +160,9 @@ Public Class FestivalCreer
             Dim fZip As String = SaveFile.FileName
 
             TournoiCode.CreerDatabase(fZip)
-            ' The connection is created only once, so a retry after a failed save reuses it.
-            If XDb Is Nothing Then
-                XDb = New DbConnect("ACCESS", fZip, "", "", "", "")
-            End If
+            ' A new connection is made for the chosen file, so a retry after a failed save uses it.
+            If Not XDb Is Nothing Then XDb.CloseIfOpen()
+            XDb = New DbConnect("ACCESS", fZip, "", "", "", "")
             XDb.Open("", "", "", -1)
 
             If TournoiCode.CreerTbInfos(XDb) = False Then Throw New Exception("Erreur dans la création du Fichier")
@@ -237,7 +236,7 @@ Public Class FestivalCreer
 
                 Case c.Name, "GroupBox", "Panel", "TabControl", "TabPage"
                     For Each ctrl In c.Controls
-                        If ReadAllControls(ctrl, XTb) = False Then Exit Function
+                        If ReadAllControls(ctrl, XTb) = False Then Throw New Exception
                     Next ctrl
 
             End Select
