@@ -159,7 +159,7 @@ Module NetDoc
                         LigneHtml = "<!-- #include virtual=""/inc_top.asp"" -->"
 
                     Case NetDocType.php
-                        LigneHtml = "<? #include(""/inc_top.php""); ?>"
+                        LigneHtml = "<? include($_SERVER['DOCUMENT_ROOT'] . ""/inc_top.php""); ?>"
 
                 End Select
 
@@ -191,7 +191,7 @@ Module NetDoc
                         LigneHtml = ""
 
                     Case NetDocType.php
-                        LigneHtml = LigneHtml & "<? #include(""/inc_bottom.php""); ?>"
+                        LigneHtml = LigneHtml & "<? include($_SERVER['DOCUMENT_ROOT'] . ""/inc_bottom.php""); ?>"
 
                 End Select
 
