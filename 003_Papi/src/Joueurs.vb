@@ -138,14 +138,9 @@ Public Class Joueurs
     End Sub
 
     Private Sub Nettoyer()
-        Dim i As Integer
 
         ' On commence par faire disparaitre les joueur confirmés absents de la database
-        For i = 0 To UBound(Jrs)
-            If Jrs(i) Is Nothing Then
-                Array.Clear(Jrs, i, 1)
-            End If
-        Next
+        Jrs = Array.FindAll(Jrs, Function(x As Jr) x IsNot Nothing)
 
     End Sub
 
