@@ -11,7 +11,7 @@ Partial Module Listes
 
         Dim ssw As StreamWriter = Nothing
         Dim coul, Frn As String
-        Dim NbrCol As Integer = 9 ' nombre de colonnes du tableau final
+        Dim NbrCol As Integer = 10 ' nombre de colonnes du tableau final
 
         Try
 
@@ -120,7 +120,7 @@ Partial Module Listes
     Public Function GrilleAmericaine(ByVal FilePath As String, ByVal TournoiNom As String, ByVal Round As Integer, ByVal ClassElo As String, ByVal Dep() As Papi.Departage.DepartageClass, ByRef J As Papi.Joueurs, ByVal AvecPerf As Boolean, ByVal decomptePoints As General.PointsType) As Boolean
         Dim ssw As StreamWriter = Nothing
         Dim Idx, K As Integer
-        Dim NbrCol As Integer = 9, Titre As String
+        Dim NbrCol As Integer = 8, Titre As String
         Try
             ' The sort comes first so that the row index gives the place written in the first
             ' column. Opponent numbers in the round cells are read through J.Idx.
