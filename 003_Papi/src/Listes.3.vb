@@ -112,12 +112,14 @@ Partial Module Listes
                             Message = CStr(J.Jrs(i).Pts / 2)
                         End If
                         js.WriteLine("  <td align='right'><b>" & Message & "</b></td>")
-                        If Round = 0 Then
-                            Message = "&nbsp;"
-                        Else
-                            Message = CStr(J.Jrs(i).Dep(0))
+                        If Not IsNothing(Dep(0)) Then
+                            If Round = 0 Then
+                                Message = "&nbsp;"
+                            Else
+                                Message = CStr(J.Jrs(i).Dep(0))
+                            End If
+                            js.WriteLine("  <td align='right'><b>" & Message & "</b></td>")
                         End If
-                        js.WriteLine("  <td align='right'><b>" & Message & "</b></td>")
                         ' This cell is written under the same condition as its header column, so
                         ' the header and the rows keep the same width.
                         If Not IsNothing(Dep(1)) Then
