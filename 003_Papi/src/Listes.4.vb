@@ -419,9 +419,9 @@ Partial Module Listes
 
                         Sw.WriteLine(Text & "</font></td>")
                     Next
+                    Sw.WriteLine(" </tr>")
                 Next
 
-                Sw.WriteLine(" </tr>")
                 Sw.WriteLine("</table>")
             Next
 
