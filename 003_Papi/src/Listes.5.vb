@@ -90,7 +90,7 @@ Partial Module Listes
             If Not (IsFide) Then
                 ' Int truncates, so 7 FIDE opponents in 9 games gives 77.7 and becomes 77, which
                 ' passes. Assignments without Int round to the nearest integer instead.
-                TempPerf = Int(JrNorm.NbrFide / JrNorm.NbrParties * 100)
+                TempPerf = IIf(JrNorm.NbrParties = 0, 0, Int(JrNorm.NbrFide / JrNorm.NbrParties * 100))
                 If TempPerf >= 77 Then
                     NormeStr = "Ok : supérieur à 78%"
                 Else
@@ -102,7 +102,7 @@ Partial Module Listes
             ' that fails does it try a FIDE opponent. For example, 7 of 9 becomes 7/10 = 70, which
             ' fails, and 8/10 = 80, which passes, giving "Doit être FIDE".
             If Not (IsFide) Then
-                TempPerf = (JrNorm.NbrFide / (JrNorm.NbrParties + 1)) * 100
+                TempPerf = Int((JrNorm.NbrFide / (JrNorm.NbrParties + 1)) * 100)
                 If TempPerf >= 77 Then
                     NormeStr = "Ok"
                 Else
@@ -122,7 +122,7 @@ Partial Module Listes
             streamWriter.WriteLine("  <td align='center'>" & JrNorm.AutresFede & "</td>")
             NormeStr = "Ok : Tournoi dispensé de la clause"
             If Not (IsFide) Then
-                TempPerf = JrNorm.AutresFede / JrNorm.NbrParties * 100
+                TempPerf = IIf(JrNorm.NbrParties = 0, 0, JrNorm.AutresFede / JrNorm.NbrParties * 100)
 
                 If TempPerf >= Scale Then
                     NormeStr = "Ok : supérieur/égal " & Scale & " %"
@@ -176,10 +176,9 @@ Partial Module Listes
             streamWriter.WriteLine(" <tr class=papi_liste_c>")
             streamWriter.WriteLine("  <td>Nombre d'adversaires titrés :</td>")
             streamWriter.WriteLine("  <td align='center'>" & JrNorm.NbrTitres & "</td>")
-            ' This division runs even when IsFide is True. With NbrParties at zero it yields NaN
-            ' or infinity, and converting that to Integer throws. The report then stops and the
-            ' function returns False.
-            TempPerf = JrNorm.NbrTitres / JrNorm.NbrParties * 100
+            ' This division runs even when IsFide is True. With NbrParties at zero the ratio is
+            ' taken as 0, so the clause shows as a problem.
+            TempPerf = IIf(JrNorm.NbrParties = 0, 0, JrNorm.NbrTitres / JrNorm.NbrParties * 100)
             If TempPerf >= 50 Then
                 NormeStr = "Ok : supérieur/égal 50%"
             Else
@@ -247,7 +246,7 @@ Partial Module Listes
                     If JrNorm.NbrMI = 2 And JrNorm.NbrGM = 0 Then
                         NormeStr = "Doit être un mi"
                     End If
-                    If JrNorm.NbrMI = 0 And JrNorm.NbrGM = 0 Then
+                    If JrNorm.NbrMI = 0 And JrNorm.NbrGM = 1 Then
                         NormeStr = "Doit être un gm"
                     End If
 
@@ -267,7 +266,7 @@ Partial Module Listes
             streamWriter.WriteLine(" <tr class=papi_liste_c>")
             streamWriter.WriteLine("  <td>Performance Elo :</td>")
             streamWriter.WriteLine("  <td align='center'>" & JrNorm.Perf & "</td>")
-            TempPerf = JrNorm.NbrTitres / JrNorm.NbrParties * 100
+            TempPerf = IIf(JrNorm.NbrParties = 0, 0, JrNorm.NbrTitres / JrNorm.NbrParties * 100)
             Select Case NormeLevel
                 Case NormeType.GM
                     EloNorme = 2600
