@@ -182,7 +182,7 @@ Partial Module Listes
             F.Write("<div align='center'>")
             F.WriteLine("<table border='" & General.BorderSize & "' cellpadding='2' cellspacing='0' bordercolor='#000000'>")
             ' Ligne counts printed lines so that EcrireStat can place page breaks. EcrireLigneStat
-            ' receives it by value and does not advance it.
+            ' receives it by reference and advances it for each row it writes.
             Ligne = Ligne + 2
             F.WriteLine(" <tr class='papi_titre' valign='middle'>")
             F.WriteLine("  <td align= 'center' colspan='3'>" & TournoiNom & " - " & "Statistiques" & "</td>")
@@ -344,12 +344,12 @@ Partial Module Listes
     ''' Zero counts produce no row. Any error while writing is swallowed, so a row may be left
     ''' partly written.
     ''' </summary>
-    Private Sub EcrireLigneStat(ByRef F As StreamWriter, ByVal Etiquette As String, ByVal Nbr As Long, ByVal NbrTotal As Long, ByVal CptStats As Integer)
+    Private Sub EcrireLigneStat(ByRef F As StreamWriter, ByVal Etiquette As String, ByVal Nbr As Long, ByVal NbrTotal As Long, ByRef CptStats As Integer)
         Try
             If Nbr = 0 Then
                 Exit Sub
             End If
-            ' CptStats is passed by value, so this increment never reaches the caller's line
+            ' CptStats is passed by reference, so this increment reaches the caller's line
             ' counter.
             CptStats = CptStats + 1
             F.WriteLine(" <tr>")
