@@ -26,7 +26,7 @@ Partial Module Listes
         Dim NbrImpressions As Integer
         Dim ligne As Integer
         Dim nbr_lignes As Integer
-        Dim montant As Integer
+        Dim montant As Double
         Dim montantStr As String
         Try
             Try
@@ -40,11 +40,11 @@ Partial Module Listes
                     ' slot the places start at index 1, so Place(0) is never printed.
                     For ligne = 0 To 20
                         For nbr_lignes = 1 To Px.Ps(ligne).Place.GetUpperBound(0)
-                            montant = CInt(Px.Ps(ligne).Place(nbr_lignes).MontantAttribue)
+                            montant = CDbl(Px.Ps(ligne).Place(nbr_lignes).MontantAttribue)
                             ' Places with no money awarded, or a negative amount, get no receipt
                             ' and do not count toward page breaks.
                             If montant > 0 Then
-                                .WriteLine("<table border='" & General.BorderSize & "' cellpadding='2' cellspacing='0' bordercolor='" & General.BorderSize & "'>")
+                                .WriteLine("<table border='" & General.BorderSize & "' cellpadding='2' cellspacing='0' bordercolor='#000000'>")
                                 .WriteLine("<tr><td><table cellpadding='2' cellspacing='0' bordercolor='#FFFFFF' width='400'>")
                                 .WriteLine("  <tr class='papi_liste_t'><td align='center'><b>" & TournoiNom & "</b></td></tr>")
                                 .WriteLine("  <tr class='papi_liste_c'><td align='center'>" & Format$(DateDebut, "dd MMMM yyyy") & " - " & Format$(DateFin, "dd MMMM yyyy") & "</td></tr>")
@@ -119,7 +119,7 @@ Partial Module Listes
                     .WriteLine("<tr class='papi_liste_c'><td align='center'><b>Pour des TOURNOIS Homologués " & "de plus de 60 minutes</b></td></tr>")
                     .WriteLine("<tr class='papi_liste_c'><td align='left'>Ce document, avec le chèque des " & "droits d'homologation à l'ordre de la NORLAREL, doit être expédié avec le rapport technique du tournoi à la</td></tr>")
                     .WriteLine("<tr class='papi_liste_c'><td align='center'><b>DIRECTION TECHNIQUE - BP 2022 - 34024 " & "MONTPELLIER CEDEX 1</b></td></tr>")
-                    .WriteLine("<tr class='papi_liste_c'><td align='left'>Ces droits d'homologation s'élèvent à :</td><tr>")
+                    .WriteLine("<tr class='papi_liste_c'><td align='left'>Ces droits d'homologation s'élèvent à :</td></tr>")
                     .WriteLine("<tr class='papi_liste_c'><td align='left'>&nbsp;&nbsp;- tournois open régis par le système suisse: 5% du " & "montant total des inscriptions.</td></tr>")
                     .WriteLine("<tr class='papi_liste_c'><td align='left'>&nbsp;&nbsp;- tournois fermés, tournois à élimination directe " & "et matchs : au moins 5% du montant total des prix ou au " & "moins le double des droits d'homologation versés par la NORLAREL " & "à la FIDE</td></tr>")
                     .WriteLine("<tr class='papi_liste_c'><td align='left' valign='center' height='50'><b>NOM ET LIEU DU TOURNOI</b></td></tr>")
@@ -250,27 +250,27 @@ Partial Module Listes
                     .WriteLine("  <td align='center'>")
                     .WriteLine("   <form>")
                     .WriteLine("    <select size='1' name='ListeUrl' onchange='ChangeUrl(this.form)'>")
-                    .WriteLine("     <option selected value='" & Path.GetFileNameWithoutExtension(FilePath) & "." & NetDoc.CurrentNetDoc.Extension & "'>" & TournoiNom & "</option>")
+                    .WriteLine("     <option selected value='" & Path.GetFileName(FilePath) & "." & NetDoc.CurrentNetDoc.Extension & "'>" & TournoiNom & "</option>")
 
                     ' Swiss events link to the player list, standings, crosstable, one page per
                     ' round and statistics. Other pairing types link to pairings and a Berger
                     ' table instead.
                     If pairingGenre = PairingGenreType.Suisse Then
-                        .WriteLine("     <option value='" & Path.GetFileNameWithoutExtension(FilePath) & "Ls." & NetDoc.CurrentNetDoc.Extension & "'>Liste des participants</option>")
-                        .WriteLine("     <option value='" & Path.GetFileNameWithoutExtension(FilePath) & "Cl." & NetDoc.CurrentNetDoc.Extension & "'>Classement Général</option>")
-                        .WriteLine("     <option value='" & Path.GetFileNameWithoutExtension(FilePath) & "Ga." & NetDoc.CurrentNetDoc.Extension & "'>Grille américaine</option>")
+                        .WriteLine("     <option value='" & Path.GetFileName(FilePath) & "Ls." & NetDoc.CurrentNetDoc.Extension & "'>Liste des participants</option>")
+                        .WriteLine("     <option value='" & Path.GetFileName(FilePath) & "Cl." & NetDoc.CurrentNetDoc.Extension & "'>Classement Général</option>")
+                        .WriteLine("     <option value='" & Path.GetFileName(FilePath) & "Ga." & NetDoc.CurrentNetDoc.Extension & "'>Grille américaine</option>")
                         For i = 1 To NbrRondes
                             ' Round pages use a two-digit number. For example, round 3 of "Open"
                             ' links to "Open03" plus the document extension.
-                            .WriteLine("     <option value='" & Path.GetFileNameWithoutExtension(FilePath) & Format$(i, "00") & "." & NetDoc.CurrentNetDoc.Extension & "'>Ronde " & i & "</option>")
+                            .WriteLine("     <option value='" & Path.GetFileName(FilePath) & Format$(i, "00") & "." & NetDoc.CurrentNetDoc.Extension & "'>Ronde " & i & "</option>")
                         Next
-                        .WriteLine("     <option value='" & Path.GetFileNameWithoutExtension(FilePath) & "Stats." & NetDoc.CurrentNetDoc.Extension & "'>Statistiques</option>")
+                        .WriteLine("     <option value='" & Path.GetFileName(FilePath) & "Stats." & NetDoc.CurrentNetDoc.Extension & "'>Statistiques</option>")
                     Else
-                        .WriteLine("     <option value='" & Path.GetFileNameWithoutExtension(FilePath) & "Pairing." & NetDoc.CurrentNetDoc.Extension & "'>Appariements</option>")
-                        .WriteLine("     <option value='" & Path.GetFileNameWithoutExtension(FilePath) & "Berger." & NetDoc.CurrentNetDoc.Extension & "'>Grille Berger</option>")
+                        .WriteLine("     <option value='" & Path.GetFileName(FilePath) & "Pairing." & NetDoc.CurrentNetDoc.Extension & "'>Appariements</option>")
+                        .WriteLine("     <option value='" & Path.GetFileName(FilePath) & "Berger." & NetDoc.CurrentNetDoc.Extension & "'>Grille Berger</option>")
                     End If
                     ' The FIDE performance link is added for every pairing type.
-                    .WriteLine("     <option value='" & Path.GetFileNameWithoutExtension(FilePath) & "Fide." & NetDoc.CurrentNetDoc.Extension & "'>Performances FIDE</option>")
+                    .WriteLine("     <option value='" & Path.GetFileName(FilePath) & "Fide." & NetDoc.CurrentNetDoc.Extension & "'>Performances FIDE</option>")
                     .WriteLine("    </select>")
                     .WriteLine("   </form>")
                     .WriteLine("  </td>")
