@@ -41,7 +41,7 @@ Partial Friend Module Listes
             If File.Exists(FilePath) Then File.Delete(FilePath)
 
             Output = New StreamWriter(FilePath, True, System.Text.Encoding.Default)
-            Output.WriteLine(NetDoc.CurrentNetDoc(TournoiNom & " - " & Field2))
+            Output.WriteLine(NetDoc.CurrentNetDoc(TournoiNom & " - " & "Liste des participants"))
             Output.WriteLine("<div align='center'>")
 
             Dim Rupture As Integer = 0
@@ -142,7 +142,7 @@ Partial Friend Module Listes
             If File.Exists(FilePath) Then File.Delete(FilePath)
 
             Output = New StreamWriter(FilePath, True, System.Text.Encoding.Default)
-            Output.WriteLine(NetDoc.CurrentNetDoc(TournoiNom & " - " & Field2))
+            Output.WriteLine(NetDoc.CurrentNetDoc(TournoiNom & " - " & "Liste de pointage"))
             Output.WriteLine("<div align='center'>")
 
             Dim Rupture As Integer = 0
@@ -169,7 +169,7 @@ Partial Friend Module Listes
                         Output.WriteLine("  <col align='left'>")
                         Output.WriteLine("  <col align='left'>")
                         Output.WriteLine(" </colgroup>")
-                        Output.WriteLine(" <tr class='papi_titre'><td colspan='11' align='center'>" & EncoderHtml(TournoiNom) & "<br>" & Field2 & "</td></tr>")
+                        Output.WriteLine(" <tr class='papi_titre'><td colspan='11' align='center'>" & EncoderHtml(TournoiNom) & "<br>Liste de pointage</td></tr>")
                         Output.WriteLine(" <tr class='papi_liste_t'>")
                         Output.WriteLine("  <td>Ref</td>")
                         Output.WriteLine("  <td>" & Region.CurrentRegion.IdName & "</td>")
@@ -264,6 +264,7 @@ Partial Friend Module Listes
                         Rupture = J.Jrs(I).Rupture
                         Output.WriteLine("<table border='" & BorderSize & "' cellpadding='2' cellspacing='0' bordercolor='#000000'>")
                         Output.WriteLine(" <colgroup>")
+                        UB = 9
                         Output.WriteLine("  <col align='right'>") 'Place
                         Output.WriteLine("  <col align='right'>") 'Titre
                         Output.WriteLine("  <col align='left'>") 'Nom et Prenom
