@@ -186,9 +186,8 @@ Module MaJ
                     rst.SetStr("FideCode", rstNORLAREL.GetStr("FideCode"))
                     rst.SetStr("Fide", rstNORLAREL.GetStr("Fide"))
                     rst.SetStr("FideTitre", rstNORLAREL.GetStr("FideTitre"))
-                    ' Only the first three characters are kept. A shorter Cat throws, and the
-                    ' Catch then ends the whole check.
-                    rst.SetStr("Cat", rstNORLAREL.GetStr("Cat").Substring(0, 3))
+                    ' Only the first three characters are kept. A shorter Cat is kept whole.
+                    rst.SetStr("Cat", Left(rstNORLAREL.GetStr("Cat"), 3))
                     rst.SetDate("NeLe", rstNORLAREL.GetDate("NeLe"))
                     ' ClubRef 0 leaves the local club, league and ClubRef unchanged.
                     If rstNORLAREL.GetInt("ClubRef") > 0 Then
@@ -275,8 +274,10 @@ Module MaJ
             Do While Not rstFst.EOF
                 ' Find searches forward from the current row, so every search restarts from the
                 ' first row.
-                rst.MoveFirst()
-                rst.Find("RefNORLAREL=" & rstFst.GetInt("RefNORLAREL"))
+                If Not rst.EOF Or Not rst.BOF Then
+                    rst.MoveFirst()
+                    rst.Find("RefNORLAREL=" & rstFst.GetInt("RefNORLAREL"))
+                End If
                 If rst.EOF Then
                     ' A new player starts with 24 rounds that have no opponent and a zero result,
                     ' no number and zero points.
@@ -310,7 +311,7 @@ Module MaJ
                 rst.Fields("FideTitre").Value = rstFst.Fields("FideTitre").Value
                 rst.Fields("AffType").Value = rstFst.Fields("AffType").Value
                 rst.Fields("Club").Value = rstFst.Fields("Club").Value
-                rst.Fields("Ligue").Value = rstFst.Fields("Ligue")
+                rst.Fields("Ligue").Value = rstFst.Fields("Ligue").Value
                 rst.Fields("Adresse").Value = rstFst.Fields("Adresse").Value
                 rst.Fields("CP").Value = rstFst.Fields("CP").Value
                 rst.Fields("Tel").Value = rstFst.Fields("Tel").Value
