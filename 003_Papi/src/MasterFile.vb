@@ -90,7 +90,7 @@ Public Class MasterFile
 			'-----------------------------------------------------------
 			count1 = 0
 			Do Until TbMaster.EOF
-				MasterJr.ReadFromDbFile(TbMaster)
+				If Not MasterJr.ReadFromDbFile(TbMaster) Then Throw New Exception("")
 				' The empty message keeps the Catch block silent, because WriteToPapiFile has
 				' already shown its own error.
 				If Not MasterJr.WriteToPapiFile(TbInfo, NbrRondesMin) Then Throw New Exception("")
@@ -142,8 +142,8 @@ Public Class MasterFile
 				Progress.Refresh()
 			End If
 			TbInfo = Nothing
-			TbMaster = Nothing
-			DbMaster = Nothing
+			TbMaster = New XRecordset
+			DbMaster = New DbConnect
 		End Try
 	End Function
 	
@@ -345,6 +345,7 @@ Public Class MasterFile
 				NeLe = Tb.GetDate("NeLe")
 				FideCode = Tb.GetStr("FideCode")
 				' The title is mapped only for Fide F or A; any other unlisted title becomes CF.
+				FideTitre = ""
 				If Tb.GetStr("Fide") = "F" Or Tb.GetStr("Fide") = "A" Then
 					Fide = Trim(Tb.GetStr("FideTitre"))
 					Select Case Fide
