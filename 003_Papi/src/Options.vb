@@ -191,7 +191,9 @@ Public Class Options
         End Try
     End Sub
     Private Sub DefaultColorCmd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DefaultColorCmd.Click
-        ' This resets the shared Couleurs table itself, not only the labels shown here.
+        ' InitializeCouleurs inserts a default entry for each zone ahead of the current ones: they
+        ' are shown in the labels, then dropped, so the shared table keeps its values until Save.
+        Dim NbrCouleurs As Integer = Couleurs.Count
         Couleur.InitializeCouleurs()
         Dim itm As Control
         For Each itm In ZoneCouleurs.Controls
@@ -199,6 +201,10 @@ Public Class Options
                 itm.BackColor = Couleurs(itm.Name).Cl
             End If
         Next
+        While Couleurs.Count > NbrCouleurs
+            Couleurs.RemoveAt(0)
+        End While
+        HasChanged = True
     End Sub
 
     Private Sub CmdDetecter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdDetecter.Click
