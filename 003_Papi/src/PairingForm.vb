@@ -167,7 +167,7 @@ Public Class PairingForm
         StrLevel = Replace(StrLevel, "Niveau Résiduel ", "").Trim
         If Not IsNumeric(StrLevel) Then Exit Sub
         ' pour le calcul on doit passer en entier ( au risque d'erreur d'écriture en réel )
-        Dim NewLevel As Integer = 2 * CLng(StrLevel)
+        Dim NewLevel As Integer = CInt(2 * CDbl(StrLevel))
         ' Levels are compared in half-point units, so level 3 becomes 6. A jump is accepted only
         ' to a level below the one shown in InfoLevel.
         If New Decimal(NewLevel) >= 2 * InfoLevel.Value Then Exit Sub
@@ -642,7 +642,7 @@ Public Class PairingForm
 
                 ' This test sets the final colour of the message: red while a new principal trial
                 ' is EnCours, black otherwise.
-                If Pairings.Lv(CurrentLevelPts).NouvelEssaiPrincipal = Pairings.PairingAutorisationType.EnCours Then
+                If CurrentLevelPts >= 0 AndAlso Pairings.Lv(CurrentLevelPts).NouvelEssaiPrincipal = Pairings.PairingAutorisationType.EnCours Then
                     Message.ForeColor = System.Drawing.Color.Red
                 Else
                     Message.ForeColor = System.Drawing.Color.Black
@@ -762,13 +762,13 @@ Public Class PairingForm
                         ' affichage dans la zone des infos
                         InfoxBlProv.Value = New Decimal(Pairings.Lv(CurrentLevelPts).P.xBlProv)
                         InfoxNrProv.Value = New Decimal(Pairings.Lv(CurrentLevelPts).P.xNrProv)
-                        InfoBlFaible.Value = New Decimal(Pairings.Lv(CurrentLevelPts).P.xNrFaibleProv)
+                        InfoBlFaible.Value = New Decimal(Pairings.Lv(CurrentLevelPts).P.xBlFaibleProv)
                         InfoNrFaible.Value = New Decimal(Pairings.Lv(CurrentLevelPts).P.xNrFaibleProv)
                     Else
                         ' affichage dans la zone des infos
                         InfoxBlProv.Value = New Decimal(Pairings.Lv(CurrentLevelPts).R.xBlProv)
                         InfoxNrProv.Value = New Decimal(Pairings.Lv(CurrentLevelPts).R.xNrProv)
-                        InfoBlFaible.Value = New Decimal(Pairings.Lv(CurrentLevelPts).R.xNrFaibleProv)
+                        InfoBlFaible.Value = New Decimal(Pairings.Lv(CurrentLevelPts).R.xBlFaibleProv)
                         InfoNrFaible.Value = New Decimal(Pairings.Lv(CurrentLevelPts).R.xNrFaibleProv)
                     End If
                 End If
