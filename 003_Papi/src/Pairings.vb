@@ -33,7 +33,7 @@ Public Module Pairings
     Public Function Suisse(ByVal Round As Integer, ByVal RoundMax As Integer, ByRef Db As DbConnect) As PairingResultType
         Try
             ' #### Lecture de la table Joueur et constitution des groupes
-            LireLevels(Round, RoundMax, True, Db)
+            If Not CBool(LireLevels(Round, RoundMax, True, Db)) Then Return PairingResultType.Erreur
 
             ' #### Initialisations avant lancement
             TimeDebutPairing = Timer
@@ -71,6 +71,7 @@ Public Module Pairings
 
                 ' Appariement du niveau
                 res = Lv(Pt).Apparier(CurrentSens)
+                If res = PairingResultType.Annuler Or res = PairingResultType.Simplifier Then Return res
 
                 If res <> PairingResultType.Echec Then 'Niveau apparié
                     Info(DebugInfoType.Level, Pt, LvNiveauType.Principal, False, "Appariement du Niveau Complet " & Format(Pt / 2, "#0.0") & " Réussi", BreakPointType.GroupeReussi)
@@ -137,7 +138,7 @@ Public Module Pairings
                         'Dernier niveau apparié : écriture des appariements
                         Info(DebugInfoType.Fin, 0, LvNiveauType.Principal, False, "Cliquez sur Ecrire pour valider cet appariement", BreakPointType.ToEnd)
                         res = EcrireLevels(Db, Round)
-                        Return PairingResultType.Ok
+                        Return res
                     End If
                     'Appariement impossible, on remonte
                     CurrentSens = SensPairingType.Up
@@ -158,6 +159,7 @@ Public Module Pairings
             End While
 
         Catch ex As Exception
+            Return PairingResultType.Erreur
         Finally
         End Try
 
@@ -256,9 +258,11 @@ Public Module Pairings
                 End With
 
             End While
+            Return True
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Return False
         Finally
             r.CloseIfOpen()
             r = Nothing
@@ -796,6 +800,7 @@ Public Module Pairings
                 o = CType(Me.MemberwiseClone(), SousLevelClass)
                 o.S1 = CType(S1.Clone(), JoueurApp())
                 o.S2 = CType(S2.Clone(), JoueurApp())
+                If Pas IsNot Nothing Then o.Pas = CType(Pas.Clone(), Integer())
                 Return o
 
             End Function
@@ -1184,7 +1189,7 @@ Public Module Pairings
                 ' # Blanc Majoritaire
                 If S1(Pos).Pref = PrefClType.None And S2(Pos).Pref = PrefClType.None Then
                     yBlProv += 1
-                    xBlProv += 1
+                    yNrProv += 1
                 End If
 
                 If S1(Pos).Pref = PrefClType.None And S2(Pos).Pref > 0 Then
