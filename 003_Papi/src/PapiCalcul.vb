@@ -211,7 +211,7 @@ Public Module PapiCalcul
                 ' The default offered is today's day and month, 55 years back.
                 DateStr = InputBox("A partir de quelle date de Naissance ?", "Prise en compte des Vétérans", Day(Now) & "/" & Month(Now) & "/" & Year(Now) - 55)
                 If IsDate(DateStr) Then
-                    Sql = "SELECT * FROM JOUEUR WHERE NeLe<=#" & CDate(DateStr) & "#"
+                    Sql = "SELECT * FROM JOUEUR WHERE NeLe<=#" & CDate(DateStr).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
                     Rs.OpenReadWrite(Sql, Db)
                     Dim Cpt As Integer
                     Cpt = 0
@@ -266,6 +266,7 @@ Public Module PapiCalcul
                     End If
                     Rs.MoveNext()
                 End While
+                DupliquerRonde = True
             Catch ex As Exception
                 If Rs.State = ADODB.ObjectStateEnum.adStateOpen Then Rs.CancelUpdate()
                 MsgBox(ex.Message)
@@ -315,8 +316,12 @@ Public Module PapiCalcul
                         Rp(i) = Rs.GetInt("Trn" & Format(i, "00") & "Pts")
                         Rg(i) = Rs.GetInt("Trn" & Format(i, "00") & "Place")
                     Next
-                    Array.Sort(Rp)
-                    Array.Sort(Rg)
+                    Array.Sort(Rp, 1, 24)
+                    Array.Reverse(Rp, 1, 24)
+                    Array.Sort(Rg, 1, 24)
+                    Dim NbrZeros As Integer = Array.LastIndexOf(Rg, 0)
+                    Array.Copy(Rg, NbrZeros + 1, Rg, 1, 24 - NbrZeros)
+                    Array.Clear(Rg, 25 - NbrZeros, NbrZeros)
                     'Calcul de la somme des points
                     For i = 1 To NbrTournois
                         Pts = Pts + Rp(i)
@@ -476,10 +481,10 @@ Public Module PapiCalcul
         ''' </summary>
         Friend Sub New(ByVal db As DbConnect)
             MyBase.New(db, General.ObjPapiType.Tournoi)
+            Dim MyInfo As New XRecordset
             Try
                 Dim Dummy As String
                 Dim DummyPairing As String
-                Dim MyInfo As New XRecordset
 
                 MyInfo.OpenReadWrite("INFO", Db)
 
@@ -491,7 +496,7 @@ Public Module PapiCalcul
                 Next i
                 For i = 0 To UBound(EloBase)
                     MyInfo.MoveFirst()
-                    MyInfo.Find("Variable='EloBase" & i & "'", 0, ADODB.SearchDirectionEnum.adSearchForward)
+                    MyInfo.Find("Variable='EloBase" & i + 1 & "'", 0, ADODB.SearchDirectionEnum.adSearchForward)
                     If Not MyInfo.EOF Then EloBase(i) = CInt(MyInfo.GetStr("Value"))
                 Next i
                 MyInfo.MoveFirst()
@@ -527,6 +532,8 @@ Public Module PapiCalcul
                 MyInfo.Find("Variable='NbrRondes'", 0, ADODB.SearchDirectionEnum.adSearchForward)
                 If Not MyInfo.EOF Then NbrRondes = MyInfo.GetInt("Value")
             Catch
+            Finally
+                MyInfo.CloseIfOpen()
             End Try
         End Sub
 
@@ -1566,14 +1573,11 @@ Public Module PapiCalcul
                         If Not IsNothing(Dep(2)) AndAlso Dep(0).Index = 3 AndAlso Dep(1).Index = 3 AndAlso Dep(2).Index = 3 Then
                             J.Jrs(Encore).Dep(1) = sScore / 2
                             J.Jrs(Encore).Dep(2) = lScore / 2
-                        End If
-                        If Not IsNothing(Dep(1)) AndAlso Dep(0).Index = 3 AndAlso Dep(1).Index = 3 Then
+                        ElseIf Not IsNothing(Dep(1)) AndAlso Dep(0).Index = 3 AndAlso Dep(1).Index = 3 Then
                             J.Jrs(Encore).Dep(1) = sScore / 2
-                        End If
-                        If Not IsNothing(Dep(2)) AndAlso Dep(0).Index = 3 AndAlso Dep(2).Index = 3 Then
+                        ElseIf Not IsNothing(Dep(2)) AndAlso Dep(0).Index = 3 AndAlso Dep(2).Index = 3 Then
                             J.Jrs(Encore).Dep(2) = sScore / 2
-                        End If
-                        If Not IsNothing(Dep(2)) AndAlso Dep(1).Index = 3 AndAlso Dep(2).Index = 3 Then
+                        ElseIf Not IsNothing(Dep(2)) AndAlso Dep(1).Index = 3 AndAlso Dep(2).Index = 3 Then
                             J.Jrs(Encore).Dep(2) = sScore / 2
                         End If
                     End If
@@ -1647,7 +1651,7 @@ Public Module PapiCalcul
 
                                     If Ct = 1 Then
                                         If J.Jrs(Adv).Perf > 0 Then
-                                            SumPerf = SumPerf + J.Jrs(Adv).PerfTmp
+                                            SumPerf = SumPerf + J.Jrs(Adv).Perf
                                             NbrJr = NbrJr + 1
                                             NbrRd = NbrRd + (J.Jrs(Encore).Rd(Rd).Res - 1)
                                         End If
@@ -2011,7 +2015,7 @@ Public Module PapiCalcul
 
                         'Mise a jour de la colonne RefNORLAREL
 
-                        VRs.OpenReadWrite("SELECT * FROM JOUEUR WHERE RefNORLAREL=" & J.Jrs(Jr).RefNORLAREL, Me.Db)
+                        VRs.OpenReadWrite("SELECT * FROM JOUEUR WHERE Ref=" & Jr, Me.Db)
                         If Not VRs.EOF Then
                             VRs.Fields("RefNORLAREL").Value = NetId
                             VRs.Update()
