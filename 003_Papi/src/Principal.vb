@@ -227,6 +227,8 @@ Public Class Principal
         ' With no first entry, the list is treated as empty and its separator is hidden too.
         If General.LastFiles(1) = "" Then
             MenuTournoi.MenuItems(MenuTournoiLastFile.Index).Visible = False
+        Else
+            MenuTournoi.MenuItems(MenuTournoiLastFile.Index).Visible = True
         End If
     End Sub
 
@@ -535,7 +537,7 @@ Public Class Principal
     Private Sub CreerBasePapi()
         Dim DbFichierText As String
         Dim DbFichierClub As String
-        Dim DbProv As DbConnect
+        Dim DbProv As DbConnect = Nothing
         Dim DbFichierPapi As String
 
         Try
@@ -579,6 +581,7 @@ Public Class Principal
         Catch ex As System.Exception
             MsgBox(ex.Message)
         Finally
+            If DbProv IsNot Nothing AndAlso DbProv.State > ADODB.ObjectStateEnum.adStateClosed Then DbProv.Close()
         End Try
     End Sub
 #End Region
