@@ -152,7 +152,7 @@ Public Module Prix
 
             For i = 17 To 22
                 If Me.PrixCatInferieur Then
-                    Ps(i).Appelation &= " et moins<b><br>"
+                    Ps(i).Appelation &= " et moins</b><br>"
                 Else
                     Ps(i).Appelation &= "</b><br>"
                 End If
@@ -168,7 +168,7 @@ Public Module Prix
                     Ps(0).Appelation &= "Prix partagés au système Hort"
 
                 Case Else
-                    Ps(0).Partage = PrixPartageType.Place
+                    Ps(0).Partage = PrixPartageType.Integral
                     Ps(0).Appelation &= "Prix intégralement partagés"
             End Select
 
@@ -363,7 +363,7 @@ Public Module Prix
 
                         ' After the last paid place, players on the same points are added as
                         ' places worth 0 so they can share in the tied amount.
-                        While Not Jrs.EOF And Jrs.GetInt("Pts") = PointsAValider
+                        While Not Jrs.EOF AndAlso Jrs.GetInt("Pts") = PointsAValider
 
                             ReDim Preserve Ps(0).Place(0 To PrixUn)
 
