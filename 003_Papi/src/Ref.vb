@@ -222,7 +222,7 @@ Public Class JoueurComplet
           "JOUEUR.ClubRef, JOUEUR.Fide, JOUEUR.FideCode, JOUEUR.FideTitre, JOUEUR.AffType, JOUEUR.Actif, CLUB.Nom AS Club, CLUB.Ligue FROM JOUEUR LEFT JOIN CLUB ON JOUEUR.ClubRef=CLUB.Ref WHERE JOUEUR.Ref = " & Ref
           If Region.CurrentRegion.DbFormat = Region.DbType.ACE Then
             ' For the ACE database format the league is read from JOUEUR instead of CLUB.
-            sSQL = "SELECT JOUEUR.Ref, JOUEUR.NrNORLAREL, JOUEUR.Nom, JOUEUR.Prenom, JOUEUR.Elo, JOUEUR.Rapide, JOUEUR.Federation, JOUEUR.Sexe, JOUEUR.NeLe, JOUEUR.Cat, " &
+            sSQL = "SELECT JOUEUR.Ref AS RefNORLAREL, JOUEUR.NrNORLAREL, JOUEUR.Nom, JOUEUR.Prenom, JOUEUR.Elo, JOUEUR.Rapide, JOUEUR.Federation, JOUEUR.Sexe, JOUEUR.NeLe, JOUEUR.Cat, " &
             "JOUEUR.ClubRef, JOUEUR.Fide, JOUEUR.FideCode, JOUEUR.FideTitre, JOUEUR.AffType, JOUEUR.Actif, CLUB.Nom AS Club, JOUEUR.Ligue FROM JOUEUR LEFT JOIN CLUB ON JOUEUR.ClubRef=CLUB.Ref WHERE JOUEUR.Ref = " & Ref
           End If
         Case General.ObjPapiType.Tournoi, General.ObjPapiType.Festival
