@@ -14,7 +14,7 @@ Function RegMainRead() As Boolean
         ' CreateSubKey is followed by a second OpenSubKey so the key used below is opened
         ' writable, whether it existed or not.
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\Keys")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\Keys").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\Keys", True)
         End If
 
@@ -31,7 +31,7 @@ Function RegMainRead() As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\Colors", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\Colors")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\Colors").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\Colors", True)
         End If
 
@@ -47,7 +47,7 @@ Function RegMainRead() As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\MiseEnPage", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\MiseEnPage")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\MiseEnPage").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\MiseEnPage", True)
         End If
 
@@ -91,7 +91,7 @@ Function RegMainRead() As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\WebServer", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\WebServer")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\WebServer").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\WebServer", True)
         End If
 
@@ -159,7 +159,7 @@ Function RegMainRead() As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\LastFiles", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\LastFiles")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\LastFiles").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\LastFiles", True)
         End If
 
@@ -179,6 +179,7 @@ Function RegMainRead() As Boolean
         Return False
 
     Finally
+        If RegKey IsNot Nothing Then RegKey.Close()
         RegKey = Nothing
 
     End Try
@@ -196,7 +197,7 @@ Function RegMainSave() As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\Keys", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\Keys")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\Keys").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\Keys", True)
         End If
 
@@ -209,7 +210,7 @@ Function RegMainSave() As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\Colors", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\Colors")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\Colors").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\Colors", True)
         End If
 
@@ -221,7 +222,7 @@ Function RegMainSave() As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\MiseEnPage", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\MiseEnPage")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\MiseEnPage").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\MiseEnPage", True)
         End If
 
@@ -243,7 +244,7 @@ Function RegMainSave() As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\WebServer", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\WebServer")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\WebServer").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\WebServer", True)
         End If
 
@@ -292,7 +293,7 @@ Function RegFindDefaultNavigator() As String
     Try
         Dim RegKey As Microsoft.Win32.RegistryKey
 
-        RegKey = ClassesRoot.OpenSubKey(".htm", True)
+        RegKey = ClassesRoot.OpenSubKey(".htm")
         If RegKey Is Nothing Then
             Return ""
         End If
@@ -308,6 +309,7 @@ Function RegFindDefaultNavigator() As String
         End If
 
         NavType = RegKey.GetValue("")
+        RegKey.Close()
         ' Quotes are removed and the text is lower-cased, so ".exe" is found whatever its case.
         NavType = LCase(Replace(NavType, """", ""))
         Dim ExeLoc As Integer = InStr(1, NavType, ".exe")
@@ -346,7 +348,7 @@ Function RegWriteLastFiles(ByVal LastPath As String) As Boolean
         RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\LastFiles", True)
 
         If RegKey Is Nothing Then
-            CurrentUser.CreateSubKey("Software\MILEZA\Papi\LastFiles")
+            CurrentUser.CreateSubKey("Software\MILEZA\Papi\LastFiles").Close()
             RegKey = CurrentUser.OpenSubKey("Software\MILEZA\Papi\LastFiles", True)
         End If
 
