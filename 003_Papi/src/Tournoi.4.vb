@@ -102,8 +102,8 @@ Partial Public Class Tournoi
             ChangementRonde()
             'Initialisation des menus pour ciblaer
             Tournois.Add(DbTrn.Server, Me)
-        Catch
-
+        Catch EX As Exception
+            MsgBox(EX.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -457,8 +457,8 @@ Partial Public Class Tournoi
             PairingRef(1) = 0
             Rd.Text = CStr(CurrentRd)
             InitialiserRonde()
-        Catch
-
+        Catch EX As Exception
+            MsgBox(EX.Message, MsgBoxStyle.Critical)
         Finally
         End Try
 
