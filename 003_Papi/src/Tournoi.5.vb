@@ -189,7 +189,8 @@ Partial Public Class Tournoi
                 'Noir
                 BoardApparierManuel(JoueurArray(0).Ref, Papi.General.PairingColorType.PairingColorNoir)
             End If
-        Catch
+        Catch ex As System.Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Sub JoueurSupprimer(ByVal Jrs() As Integer)
@@ -449,7 +450,7 @@ Partial Public Class Tournoi
             FileSave.InitialDirectory = System.IO.Path.GetDirectoryName(DbTrn.Server)
             FileSave.Title = "Enregistrer le Tournoi Sous"
             FileSave.Filter = "Base de tournoi (*.papi)|*.papi"
-            FileSave.ShowDialog()
+            If FileSave.ShowDialog() <> DialogResult.OK Then Exit Sub
             FileName = FileSave.FileName
             ' The first character of the full path is checked, so target drives A: and B: are
             ' refused whatever the case.
@@ -472,9 +473,15 @@ Partial Public Class Tournoi
         ' GetTempFileName creates an empty file, which is why the copy below must overwrite.
         FTPFile = Path.GetTempFileName()
 
-        File.Copy(DbTrn.Server, FTPFile, True)
-        FTPPath = Calcul.FTPData.CalculRenvoiPath(General.ObjPapiType.Tournoi)
-        Calcul.FTPData.PutFiles(FTPFile, FTPPath)
+        Try
+            File.Copy(DbTrn.Server, FTPFile, True)
+            FTPPath = Calcul.FTPData.CalculRenvoiPath(General.ObjPapiType.Tournoi)
+            Calcul.FTPData.PutFiles(FTPFile, FTPPath)
+        Catch ex As System.Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            File.Delete(FTPFile)
+        End Try
 
     End Sub
     Private Sub MenuTournoiSauvegarder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuTournoiSauvegarder.Click
