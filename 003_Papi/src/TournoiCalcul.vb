@@ -44,7 +44,7 @@ Public Class TournoiCalcul
             Next
             For i = 0 To UBound(Me.EloBase)
                 Rset.MoveFirst()
-                Rset.Find("Variable='EloBase" & i & "'")
+                Rset.Find("Variable='EloBase" & (i + 1) & "'")
                 If Not Rset.EOF Then Me.EloBase(i) = CInt(Rset.GetStr("Value"))
             Next
             Rset.MoveFirst()
@@ -307,6 +307,8 @@ Public Class TournoiCalcul
                 PtsApp = 0
                 NbrPts = 0
                 PlBonus = 0
+                PtsTmp(0) = 0
+                PlTmp(0) = 0
                 For i = 1 To 24
                     ' PtA records how many of the 24 slots hold a numeric score.
                     If IsNumeric(rset.Fields("Trn" & Format(i, "00") & "Pts").Value) Then
@@ -315,11 +317,12 @@ Public Class TournoiCalcul
                     PtsTmp(i) = rset.GetInt("Trn" & Format(i, "00") & "Pts")
                     PlTmp(i) = rset.GetInt("Trn" & Format(i, "00") & "Place")
                 Next
-                ' Both arrays are sorted ascending before entries 1 to NbrTournois are summed.
+                ' Both arrays are sorted ascending. The NbrTournois highest scores are summed, and
+                ' places use entries 1 to NbrTournois.
                 Array.Sort(PtsTmp)
                 Array.Sort(PlTmp)
                 For i = 1 To NbrTournois
-                    PtsPl = PtsPl + PtsTmp(i)
+                    PtsPl = PtsPl + PtsTmp(25 - i)
                 Next
                 Select Case Methode
                     Case "A la Place"
@@ -516,7 +519,7 @@ Public Class TournoiCalcul
             End With
 
         Catch ex As Exception
-            CalculerBoard = True
+            CalculerBoard = False
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             If rset.State = ADODB.ObjectStateEnum.adStateOpen Then rset.CancelUpdate()
         Finally
@@ -732,7 +735,7 @@ Public Class TournoiCalcul
                             Exit Do
                     End Select
                 Loop
-                If res <> Pairings.PairingResultType.Ok Then Throw New Exception
+                If res <> Pairings.PairingResultType.Ok Then Throw New Exception("")
 
                 MsgBox( _
                     "Appariements effectués en " & _
@@ -753,6 +756,7 @@ Public Class TournoiCalcul
             MsgBox(ex.Message)
             Exit Function
         Catch ex As Exception
+            If ex.Message <> "" Then MsgBox(ex.Message)
             Exit Function
         Finally
         End Try
@@ -1204,9 +1208,9 @@ Public Class TournoiCalcul
                     DepMed = 0
                     MoyRng = 0 'Brésilien
                     MoyTemp = 0
-                    ' Round must be at least 1. With 0 the array is empty, the tie-break cut below
-                    ' indexes it, and the function shows a message and returns False.
-                    ReDim ElosFides(Round - 1)
+                    ' With Round 0 the array keeps one empty slot, so the tie-break cut below
+                    ' still has an entry to index.
+                    ReDim ElosFides(Math.Max(Round - 1, 0))
                     NbrJrPerf = 0
                     Perf = 0
                     NbrVic = 0
@@ -1319,26 +1323,28 @@ Public Class TournoiCalcul
                         ' have been played to hold that many entries.
                         Case Is < 8
                             MoyRng = CInt(MoyRng - ElosFides(0))
-                            DepMed = CInt(DepMed - (ElosFides(0) - ElosFides(ElosFides.GetUpperBound(0))))
+                            DepMed = CInt(DepMed - (ElosFides(0) + ElosFides(ElosFides.GetUpperBound(0))))
                         Case 8, 9, 10, 11, 12
                             MoyRng = CInt(MoyRng - ElosFides(0))
-                            DepMed = CInt(DepMed - (ElosFides(0) - ElosFides(ElosFides.GetUpperBound(0))))
+                            DepMed = CInt(DepMed - (ElosFides(0) + ElosFides(ElosFides.GetUpperBound(0))))
                             If Round > 1 Then
                                 MoyRng = CInt(MoyRng - ElosFides(1))
-                                DepMed = CInt(DepMed - (ElosFides(1) - ElosFides(ElosFides.GetUpperBound(0) - 1)))
+                                DepMed = CInt(DepMed - (ElosFides(1) + ElosFides(ElosFides.GetUpperBound(0) - 1)))
                             End If
                         Case Else
                             MoyRng = CInt(MoyRng - ElosFides(0))
-                            DepMed = CInt(DepMed - (ElosFides(0) - ElosFides(ElosFides.GetUpperBound(0))))
+                            DepMed = CInt(DepMed - (ElosFides(0) + ElosFides(ElosFides.GetUpperBound(0))))
                             If Round > 1 Then
                                 MoyRng = CInt(MoyRng - ElosFides(1))
-                                DepMed = CInt(DepMed - (ElosFides(1) - ElosFides(ElosFides.GetUpperBound(0) - 1)))
+                                DepMed = CInt(DepMed - (ElosFides(1) + ElosFides(ElosFides.GetUpperBound(0) - 1)))
                             End If
                             If Round > 2 Then
                                 MoyRng = CInt(MoyRng - ElosFides(2))
-                                DepMed = CInt(DepMed - (ElosFides(2) - ElosFides(ElosFides.GetUpperBound(0) - 2)))
+                                DepMed = CInt(DepMed - (ElosFides(2) + ElosFides(ElosFides.GetUpperBound(0) - 2)))
                             End If
                     End Select
+                    ' In early rounds both cuts can take the same entry, so the tie-break is floored at 0.
+                    If DepMed < 0 Then DepMed = 0
 
                     'modifie la perf elo
                     If NbrVic > 3 Then
@@ -1383,10 +1389,10 @@ Public Class TournoiCalcul
                     If Me.Dep(0) = "Cumulatif" And Me.Dep(1) = "Cumulatif" Then
                         Me.J.Jrs(i).Dep(1) = CSng(PerfRng / 2)
                     End If
-                    If Me.Dep(0) = "Cumulatif" And Me.Dep(2) = "Cumulatif" Then
+                    If Me.Dep(0) = "Cumulatif" And Me.Dep(2) = "Cumulatif" And Me.Dep(1) <> "Cumulatif" Then
                         Me.J.Jrs(i).Dep(2) = CSng(PerfRng / 2)
                     End If
-                    If Me.Dep(1) = "Cumulatif" And Me.Dep(2) = "Cumulatif" Then
+                    If Me.Dep(1) = "Cumulatif" And Me.Dep(2) = "Cumulatif" And Me.Dep(0) <> "Cumulatif" Then
                         Me.J.Jrs(i).Dep(2) = CSng(PerfRng / 2)
                     End If
                 End If
@@ -1464,8 +1470,8 @@ Public Class TournoiCalcul
                                 Next
                                 PerfAdv = PerfElo.CalculerBonusNat(ScoreAdv, NbrVic, NbrJrPerf, False, 4, True)
 
-                                'si la nouvelle perf - Perf est >20, recommence
-                                If (PerfAdv - Me.J.Jrs(i).PerfTmp) > 20 Then
+                                'si l'écart entre la nouvelle perf et Perf est >20, recommence
+                                If Abs(CDbl(PerfAdv - Me.J.Jrs(i).PerfTmp)) > 20 Then
                                     Valide = False
                                 End If
 
@@ -1625,7 +1631,7 @@ Public Class TournoiCalcul
                 CStr(Day(Now())) & "/" & Month(Now()) & "/" & Year(Now()) - 55)
             If Not IsDate(Sdate) Then Exit Function
 
-            sRequete = "SELECT * FROM JOUEUR WHERE NeLe<=#" & CDate(Sdate) & "#"
+            sRequete = "SELECT * FROM JOUEUR WHERE NeLe<=#" & Format(CDate(Sdate), "yyyy-MM-dd") & "#"
             rset.OpenReadWrite(sRequete, Me.Db)
             cpt = 0
             Do Until rset.EOF
@@ -1922,7 +1928,7 @@ Public Class TournoiCalcul
                     System.IO.Path.GetFileNameWithoutExtension(Me.Db.Server) & ".htm"
             If FormatPresentation <> PresentationType.RondeEnCours Then
                 Listes.Presentation(fichier, TournoiNom, Me.Genre, Me.NbrRondes, DateDebut, DateFin)
-                If FTPAutomatique Then Me.TelechargerDocument(fichier, "Stats")
+                If FTPAutomatique Then Me.TelechargerDocument(fichier, "")
             End If
             If FormatPresentation = PresentationType.PresentationSeule Then
                 Shell(Navigator & " """ & fichier & """", AppWinStyle.NormalFocus)
