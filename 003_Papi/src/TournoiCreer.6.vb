@@ -102,7 +102,8 @@ Partial Public Class TournoiCreer
                 'fermeture de la base temporaire
                 If Not XDb Is Nothing Then XDb.CloseIfOpen()
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -289,8 +290,8 @@ Partial Public Class TournoiCreer
                 Dim FileName As String = SaveFile.FileName
                 CreerDatabase(FileName)
 
-                ' An existing connection is reused; otherwise one is made on the chosen file.
-                If XDb Is Nothing Then XDb = New DbConnect("ACCESS", FileName, "", "", "", "")
+                ' A new connection is made on the chosen file.
+                XDb = New DbConnect("ACCESS", FileName, "", "", "", "")
                 XDb.Open("", "", "", -1)
 
                 'Creation des differentes tables
@@ -367,7 +368,7 @@ Partial Public Class TournoiCreer
 
                     Dim c2 As Control
                     For Each c2 In c.Controls
-                        If ReadAllControls(c2, XTb) = False Then Exit Function
+                        If ReadAllControls(c2, XTb) = False Then Return False
                     Next
 
             End Select
