@@ -56,8 +56,10 @@ Public Class ZFormFestivalCreer
             ZFormFestivalCreer_Addhandler()
 
         Catch ex As Exception
-            ' A failure here shows only this message, and the form stays open.
+            ' A failure here shows this message, then the form is closed without saving.
             MessageBox.Show("Impossible de lire le Festival...")
+            HasChanged = False
+            Me.Close()
         Finally
         End Try
     End Sub
@@ -329,6 +331,9 @@ Public Class ZFormFestivalCreer
         ' Only a new festival gets a file. This must run before SaveInfos, because dbPath is set
         ' here.
         If Nouveau Then Creer_Festival()
+        If Nouveau AndAlso String.IsNullOrEmpty(F.dbPath) Then
+            Throw New Exception("Aucun fichier choisi pour le Festival")
+        End If
         F.SaveInfos()
     End Sub
 
