@@ -249,6 +249,7 @@ Public Class ZFormJoueurModifier
         If Not IsDate(TextNeLe.Text) Then
             MessageBox.Show("La date doit être au format jj/mm/aaaa")
             e.Cancel = True
+            Exit Sub
         End If
 
         Joueur.NeLe.GetFromString(TextNeLe.Text)
@@ -333,6 +334,7 @@ Public Class ZFormJoueurModifier
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = True
         End Try
 
 
@@ -699,9 +701,9 @@ Public Class ZFormJoueurModifier
             zJoueur.Rapide.EloValeur = CInt(NumericRapide.Value)
             zJoueur.Blitz.EloValeur = CInt(NumericBlitz.Value)
             zJoueur.FideId.Value() = TextFideCode.Text
-            zJoueur.Titres = CType(ComboFideTitre.SelectedItem, Titre.TitreClass).Index()
-            zJoueur.AffType = CType(ComboAffType.SelectedItem, Affiliation.AffiliationClass).Index()
-            zJoueur.GetClub.Ligue = CType(ComboLigue.SelectedItem, Ligue.LigueClass).KeyNone
+            If ComboFideTitre.SelectedItem Is Nothing Then zJoueur.Titres = Titre.TitresEnum.None Else zJoueur.Titres = CType(ComboFideTitre.SelectedItem, Titre.TitreClass).Index()
+            If ComboAffType.SelectedItem Is Nothing Then zJoueur.AffType = Affiliation.AffiliationsEnum.N Else zJoueur.AffType = CType(ComboAffType.SelectedItem, Affiliation.AffiliationClass).Index()
+            If ComboLigue.SelectedItem Is Nothing Then zJoueur.GetClub.Ligue = String.Empty Else zJoueur.GetClub.Ligue = CType(ComboLigue.SelectedItem, Ligue.LigueClass).KeyNone
             zJoueur.GetClub.Nom = TextClub.Text
 
             zJoueur.TableFixe.GetFromString(TextTableFixe.Text)
