@@ -127,6 +127,7 @@ Partial Public Class ZFormOptions
                 ctl.BackColor = ZonesDefault.Item(ctl.Name).Cl
             End If
         Next
+        HasChanged = True
     End Sub
 
     Private Sub CmdColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
