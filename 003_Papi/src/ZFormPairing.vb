@@ -621,12 +621,12 @@ Partial Public Class ZFormPairing
                     If SuisseClass.ThreadCurrentLevelType = LevelNiveauType.Principal Then
                         InfoxBlProv.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xBlProv
                         InfoxNrProv.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xNrProv
-                        InfoBlFaible.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xNrFaibleProv
+                        InfoBlFaible.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xBlFaibleProv
                         InfoNrFaible.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).P.xNrFaibleProv
                     Else
                         InfoxBlProv.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.xBlProv
                         InfoxNrProv.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.xNrProv
-                        InfoBlFaible.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.xNrFaibleProv
+                        InfoBlFaible.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.xBlFaibleProv
                         InfoNrFaible.Value = SuisseClass.Lv.Item(SuisseClass.ThreadCurrentLevelPts).R.xNrFaibleProv
                     End If
                 End If
