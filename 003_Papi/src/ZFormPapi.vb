@@ -592,9 +592,9 @@ Partial Public Class ZFormPapi
 
         ' Vérifie que le fichier n'est pas ouvert
         For Each kvp As KeyValuePair(Of String, Form) In PapiClass.Tournois
-            ' This is an exact, case-sensitive string compare with the keys of PapiClass.Tournois.
-            ' The same file reached with different letter case passes this check.
-            If kvp.Key.ToString = tournoiPath Then Throw New Exception("Impossible d'ouvrir deux fois le même tournoi")
+            ' Where file names ignore case (Windows), so does this compare with the keys of
+            ' PapiClass.Tournois: the same file reached with different letter case is caught.
+            If String.Equals(kvp.Key.ToString, tournoiPath, If(IO.Path.DirectorySeparatorChar = "\"c, StringComparison.OrdinalIgnoreCase, StringComparison.Ordinal)) Then Throw New Exception("Impossible d'ouvrir deux fois le même tournoi")
         Next
 
         ' Vérifie qu'un festival n'est pas déjà ouvert
