@@ -71,9 +71,9 @@ Partial Public Class ZFormTournoi
         If Jr.InscriptionDu.IsNumeric Then xRow.Cells(9).Value = Jr.InscriptionDu.Value
         If Jr.InscriptionRegle.IsNumeric Then xRow.Cells(10).Value = Jr.InscriptionRegle.Value
         xRow.Cells(11).Value = Jr.Commentaire.ToString
-        ' Mod 24 keeps the index within 0 to 23, so round 25 would read Parties(1). Only the first
+        ' The state is read for the active round itself. Only the first
         ' letter of the state name is shown.
-        xRow.Cells(12).Value = Jr.Parties(TournoiPapi.RondeActive Mod 24).State.ToString.Substring(0, 1)
+        xRow.Cells(12).Value = Jr.Parties(TournoiPapi.RondeActive).State.ToString.Substring(0, 1)
     End Sub
 
 #End Region
@@ -460,7 +460,7 @@ Partial Public Class ZFormTournoi
     Private Sub GridPairing_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GridPairing.MouseMove
         If e.Button <> Windows.Forms.MouseButtons.Left Then Return
         'la souris a bougé devrait etre plus loin que la case
-        If e.X >= 0 And e.X < GridJr.Width And e.Y >= 0 And e.Y < GridJr.Height Then Return
+        If e.X >= 0 And e.X < GridPairing.Width And e.Y >= 0 And e.Y < GridPairing.Height Then Return
 
         Dim RefsBlanc(0) As String
         Dim retour As Windows.Forms.DragDropEffects
