@@ -22,6 +22,7 @@ Partial Public Class ZFormTournoi
 #Region "Events"
 
     Private Sub ZFormTournoi_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If Me.TournoiPapi Is Nothing Then Exit Sub
         ' Activation resets the toolbar for this window's round, since the toolbar is shared
         ' between windows. Round 0 has no pairing state to read.
         If Me.TournoiPapi.RondeActive = 0 Then
@@ -60,6 +61,9 @@ Partial Public Class ZFormTournoi
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            TournoiPapi = Nothing
+            ' Mono can't close an MDI child inside its Load; it closes once shown.
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
     Private Sub ZFormTournoi_Initialiser()
@@ -122,7 +126,7 @@ Partial Public Class ZFormTournoi
     End Sub
     Private Sub ZFormTournoi_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Efface de la liste des tournois/fiches ouverts 
-        If Not (TournoiPapi.dbPath Is Nothing) Then
+        If Not (TournoiPapi Is Nothing) AndAlso Not (TournoiPapi.dbPath Is Nothing) Then
             ' The entry was added keyed by dbPath, so it is removed with the same key.
             PapiClass.Tournois.Remove(TournoiPapi.dbPath)
         End If
@@ -137,7 +141,7 @@ Partial Public Class ZFormTournoi
         Try
             ' Saving the active round happens on dispose. An error is shown and not passed on, so
             ' closing still completes.
-            Me.TournoiPapi.SaveRondeActive()
+            If Not (Me.TournoiPapi Is Nothing) Then Me.TournoiPapi.SaveRondeActive()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -213,6 +217,7 @@ Partial Public Class ZFormTournoi
 
         Me.PointeurNom.Width = Me.Width - 612
 
+        If Me.TournoiPapi Is Nothing Then Exit Sub
         ' In round 0 only the players zone is shown, so it takes the full width and also has a
         ' comment column.
         If Me.TournoiPapi.RondeActive = 0 Then
