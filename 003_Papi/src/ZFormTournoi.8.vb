@@ -185,7 +185,8 @@ Partial Public Class ZFormTournoi
                                               "Ref", _
                                               PapiClass.ZonesColor(ZonesColorEnum.GridInactiveColor).Cl)
                 ' The forfeit mark "F" is what BoardApparierManuel and ValiderResultat test for.
-                Me.GridJr.WriteSelectedField("Bye", "F")
+                Me.GridJr.SelectValue(TmpPapi.Id.ToString, "Ref", "Nom")
+                If Me.GridJr.ReadSelectedRef = TmpPapi.Id Then Me.GridJr.WriteSelectedField("Bye", "F")
                 If Round > 0 Then
                     'Banche Grafik
                     AnimerGif(Cafe)
@@ -213,7 +214,8 @@ Partial Public Class ZFormTournoi
 
                 ' "R" marks the player as pairable again. BoardApparierManuel accepts only rows
                 ' whose Bye is "R".
-                Me.GridJr.WriteSelectedField("Bye", _
+                Me.GridJr.SelectValue(TmpPapi.Id.ToString, "Ref", "Nom")
+                If Me.GridJr.ReadSelectedRef = TmpPapi.Id Then Me.GridJr.WriteSelectedField("Bye", _
                                         "R")
                 If rdeFin < 24 Then
                     AnimerGif(Cafe)
@@ -557,9 +559,10 @@ Partial Public Class ZFormTournoi
 
     Private Sub CheckVersion()
 
-        ' The version is compared as text with "3.3". Conversion is only announced, the arbiter
-        ' cannot decline it.
-        If TournoiPapi.Version.ToString < "3.3" Then
+        ' The version is compared part by part with 3.3, and a file with none is converted too.
+        ' Conversion is only announced, the arbiter cannot decline it.
+        Dim v As Version = Nothing
+        If Not Version.TryParse(TournoiPapi.Version.ToString, v) OrElse v < New Version(3, 3) Then
             MessageBox.Show("Ce Tournoi va être converti à la version " _
                             & PapiClass.PapiVersion _
                             , "", MessageBoxButtons.OK, _
