@@ -168,7 +168,7 @@ Public Class ZFormConnect
 
     Private Function CheckDatabase() As Boolean
         Try
-            If PapiClass.NetDb.Server = "sql.federation.example" Then PapiClass.NetDb.Server = "sql11.federation.example"
+            If zDbTemp.Server = "sql.federation.example" Then zDbTemp.Server = "sql11.federation.example"
             If zDbTemp.Password = "password" Then zDbTemp.Password = "YOUR_DATABASE_PASSWORD"
             zDbTemp.Tester()
             MessageBox.Show("Connexion réussie !", "Connexion à une base de donnée", MessageBoxButtons.OK, MessageBoxIcon.Information)
