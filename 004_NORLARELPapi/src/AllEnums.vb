@@ -4,7 +4,7 @@
 ''' <remarks></remarks>
 Public Enum AccelerationsNiveauEnum
     None
-    HaleyFaible = 0
+    HaleyFaible
     HaleyFort
     SADFaible
     SADMedian
