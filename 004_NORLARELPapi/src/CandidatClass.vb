@@ -503,6 +503,7 @@ Public Class CandidatClass
         Pages.WriteLine("     <td class=papi_c>Result</td>")
         Pages.WriteLine("    </tr>")
         Dim ivaleur As Integer
+        Dim flagEloAjuste As Boolean = zFlagEloAjuste
         ' Every round of the event that has an opponent gets a row, whether or not the game was
         ' played, while the counters only cover played rounds up to zRonde.
         For rd As Integer = 1 To Manifestation.NbrRondes
@@ -515,12 +516,12 @@ Public Class CandidatClass
                 Pages.WriteLine("     <td class=papi_c>" & jradv.Federation.ToString & "</td>")
                 Pages.WriteLine("     <td class=papi_r>" & jradv.Elo.GetExportEloFide & "</td>")
                 ivaleur = jradv.Elo.GetEloFideNorme
-                ' This consumes the flag, so only the first row whose norm rating equals
-                ' zEloAjuste shows the floor value. A later call on the same instance substitutes
-                ' nothing, because the flag stays False.
-                If ivaleur = zEloAjuste And zFlagEloAjuste Then
+                ' This consumes a local copy of the flag, so only the first row whose norm rating
+                ' equals zEloAjuste shows the floor value. A later call on the same instance starts
+                ' again from the stored flag.
+                If ivaleur = zEloAjuste And flagEloAjuste Then
                     ivaleur = GetoNormeType.GetEloAdvMini
-                    zFlagEloAjuste = False
+                    flagEloAjuste = False
                 End If
                 Pages.WriteLine("     <td class=papi_r>" & ivaleur.ToString & "</td>")
                 Pages.WriteLine("     <td class=papi_c>" & jradv.GetoTitre.FideKey & "</td>")
