@@ -58,6 +58,7 @@ Public Class HTTPClass
             Return Reponse
 
         Catch
+            TCP.Close()
             Return String.Empty
         End Try
     End Function
