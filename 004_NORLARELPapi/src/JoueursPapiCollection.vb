@@ -248,6 +248,7 @@ Public Class JoueursPapiCollection
         Dim I As Integer
         Dim JrDb As New JoueurPapiClass(dbNORLAREL, 0, ManifestationsTypesEnum.Database)
         dbNORLAREL.Open()
+        Try
         For Each Jr As JoueurPapiClass In Me
             JrDb.RefNORLAREL = Jr.RefNORLAREL
             JrDb.NrNORLAREL.Value = Jr.NrNORLAREL.Value
@@ -272,7 +273,9 @@ Public Class JoueursPapiCollection
             I = CType((Ctr * 100) / Me.Count, Integer)
             RaiseEvent ProgressEvent(I)
         Next
-        dbNORLAREL.Close()
+        Finally
+            dbNORLAREL.Close()
+        End Try
     End Sub
 #End Region
 
@@ -322,8 +325,8 @@ Public Class JoueursPapiCollection
                 End If
             End If
             Ctr += 1
-            If joueursTournoi.Count > 0 Then
-                I = CType((Ctr * 100) / joueursTournoi.Count, Integer)
+            If Me.Count > 0 Then
+                I = CType((Ctr * 100) / Me.Count, Integer)
             End If
             RaiseEvent ProgressEvent(I)
         Next
