@@ -129,7 +129,7 @@ Partial Public Class ManifestationPapiClass
 
         Next
         Me.zIsFide = False
-        If Me.zNbrJoueursNotFromHostFederation >= NORME_AUTRE_FEDE _
+        If ronde >= 1 AndAlso Me.zNbrJoueursNotFromHostFederation >= NORME_AUTRE_FEDE _
             AndAlso Me.zNbrTitresNotFromHostFederation >= NORME_NBR_TITRE _
             AndAlso Me.zNbrFederations >= NBR_DEPARTAGES Then Me.zIsFide = True
 
