@@ -170,17 +170,27 @@ Partial Public Class ManifestationPapiClass
 
     Public Sub SaveInfos()
         Dim comms As IDbCommand
+        Dim tr As IDbTransaction = Nothing
         Try
 
             zDb.Open()
             ' Every row is deleted first because Variable is the primary key and SaveParametre
             ' only inserts.
             comms = zDb.CreateCommand("DELETE FROM INFO")
+            tr = comms.Connection.BeginTransaction()
+            comms.Transaction = tr
             comms.ExecuteNonQuery()
 
             Me.SaveAllparametres(comms)
+            tr.Commit()
 
         Catch ex As Exception
+            If tr IsNot Nothing Then
+                Try
+                    tr.Rollback()
+                Catch
+                End Try
+            End If
             ' The original exception is replaced by this message, so callers only learn that
             ' saving failed.
             Throw New Exception("Erreur dans l'écriture des paramètres")
@@ -322,12 +332,12 @@ Partial Public Class ManifestationPapiClass
         Me.zCadence.SetFromString(Me.GetStringInfo("Cadence"))
         Me.zEloType = ElosPapiTypes.GetByTexte(Me.GetStringInfo("ClassElo")).Index
 
-        Me.zInscription.Defaut.GetFromString(Me.GetNumericInfo("InscriptionDefaut").ToString)
-        Me.zInscription.Jeune.GetFromString(Me.GetNumericInfo("InscriptionJeune").ToString)
-        Me.zInscription.Titre.GetFromString(Me.GetNumericInfo("InscriptionTitre").ToString)
-        Me.zInscription.MajoreeDefaut.GetFromString(Me.GetNumericInfo("InscriptionMajoreeDefaut").ToString)
-        Me.zInscription.MajoreeJeune.GetFromString(Me.GetNumericInfo("InscriptionMajoreeJeune").ToString)
-        Me.zInscription.MajoreeTitre.GetFromString(Me.GetNumericInfo("InscriptionMajoreeTitre").ToString)
+        Me.zInscription.Defaut.GetFromString(Me.GetStringInfo("InscriptionDefaut"))
+        Me.zInscription.Jeune.GetFromString(Me.GetStringInfo("InscriptionJeune"))
+        Me.zInscription.Titre.GetFromString(Me.GetStringInfo("InscriptionTitre"))
+        Me.zInscription.MajoreeDefaut.GetFromString(Me.GetStringInfo("InscriptionMajoreeDefaut"))
+        Me.zInscription.MajoreeJeune.GetFromString(Me.GetStringInfo("InscriptionMajoreeJeune"))
+        Me.zInscription.MajoreeTitre.GetFromString(Me.GetStringInfo("InscriptionMajoreeTitre"))
         ' A missing or unreadable date reaches this call as the text of Date.MinValue, not as
         ' an empty string.
         Me.zInscription.MajorationLe.GetFromString(Me.GetDateInfo("InscriptionDateMajoration").ToString)
