@@ -189,6 +189,7 @@ Public Class RondePapiClass
             zApparies.GetFromString(String.Empty)
             zNonApparies.GetFromString(String.Empty)
             zSansRes.GetFromString(String.Empty)
+            zNbrExempt = 0
             Exit Sub
         End If
 
