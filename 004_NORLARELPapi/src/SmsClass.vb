@@ -125,10 +125,12 @@ Public Class SmsClass
     Public Sub Send()
         Try
             Dim req As WebRequest = WebRequest.Create(GetURL)
-            Dim resp As WebResponse = req.GetResponse()
-            Dim reponseString As Stream = resp.GetResponseStream()
-            Dim myReadStream As StreamReader = New StreamReader(reponseString, System.Text.Encoding.GetEncoding(0))
-            zResult = myReadStream.ReadToEnd()
+            Using resp As WebResponse = req.GetResponse()
+                Dim reponseString As Stream = resp.GetResponseStream()
+                Using myReadStream As StreamReader = New StreamReader(reponseString, System.Text.Encoding.GetEncoding(0))
+                    zResult = myReadStream.ReadToEnd()
+                End Using
+            End Using
             ' Without an equals sign IndexOf gives -1, so reading starts at the first
             ' character.
             Dim indexdeb As Integer = zResult.IndexOf("="c) + 1
