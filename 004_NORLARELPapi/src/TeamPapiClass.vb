@@ -137,7 +137,7 @@ Public Class TeamPapiClass
                     ' 12 Points give 12 / 5 = 2.4.
                     zPts = zPts / (2 * zJoueurs.Count - 1)
                 Else
-                    zPts -= 1
+                    zPts = -1
                 End If
 
             Case ClassementsMethodesEnum.ALaPlace
@@ -243,7 +243,7 @@ Public Class TeamsPapiCollection
     End Sub
 
     ''' <summary>
-    ''' ALaPlace and xPremiers put the lowest Pts first; the other methods put the highest
+    ''' ALaPlace puts the lowest Pts first; the other methods put the highest
     ''' first.
     ''' </summary>
     Public Sub SortByPoints()
@@ -253,7 +253,7 @@ Public Class TeamsPapiCollection
                 Sort(TeamPapiClass.CompareByPointsDecroissant)
 
             Case ClassementsMethodesEnum.xPremiers
-                Sort(TeamPapiClass.CompareByPointsDecroissant)
+                Sort(TeamPapiClass.CompareByPointsCroissant)
 
             Case ClassementsMethodesEnum.MoyenneDesPoints
                 Sort(TeamPapiClass.CompareByPointsCroissant)
