@@ -435,12 +435,12 @@ Public Class TournoiPapiClass
     ''' </summary>
     Public Sub DupliquerRonde(ByVal Rd As Integer)
 
-        zdb.Open()
-        Dim cmd As IDbCommand = zdb.GetCommand(String.Empty)
-
         If Rd Mod 2 = 0 Then
             Throw New Exception("Impossible de dupliquer une ronde paire")
         End If
+
+        zdb.Open()
+        Dim cmd As IDbCommand = zdb.GetCommand(String.Empty)
 
         Dim sql As String
 
@@ -1409,6 +1409,7 @@ Public Class TournoiPapiClass
             End If
 
             If AvecPerf Then res.WriteLine("  <td class=papi_border_r>" & "&nbsp;" & "</td>")
+            res.WriteLine(" </tr>")
         Next
 
         res.WriteLine("</table>")
@@ -1462,7 +1463,9 @@ Public Class TournoiPapiClass
         If Not fileInclude Then res.WriteLine(EnTetePage(-1))
 
         res.WriteLine("<div align=center>")
-        res.WriteLine("<table width=" & ManifestationPapiClass.LargeurPage.ToString & " cellpadding=2 cellspacing=0 style=border-collapse:collapse;>")
+        Dim width As String = Math.Abs(LargeurPage).ToString
+        If LargeurPage < 0 Then width &= "%"
+        res.WriteLine("<table width=" & width & " cellpadding=2 cellspacing=0 style=border-collapse:collapse;>")
         res.WriteLine(" <tr class=papi_titre>")
         res.WriteLine("  <td colspan=9 align=center>" & zNom.ToString & "<br />" & "Performances Fide après la ronde " & rd.ToString & "</td>")
         res.WriteLine(" </tr>")
@@ -1608,7 +1611,7 @@ Public Class TournoiPapiClass
                             Adversaire = "&nbsp;"
                         End If
                         res.WriteLine("     <td>" & Adversaire & "</td>")
-                        res.WriteLine("    <tr>")
+                        res.WriteLine("    </tr>")
                     End If
 
                 Next
@@ -1850,7 +1853,7 @@ Public Class TournoiPapiClass
 
                         write.WriteLine("[Result " & Chr(34) & j.Parties(rd).GetRes.DisplayPgn & Chr(34) & "]")
                         write.WriteLine("[WhiteClub " & Chr(34) & j.GetClub.Nom.Replace(Chr(34), "") & Chr(34) & "]")
-                        write.WriteLine("[BlackClub " & Chr(34) & Adv.GetClub.Nom & Chr(34) & "]")
+                        write.WriteLine("[BlackClub " & Chr(34) & Adv.GetClub.Nom.Replace(Chr(34), "") & Chr(34) & "]")
                         write.WriteLine("[WhiteElo " & Chr(34) & j.Elo.EloValeur.ToString & Chr(34) & "]")
                         write.WriteLine("[BlackElo " & Chr(34) & Adv.Elo.EloValeur.ToString & Chr(34) & "]")
                         write.WriteLine("[Board " & Chr(34) & j.Parties(rd).Board.ToString & Chr(34) & "]")
