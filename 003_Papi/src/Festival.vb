@@ -695,9 +695,10 @@ Public Class Festival
         Try
             XRs.OpenReadWrite("INFO", Me.DbFst)
             Me.Version = TournoiCode.TbLireValeur("Version", XRs)
-            ' This is a string comparison. A stored "2.5" sorts before "3.0", so the player and
+            ' The version is compared part by part. A stored "2.5" comes before 3.0, so the player and
             ' tournament tables are converted to the current version.
-            If Me.Version < "3.0" Then
+            Dim v As System.Version = Nothing
+            If Not System.Version.TryParse(Me.Version, v) OrElse v < New System.Version(3, 0) Then
                 MsgBox("Ce Festival va être converti à la version " & General.PapiVersion, MsgBoxStyle.Information)
                 TournoiCode.UpdateTbJoueur(Me.DbFst, General.ObjPapiType.Festival)
                 TournoiCode.UpdateTbTournoi(Me.DbFst)

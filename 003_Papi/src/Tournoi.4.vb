@@ -247,7 +247,8 @@ Partial Public Class Tournoi
             Rs.OpenReadWrite("INFO", DbTrn)
             'Lecture Version
             Version = TbLireValeur("Version", Rs)
-            If Version < "3.0" Then
+            Dim v As System.Version = Nothing
+            If Not System.Version.TryParse(Version, v) OrElse v < New System.Version(3, 0) Then
                 MsgBox("Ce Tournoi va être converti à la version " & PapiVersion, MsgBoxStyle.Information)
                 TournoiCode.UpdateTbJoueur(DbTrn, ObjPapiType.Tournoi)
                 Version = PapiVersion

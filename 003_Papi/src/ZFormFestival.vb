@@ -769,9 +769,10 @@ Public Class ZFormFestival
         End Try
     End Sub
     Public Sub CheckVersion()
-        ' CompareOrdinal compares character by character. So "2.5" sorts before "3.0" and triggers
-        ' the conversion, while "3.0" and "3.1" do not.
-        If String.CompareOrdinal(Me.FestivalPapi.Version.ToString, "3.0") < 0 Then
+        ' The version is compared part by part with 3.0, and a file with none is converted too. So
+        ' "2.5" triggers the conversion, while "3.0", "3.1" and "10.0" do not.
+        Dim v As Version = Nothing
+        If Not Version.TryParse(Me.FestivalPapi.Version.ToString, v) OrElse v < New Version(3, 0) Then
             MessageBox.Show("Ce Festival va être converti à la version " & PapiClass.PapiVersion)
             Me.FestivalPapi.UpdateTbJoueur(PapiClass.PapiVersion)
             Me.FestivalPapi.UpdateTbTournoi()
