@@ -89,7 +89,7 @@ Namespace Abstract
         ''' <param name="SQL">Statement SQL</param>
         Protected Sub LoadBySQL(ByVal SQL As String)
 
-            Dim R As DataReaderClass
+            Dim R As DataReaderClass = Nothing
 
             Me.zDb.Open()
             Dim cmd As IDbCommand
@@ -99,13 +99,16 @@ Namespace Abstract
             Else
                 cmd = Me.zDb.GetCommand(SQL)
             End If
-            R = New DataReaderClass(cmd.ExecuteReader())
-            ' Only the first row is read; if there is no row, the fields keep their current
-            ' values.
-            If R.Read Then Me.LoadReader(R)
-            R.Dispose()
-            cmd.Dispose()
-            Me.zDb.Close()
+            Try
+                R = New DataReaderClass(cmd.ExecuteReader())
+                ' Only the first row is read; if there is no row, the fields keep their current
+                ' values.
+                If R.Read Then Me.LoadReader(R)
+            Finally
+                If R IsNot Nothing Then R.Dispose()
+                cmd.Dispose()
+                Me.zDb.Close()
+            End Try
 
         End Sub
 
@@ -174,6 +177,7 @@ Namespace Abstract
                 Throw New Exception(Ex.Message)
             Finally
                 CMD.Dispose()
+                CMD2.Dispose()
                 If MustOpenDb Then Me.zDb.Close()
             End Try
         End Function
