@@ -64,7 +64,7 @@ Public Class ListeLast
         ' Opened writable; if missing, it is created and then reopened.
         rkBase = Registry.CurrentUser.OpenSubKey(Me.zRegPath, True)
         If rkBase Is Nothing Then
-            Registry.CurrentUser.CreateSubKey(Me.zRegPath)
+            Registry.CurrentUser.CreateSubKey(Me.zRegPath).Close()
             rkBase = Registry.CurrentUser.OpenSubKey(Me.zRegPath, True)
         End If
 
@@ -83,7 +83,7 @@ Public Class ListeLast
 
         rkBase = Registry.CurrentUser.OpenSubKey(Me.zRegPath, True)
         If rkBase Is Nothing Then
-            Registry.CurrentUser.CreateSubKey(Me.zRegPath)
+            Registry.CurrentUser.CreateSubKey(Me.zRegPath).Close()
             rkBase = Registry.CurrentUser.OpenSubKey(Me.zRegPath, True)
         End If
 
