@@ -101,7 +101,7 @@ Namespace NullTypes
             If value.zValue = Int32.MinValue Then
                 Exit Sub
             ElseIf zValue = Int32.MinValue Then
-                zValue = value.zValue
+                zValue = sens * value.zValue
             Else
                 zValue = zValue + sens * value.zValue
             End If
