@@ -43,8 +43,7 @@ Partial Public Class ZFormTournoi
         End Try
     End Sub
     ''' <summary>
-    ''' Any failure during a drop is ignored silently, so a bad drop leaves the board unchanged and
-    ''' shows no message.
+    ''' A failure during a drop leaves the board unchanged and shows its message.
     ''' </summary>
     Private Sub GridPairing_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles GridPairing.DragDrop
         Try
@@ -66,6 +65,7 @@ Partial Public Class ZFormTournoi
                     Throw New System.Exception
             End Select
         Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
