@@ -914,10 +914,16 @@ Public Class Festival
     Private Sub MenuTournoiRenvoyer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuTournoiRenvoyer.Click
         'Envoi des résultats par FTP sur le serveur
         Dim path1 As String = IO.Path.GetTempFileName
-        ' GetTempFileName has already created an empty file, so the copy must overwrite it.
-        IO.File.Copy(Me.DbFst.Server, path1, True)
-        Dim path2 As String = Me.Calcul.FTPData.CalculRenvoiPath(General.ObjPapiType.Festival)
-        Me.Calcul.FTPData.PutFiles(path1, path2)
+        Try
+            ' GetTempFileName has already created an empty file, so the copy must overwrite it.
+            IO.File.Copy(Me.DbFst.Server, path1, True)
+            Dim path2 As String = Me.Calcul.FTPData.CalculRenvoiPath(General.ObjPapiType.Festival)
+            Me.Calcul.FTPData.PutFiles(path1, path2)
+        Catch Err As Exception
+            MsgBox(Err.Message, MsgBoxStyle.Critical)
+        Finally
+            IO.File.Delete(path1)
+        End Try
     End Sub
 
     Private Sub MenuTournoiSauvegarder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuTournoiSauvegarder.Click
