@@ -214,7 +214,8 @@ Partial Public Class Tournoi
             Jr = New JoueurRef(Jrs(Index), DbTrn, Papi.General.ObjPapiType.Tournoi)
             If Jr.EcrireForfait(Round, False) Then
                 GridJr.ChangeLineColor(CStr(Jr.Ref), "Ref", Papi.Couleur.Couleurs(2).Cl)
-                GridJr.WriteSelectedField("Bye", "F")
+                GridJr.SelectValue(CStr(Jr.Ref), "Ref", "Nom")
+                If GridJr.ReadSelectedRef = Jr.Ref Then GridJr.WriteSelectedField("Bye", "F")
                 If Round > 0 Then
                     AnimerGif(Cafe)
                 Else
@@ -235,7 +236,8 @@ Partial Public Class Tournoi
             Jr = New JoueurRef(Jrs(Index), DbTrn, Papi.General.ObjPapiType.Tournoi)
             If Jr.EcrireReintegration(Round, False) Then
                 GridJr.ChangeLineColor(CStr(Jr.Ref), "Ref", Papi.Couleur.Couleurs(1).Cl)
-                GridJr.WriteSelectedField("Bye", "R")
+                GridJr.SelectValue(CStr(Jr.Ref), "Ref", "Nom")
+                If GridJr.ReadSelectedRef = Jr.Ref Then GridJr.WriteSelectedField("Bye", "R")
                 If Round > 0 Then
                     AnimerGif(Cafe)
                 Else
