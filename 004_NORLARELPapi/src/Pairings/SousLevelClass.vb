@@ -160,12 +160,13 @@ Public Class SousLevelClass
     End Property
 
     Public Overridable Function Clone() As SousLevelClass
-        ' S1 and S2 are cloned so the copy can be reordered on its own; Pas and Parent stay shared
-        ' with the original, since MemberwiseClone copies references.
+        ' S1, S2 and Pas are cloned so the copy can be reordered and resumed on its own; Parent stays
+        ' shared with the original, since MemberwiseClone copies references.
         Dim sl As SousLevelClass = Me.MemberwiseClone
         MyBase.MemberwiseClone()
         sl.S1 = Me.S1.Clone
         sl.S2 = Me.S2.Clone
+        If Me.Pas IsNot Nothing Then sl.Pas = Me.Pas.Clone
         Return sl
     End Function
 
@@ -729,7 +730,7 @@ Apparier:
     Private Sub DefaireJoueurs(ByVal pos As Integer)
         ' pos is -1 when the cursor has stepped back to 0.
         If pos < 0 Then Exit Sub
-        If Me.S1(pos).PrefCl = PrefClType.None And Me.S2(pos).PrefCl = PrefClType.None Then Me.yBlProv += 1 : Me.xBlProv += 1
+        If Me.S1(pos).PrefCl = PrefClType.None And Me.S2(pos).PrefCl = PrefClType.None Then Me.yBlProv += 1 : Me.yNrProv += 1
         If Me.S1(pos).PrefCl = PrefClType.None And Me.S2(pos).PrefCl > 0 Then Me.yBlProv += 1
         If Me.S1(pos).PrefCl = PrefClType.None And Me.S2(pos).PrefCl < 0 Then Me.yNrProv += 1
         If Me.S2(pos).PrefCl = PrefClType.None And Me.S1(pos).PrefCl > 0 Then Me.yBlProv += 1
