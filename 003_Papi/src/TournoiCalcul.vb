@@ -1446,7 +1446,7 @@ Public Class TournoiCalcul
                                         If boucle = 1 Then
                                             'l'adversaire doit avoir une perf
                                             If Me.J.Jrs(IdxAdv).Perf > 0 Then
-                                                NbrJrPerf = NbrJrPerf + Me.J.Jrs(IdxAdv).PerfTmp
+                                                NbrJrPerf = NbrJrPerf + Me.J.Jrs(IdxAdv).Perf
                                                 NbrVic = NbrVic + 1
                                                 ScoreAdv = ScoreAdv + Me.J.Jrs(i).Rd(k).Res - 1
                                             End If
