@@ -1668,7 +1668,7 @@ Public Module PapiCalcul
                                 End If
                             Next Rd
                             Bonus = PerfElo.CalculerPerfNat(NbrRd, NbrJr, SumPerf, False, 4, True)
-                            If Bonus - J.Jrs(Encore).PerfTmp > 20 Then Ok = False
+                            If Math.Abs(Bonus - J.Jrs(Encore).PerfTmp) > 20 Then Ok = False
                             If J.Jrs(Encore).PerfTmp = 0 Then
                                 J.Jrs(Encore).PerfTmp = Bonus
                             Else
@@ -2225,7 +2225,7 @@ Public Module PapiCalcul
 
         ''' <summary>
         ''' Each document opens its own browser window. Any error ends the run with no message.
-        ''' The presentation is uploaded under the "Stats" name.
+        ''' The presentation is uploaded under the base name.
         ''' </summary>
         Public Sub ListesTousDocuments(ByVal TournoiNom As String, ByVal TournoiLieu As String, ByVal CurrentRd As Integer, ByVal DateDebut As Date, ByVal DateFin As Date, ByVal FormatPresentation As Papi.General.PresentationType)
             Try
@@ -2235,7 +2235,7 @@ Public Module PapiCalcul
                 If FormatPresentation <> General.PresentationType.RondeEnCours Then
                     Listes.Presentation(NomFichier, TournoiNom, PairingGenre, NbrRondes, DateDebut, DateFin)
                     If General.FTPAutomatique Then
-                        TelechargerDocument(NomFichier, "Stats")
+                        TelechargerDocument(NomFichier, "")
                     End If
                 End If
                 If FormatPresentation = General.PresentationType.PresentationSeule Then
