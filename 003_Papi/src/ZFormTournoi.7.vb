@@ -343,15 +343,15 @@ Partial Public Class ZFormTournoi
     ' première activation : on les lui fait refaire pour qu'ils montrent l'état de la ronde (Windows
     ' le tient à jour de lui-même).
     Friend Shared Sub RefaireMenuFusionne(ByVal fenetre As Form)
-        Const Prive As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
-        Dim f As Reflection.FieldInfo = GetType(Form).GetField("window_manager", Prive)
+        Const Membres As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
+        Dim f As Reflection.FieldInfo = GetType(Form).GetField("window_manager", Membres)
         Dim wm As Object = Nothing
         If f IsNot Nothing AndAlso fenetre.MdiParent IsNot Nothing Then wm = f.GetValue(fenetre)
-        If wm Is Nothing OrElse wm.GetType.GetField("merged_menu", Prive) Is Nothing Then Return
-        wm.GetType.GetField("merged_menu", Prive).SetValue(wm, Nothing)
-        If wm.GetType.GetField("maximized_menu", Prive) IsNot Nothing Then wm.GetType.GetField("maximized_menu", Prive).SetValue(wm, Nothing)
+        If wm Is Nothing OrElse wm.GetType.GetField("merged_menu", Membres) Is Nothing Then Return
+        wm.GetType.GetField("merged_menu", Membres).SetValue(wm, Nothing)
+        If wm.GetType.GetField("maximized_menu", Membres) IsNot Nothing Then wm.GetType.GetField("maximized_menu", Membres).SetValue(wm, Nothing)
         ' puis la barre de menus de la fenêtre principale est redessinée
-        GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("RequestNCRecalc", Prive).Invoke(Nothing, New Object() {fenetre.MdiParent.Handle})
+        GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("RequestNCRecalc", Membres).Invoke(Nothing, New Object() {fenetre.MdiParent.Handle})
     End Sub
 
 #End Region
@@ -386,7 +386,7 @@ Partial Public Class ZFormTournoi
     ''' value is clamped because ProgressBar.Value outside Minimum..Maximum throws
     ''' ArgumentOutOfRangeException.
     ''' </summary>
-    Private Sub TournoiPapi_MessageEvent(ByVal level As Integer, ByVal levelMin As Integer, ByVal levelMax As Integer) Handles PairingSuisse.LevelChangeEvent
+    Private Sub PairingSuisse_LevelChangeEvent(ByVal level As Integer, ByVal levelMin As Integer, ByVal levelMax As Integer) Handles PairingSuisse.LevelChangeEvent
         Me.ProgressPairing.Maximum = levelMax
         Me.ProgressPairing.Minimum = levelMin
         Dim v As Integer = levelMax - level

@@ -126,8 +126,8 @@ Public Class SmsClass
         Try
             Dim req As WebRequest = WebRequest.Create(GetURL)
             Using resp As WebResponse = req.GetResponse()
-                Dim reponseString As Stream = resp.GetResponseStream()
-                Using myReadStream As StreamReader = New StreamReader(reponseString, System.Text.Encoding.GetEncoding(0))
+                Dim reponseStream As Stream = resp.GetResponseStream()
+                Using myReadStream As StreamReader = New StreamReader(reponseStream, System.Text.Encoding.GetEncoding(0))
                     zResult = myReadStream.ReadToEnd()
                 End Using
             End Using

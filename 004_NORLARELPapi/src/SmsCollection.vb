@@ -21,9 +21,9 @@ Public Class SmsCollection
     ''' player's pairing text for the round.
     ''' </summary>
     Public Sub CreateFromJoueurs(ByVal joueurs As JoueursPapiCollection, ByVal rd As Integer)
-        For Each joor As JoueurPapiClass In joueurs
-            If joor.Tel.IsPortable AndAlso joor.Parties(rd).IsApparie Then
-                Create(joor.GetAppariementsAlpha(rd), joor.Id, joor.NomComplet, joor.Tel.Numero)
+        For Each jr As JoueurPapiClass In joueurs
+            If jr.Tel.IsPortable AndAlso jr.Parties(rd).IsApparie Then
+                Create(jr.GetAppariementsAlpha(rd), jr.Id, jr.NomComplet, jr.Tel.Numero)
             End If
         Next
     End Sub
