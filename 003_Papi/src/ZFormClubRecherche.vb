@@ -100,7 +100,7 @@ Public Class ZFormClubRecherche
                 If My.Forms.ZFormJoueurModifier.Joueur Is Nothing Then Exit Sub
                 My.Forms.ZFormJoueurModifier.TextClub.Text = Me.GridClub.ReadSelectedField("Nom")
                 My.Forms.ZFormJoueurModifier.ComboLigue.Text = NORLAREL.Basic.Tools.Ligues(Me.GridClub.ReadSelectedField("Ligue")).Texte
-                My.Forms.ZFormJoueurModifier.Joueur.GetClub.Id = CInt(Me.GridClub.ReadSelectedField("Ref"))
+                My.Forms.ZFormJoueurModifier.Joueur.GetClub.Id = Me.GridClub.ReadSelectedRef
                 My.Forms.ZFormJoueurModifier.Activate()
                 My.Forms.ZFormJoueurModifier.TextClub.Focus()
 
@@ -111,7 +111,7 @@ Public Class ZFormClubRecherche
     Private Sub XGrid_DblClick(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Forms.ZFormJoueurModifier.Joueur Is Nothing Then Exit Sub
         My.Forms.ZFormJoueurModifier.TextClub.Text = Me.GridClub.ReadSelectedField("Nom")
-        My.Forms.ZFormJoueurModifier.Joueur.GetClub.Id = CInt(Me.GridClub.ReadSelectedField("Ref"))
+        My.Forms.ZFormJoueurModifier.Joueur.GetClub.Id = Me.GridClub.ReadSelectedRef
         My.Forms.ZFormJoueurModifier.Activate()
         My.Forms.ZFormJoueurModifier.TextClub.Focus()
 

@@ -116,7 +116,7 @@ Partial Public Class ZFormTournoi
                 Case PapiClass.ShortCuts(ShortsCutsEnum.Rappeler).KeyCode ' annuler forfait
                     ' annuler un forfait (doit être coche du jr)
                     If Not GridJr.ReadSelectedRefs(Ary) Then Return
-                    JoueurRappeler(Ary, TournoiPapi.RondeActive, 24)
+                    JoueurRappeler(Ary, TournoiPapi.RondeActive, ManifestationPapiClass.RD_MAX)
                 Case PapiClass.ShortCuts(ShortsCutsEnum.Supprimer).KeyCode ' supprimer
                     If Not GridJr.ReadSelectedRefs(Ary) Then Return
                     JoueurSupprimer(Ary)

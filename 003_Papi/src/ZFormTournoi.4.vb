@@ -236,7 +236,7 @@ Partial Public Class ZFormTournoi
         Try
             If Not GridJr.ReadSelectedRefs(Ref) Then Return
             ' From the active round to the last one, as the Rappeler key does.
-            JoueurRappeler(Ref, TournoiPapi.RondeActive, 24)
+            JoueurRappeler(Ref, TournoiPapi.RondeActive, ManifestationPapiClass.RD_MAX)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Erreur imprévue", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -240,7 +240,7 @@ Partial Public Class ZFormTournoiCreer
         TextInscriptionMajoreeJeune.Text = T.Inscription.MajoreeJeune.ToString
         TextInscriptionMajoreeTitre.Text = T.Inscription.MajoreeTitre.ToString
         '
-        For z As Integer = 1 To 24
+        For z As Integer = 1 To NORLAREL.Papi.ManifestationPapiClass.RD_MAX
             SetChamp("TextDateRd" & z.ToString("00"), T.Rondes(z).RdDate.ToDateOrTime(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern))
         Next
         '
@@ -300,7 +300,7 @@ Partial Public Class ZFormTournoiCreer
         T.Inscription.MajoreeJeune.GetFromString(TextInscriptionMajoreeJeune.Text)
         T.Inscription.MajoreeTitre.GetFromString(TextInscriptionMajoreeTitre.Text)
         '
-        For z As Integer = 1 To 24
+        For z As Integer = 1 To NORLAREL.Papi.ManifestationPapiClass.RD_MAX
             T.Rondes(z).RdDate.GetFromString(GetChamp("TextDateRd" & z.ToString("00")).Text)
         Next
         '

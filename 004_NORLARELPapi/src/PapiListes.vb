@@ -19,7 +19,7 @@ Public Class PapiListe(Of E)
         For Each child As ItemBaseClass(Of E) In Me
             If child.Texte = texte Then Return child
         Next
-        Return DirectCast(Me, List(Of ItemBaseClass(Of E)))(0)
+        Return Item(0)
     End Function
 End Class
 

@@ -545,8 +545,7 @@ Public Class GridControl
             mHooked.Add(Combo)
             AddHandler Combo.Leave, AddressOf Editor_Leave
         End If
-        Dim Place As Rectangle = GetCellDisplayRectangle(MyBase.CurrentCell.ColumnIndex, MyBase.CurrentCell.RowIndex, False)
-        mEditor.Bounds = Place
+        mEditor.Bounds = GetCellDisplayRectangle(MyBase.CurrentCell.ColumnIndex, MyBase.CurrentCell.RowIndex, False)
         mEditor.Font = Font
         If Not Controls.Contains(mEditor) Then Controls.Add(mEditor)
         If Combo IsNot Nothing Then
