@@ -1,4 +1,0 @@
-Partial Public Class ZFormTournoi
-    Inherits System.Windows.Forms.Form
-
-End Class
