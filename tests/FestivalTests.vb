@@ -159,6 +159,13 @@ Public Class FestivalTests
         html = Liste(f.GetBasePath & "Equipe.html", Sub() f.ListeClassementEquipe(equipes))
         EnOrdre(html, "Club Un", "Club Deux")
         Assert.DoesNotContain("Club Trois", html)
+        ' In the 6 first: Un's places 1 and 2 score most, Trois's 5 and 6 least.
+        f.ClassementParClub.Methode = ClassementsMethodesEnum.xPremiers
+        equipes = New TeamsPapiCollection(f.ClassementParClub)
+        equipes.GetFromJoueurs(f.Joueurs)
+        equipes.CalculerClassement()
+        equipes.SortByPoints()
+        Assert.Equal({"Club Un", "Club Deux", "Club Trois"}, equipes.Select(Function(e) e.Nom).ToArray)
     End Sub
 
     ''' <summary>
