@@ -149,6 +149,9 @@ Public Class TournoiTests
         t.Prix.PrixEloCumul = PrixCumulsEnum.Cumulable
         t.Prix(PrixEnum.Elo10).LimiteMini.Value = 1000
         t.Prix(PrixEnum.PetitPoussin)(1).Value = 30
+        ' A surcharge date passed with no surcharged fee: the fee stays the base fee.
+        t.Inscription.Defaut.GetFromString("20")
+        t.Inscription.MajorationLe.GetFromString(Today.AddDays(-1).ToString("d"))
         t.SaveInfos()
 
         Dim r As New TournoiPapiClass(t.dbPath)
@@ -160,6 +163,7 @@ Public Class TournoiTests
         Assert.Equal(PrixCumulsEnum.Cumulable, r.Prix.PrixEloCumul)
         Assert.Equal(1000, r.Prix(PrixEnum.Elo10).LimiteMini.Value)
         Assert.Equal(30, r.Prix(PrixEnum.PetitPoussin)(1).Value)
+        Assert.Equal(20, r.Inscription.ActuelDefaut.Value)
     End Sub
 
     <Fact>
