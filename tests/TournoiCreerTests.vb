@@ -25,6 +25,8 @@ Public Class TournoiCreerTests
         t.Protection = ProtectionsEnum.ClubAbsolu
         t.Prix(PrixEnum.General)(1).GetFromString("500")
         t.Prix(PrixEnum.Veteran)(2).GetFromString("40")
+        ' An amount too large for a whole number is left blank.
+        t.Prix(PrixEnum.Veteran)(3).GetFromString("12345678901")
         t.Prix(PrixEnum.Elo2).LimiteMini.GetFromString("1200")
         t.Rondes(3).RdDate.Value = New Date(2024, 7, 14, 14, 0, 0)
         t.ClassementParClub.NbrJoueurs = 4
@@ -46,6 +48,7 @@ Public Class TournoiCreerTests
         Assert.Equal(ProtectionsEnum.ClubAbsolu, opened.Protection)
         Assert.Equal(500, opened.Prix(PrixEnum.General)(1).Value)
         Assert.Equal(40, opened.Prix(PrixEnum.Veteran)(2).Value)
+        Assert.False(opened.Prix(PrixEnum.Veteran)(3).IsNumeric)
         Assert.Equal(1200, opened.Prix(PrixEnum.Elo2).LimiteMini.Value)
         Assert.Equal(New Date(2024, 7, 14, 14, 0, 0), opened.Rondes(3).RdDate.Value)
         Assert.Equal(4, opened.ClassementParClub.NbrJoueurs)
