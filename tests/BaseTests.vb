@@ -197,6 +197,30 @@ Public Class BaseTests
         Assert.False(FicheAcceptee(t, 1859, ElosTypesEnum.E, 900, ElosTypesEnum.F))
     End Sub
 
+    ''' <summary>A title cleared on the player card (Delete empties its combo) is saved as no title.</summary>
+    <Fact>
+    Public Sub CardSavesAClearedTitleAsNone()
+        Dim t As New TournoiPapiClass(IO.Path.Combine(IO.Path.GetTempPath, "base-titre.papi"))
+        t.Create()
+        Dim jr As New JoueurPapiClass(t.GetDb, 0, ManifestationsTypesEnum.Tournoi)
+        jr.Nom = "ALPHA"
+        jr.RefNORLAREL = 2
+        jr.Titres = TitresEnum.m
+        jr.Id = jr.DbInsert()
+        Using fiche As New Papi.ZFormJoueurModifier
+            fiche.Joueur = New JoueurPapiClass(t.GetDb, jr.Id, ManifestationsTypesEnum.Tournoi)
+            fiche.Show()
+            ' Delete pressed twice (Combo_KeySuppr): on the bound list the first press selects its first entry.
+            Dim titre As Windows.Forms.ComboBox = CType(fiche.Controls.Find("ComboFideTitre", True)(0), Windows.Forms.ComboBox)
+            titre.SelectedIndex = -1
+            titre.SelectedIndex = -1
+            GetType(Papi.ZFormJoueurModifier).GetMethod("Save", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fiche, Nothing)
+        End Using
+        Dim relu As New JoueurPapiClass(t.GetDb, jr.Id, ManifestationsTypesEnum.Tournoi)
+        relu.DbLoad()
+        Assert.Equal(TitresEnum.None, relu.Titres)
+    End Sub
+
     ''' <summary>
     ''' The norm rules on a nine-round round robin: the counts of rated, titled and foreign opponents
     ''' and federations, the titles that count for each norm, and the score each norm requires.
