@@ -27,6 +27,13 @@ Public Class FrameworkTests
     End Sub
 
     <Fact>
+    Public Sub TownLineReadsASlashAsSur()
+        Dim a As New AdresseClass
+        a.CP = "47300 Villeneuve/Lot"
+        Assert.Equal("47300 VILLENEUVE SUR LOT", a.CP)
+    End Sub
+
+    <Fact>
     Public Sub DateOrTimeShowsAnAfternoonHour()
         Dim d As New NullDateClass
         d.Value = New DateTime(2026, 7, 14, 14, 30, 0)
