@@ -12,6 +12,8 @@ Public Class NorlarelTests
         ' R sits at position 1 of ElosTypesPapi but has the value 4: the lookup goes by key.
         Assert.Equal("Rapide", Tools.ElosPapiTypes(ElosTypesEnum.R).Texte)
         Assert.Equal("France", Tools.Federations("FRA").Texte)
+        Assert.Equal("Oman", Tools.Federations(FederationsEnum.OMA).Texte)
+        Assert.Equal("Pakistan", Tools.Federations(FederationsEnum.PAK).Texte)
         Assert.Equal(FederationsEnum.FRA, Tools.Federations(FederationsEnum.FRA).Index)
         ' The FideTitre column stores KeyNone: an empty or unknown key gives the first entry.
         Assert.Equal(TitresEnum.None, Tools.Titres(String.Empty).Index)
