@@ -771,8 +771,7 @@ Public Class ZFormFestival
     Public Sub CheckVersion()
         ' The version is compared part by part with 3.0, and a file with none is converted too. So
         ' "2.5" triggers the conversion, while "3.0", "3.1" and "10.0" do not.
-        Dim v As Version = Nothing
-        If Not Version.TryParse(Me.FestivalPapi.Version.ToString, v) OrElse v < New Version(3, 0) Then
+        If Me.FestivalPapi.VersionAnterieure(3, 0) Then
             MessageBox.Show("Ce Festival va être converti à la version " & PapiClass.PapiVersion)
             Me.FestivalPapi.UpdateTbJoueur(PapiClass.PapiVersion)
             Me.FestivalPapi.UpdateTbTournoi()

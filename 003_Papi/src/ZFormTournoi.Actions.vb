@@ -561,8 +561,7 @@ Partial Public Class ZFormTournoi
 
         ' The version is compared part by part with 3.3, and a file with none is converted too.
         ' Conversion is only announced, the arbiter cannot decline it.
-        Dim v As Version = Nothing
-        If Not Version.TryParse(TournoiPapi.Version.ToString, v) OrElse v < New Version(3, 3) Then
+        If TournoiPapi.VersionAnterieure(3, 3) Then
             MessageBox.Show("Ce Tournoi va être converti à la version " _
                             & PapiClass.PapiVersion _
                             , "", MessageBoxButtons.OK, _

@@ -130,12 +130,11 @@ Public Class JoueursPapiCollection
     Public Overrides ReadOnly Property SQLSelect() As String
         Get
             Dim rc As String = "SELECT "
-            Dim v As Version = Nothing
             Select Case zProprietaire
                 Case ManifestationsTypesEnum.Database
                     rc += " X.Ref AS Id, X.Ref AS RefNORLAREL, X.NrNORLAREL, X.Nom AS Nom, X.Prenom, X.Elo, X.Rapide, X.Federation, X.Sexe, X.NeLe, X.Cat, X.ClubRef AS ClubId, X.Fide, X.FideCode, X.FideTitre, X.AffType, X.Actif AS Actif, '' AS EMail, C.Nom AS ClubNom, C.Ligue AS ClubLigue FROM JOUEUR AS X LEFT JOIN CLUB AS C ON X.ClubRef=C.Ref"
                 Case ManifestationsTypesEnum.Tournoi
-                    If Not Version.TryParse(Me.zParent.Version.ToString, v) OrElse v < New Version(3, 3) Then
+                    If Me.zParent.VersionAnterieure(3, 3) Then
                         rc += " X.Ref AS Id, X.RefNORLAREL, X.NrNORLAREL, X.Nom, X.Prenom, X.Elo, X.Rapide, X.Federation, X.Sexe, X.NeLe, X.Cat, X.ClubRef AS ClubId, X.Fide, X.FideCode, X.FideTitre, X.AffType, '' AS Actif, X.Club AS ClubNom, X.Ligue AS ClubLigue, X.Commentaire, X.Fixe, X.InscriptionDu, X.InscriptionRegle, X.Adresse, X.CP, X.Tel, X.EMail, X.Pointe, X.Pts, X.PtA, X.Nr, X.Place, X.Flotteur"
                     Else
                         rc += " X.Ref AS Id, X.RefNORLAREL, X.NrNORLAREL, X.Nom, X.Prenom, X.Elo, X.Rapide, Blitz, X.Federation, X.Sexe, X.NeLe, X.Cat, X.ClubRef AS ClubId, X.Fide, RapideFide, BlitzFide, X.FideCode, X.FideTitre, X.AffType, '' AS Actif, X.Club AS ClubNom, X.Ligue AS ClubLigue, X.Commentaire, X.Fixe, X.InscriptionDu, X.InscriptionRegle, X.Adresse, X.CP, X.Tel, X.EMail, X.Pointe, X.Pts, X.PtA, X.Nr, X.Place, X.Flotteur"
@@ -146,7 +145,7 @@ Public Class JoueursPapiCollection
                     Next
                     rc += " FROM JOUEUR AS X WHERE Ref>" & Exempt.Id
                 Case ManifestationsTypesEnum.Festival
-                    If Not Version.TryParse(Me.zParent.Version.ToString, v) OrElse v < New Version(3, 3) Then
+                    If Me.zParent.VersionAnterieure(3, 3) Then
                         rc += " X.Ref AS Id, X.RefNORLAREL, X.NrNORLAREL, X.Nom, X.Prenom, X.Elo, X.Rapide, X.Federation, X.Sexe, X.NeLe, X.Cat, X.ClubRef AS ClubId, X.Fide, X.FideCode, X.FideTitre, X.AffType, '' AS Actif, X.Club AS ClubNom, X.Ligue AS ClubLigue, X.Commentaire, X.Fixe, X.InscriptionDu, X.InscriptionRegle, X.Adresse, X.CP, X.tel, X.EMail, X.Pointe, X.TournoiRef, X.TournoiDemande, T.Nom AS TournoiNom"
                     Else
                         rc += " X.Ref AS Id, X.RefNORLAREL, X.NrNORLAREL, X.Nom, X.Prenom, X.Elo, X.Rapide, Blitz, X.Federation, X.Sexe, X.NeLe, X.Cat, X.ClubRef AS ClubId, X.Fide, RapideFide, BlitzFide, X.FideCode, X.FideTitre, X.AffType, '' AS Actif, X.Club AS ClubNom, X.Ligue AS ClubLigue, X.Commentaire, X.Fixe, X.InscriptionDu, X.InscriptionRegle, X.Adresse, X.CP, X.tel, X.EMail, X.Pointe, X.TournoiRef, X.TournoiDemande, T.Nom AS TournoiNom"

@@ -81,6 +81,15 @@ Partial Public Class ManifestationPapiClass
     End Sub
 
     ''' <summary>
+    ''' True when the stored version comes before major.minor, compared part by part (3.10 and
+    ''' 10.0 come after 3.3), or when the file holds none: such a file is converted.
+    ''' </summary>
+    Public Function VersionAnterieure(ByVal major As Integer, ByVal minor As Integer) As Boolean
+        Dim v As System.Version = Nothing
+        Return Not System.Version.TryParse(zVersion.ToString, v) OrElse v < New System.Version(major, minor)
+    End Function
+
+    ''' <summary>
     ''' For each round from 1 to ronde, counts the players present from another federation, how
     ''' many of them hold strong titles, and how many federations they come from. The smallest
     ''' of each over the rounds is kept. The flag needs at least 20, 10 and 3. When ronde is
