@@ -172,7 +172,7 @@ Namespace TexteTypes
 
         ''' <summary>
         ''' FormaterCP upper-cases the whole line, so the lower-casing here only feeds the cleaning
-        ''' steps.
+        ''' steps. A slash becomes " sur " first, since SupprNonASCII drops it.
         ''' </summary>
         Public WriteOnly Property SetCP() As String
             Set(ByVal Value As String)
@@ -455,7 +455,6 @@ Namespace TexteTypes
                 zTexte.Replace("SAINTE ", "STE ")
 
             zTexte.Replace(" CDX", " CEDEX")
-            zTexte.Replace("/", " SUR ")
             zTexte.Replace(" SS ", " SOUS ")
             zTexte.Replace("'", " ")
         End Sub
