@@ -51,6 +51,7 @@ Public MustInherit Class ListeBase(Of T, E)
     Public Shadows Sub RemoveAt(ByVal index As Integer)
         Me.zIdxKey.Remove(DirectCast(MyBase.Item(index), IItem).IKey)
         MyBase.RemoveAt(index)
+        Me.Renumeroter(index)
     End Sub
 
     Public Shadows Function Add(ByVal value As T) As Integer
@@ -64,11 +65,21 @@ Public MustInherit Class ListeBase(Of T, E)
     Public Shadows Sub Insert(ByVal index As Integer, ByVal value As T)
         MyBase.Insert(index, value)
         Me.zIdxKey.Add(DirectCast(value, IItem).IKey, index)
+        Me.Renumeroter(index + 1)
     End Sub
 
     Public Shadows Sub Remove(ByVal value As T)
+        Dim index As Integer = MyBase.IndexOf(value)
         MyBase.Remove(value)
         Me.zIdxKey.Remove(DirectCast(value, IItem).IKey)
+        Me.Renumeroter(Math.Max(index, 0))
+    End Sub
+
+    ' The items from index on have moved one place: their stored positions follow them.
+    Private Sub Renumeroter(ByVal index As Integer)
+        For i As Integer = index To Me.Count - 1
+            Me.zIdxKey(DirectCast(MyBase.Item(i), IItem).IKey) = i
+        Next
     End Sub
 
 End Class
