@@ -118,7 +118,7 @@ Namespace TexteTypes
                     If zTexte = String.Empty Then zTexte = zURL
 
                     If imageURL = String.Empty Then
-                        Return "<a href=""mailto:" & WebUtility.HtmlEncode(zURL) & """ class=""" & WebUtility.HtmlEncode(cssClass) & """>" & WebUtility.HtmlEncode(zTexte)
+                        Return "<a href=""mailto:" & WebUtility.HtmlEncode(zURL) & """ class=""" & WebUtility.HtmlEncode(cssClass) & """>" & WebUtility.HtmlEncode(zTexte) & "</a>"
                     Else
                         Return "<a href=""mailto:" & WebUtility.HtmlEncode(zURL) & """ class=""" & WebUtility.HtmlEncode(cssClass) & """>" & WebUtility.HtmlEncode(zTexte) & "&nbsp;&nbsp;<img border=0 src=""" & WebUtility.HtmlEncode(imageURL) & """ /></a>"
                     End If
