@@ -40,4 +40,21 @@ Public Class FrameworkTests
         Assert.Equal("14/07/2026 14:30", d.ToDateOrTime.Replace(".", "/").Replace("-", "/"))
     End Sub
 
+    <Fact>
+    Public Sub MailLinkWithoutImageIsClosed()
+        Dim m As New EMailClass("club@example.org")
+        Assert.Equal("<a href=""mailto:club@example.org"" class=""lien"">club@example.org</a>", m.ToGraphicHtml("lien", ""))
+    End Sub
+
+    <Fact>
+    Public Sub ListKeysFollowAnInsertOrARemoval()
+        Dim ps As New NORLAREL.Framework.Data.ProvidersCollection
+        ps.RemoveAt(0)
+        Assert.Equal("DBASE", ps(NORLAREL.Framework.Data.ProvidersEnum.dBase).Texte)
+        ps.Insert(0, New NORLAREL.Framework.Data.ProviderClass(NORLAREL.Framework.Data.ProvidersEnum.Access, "ACCESS"))
+        Assert.Equal("SQL SERVER", ps(NORLAREL.Framework.Data.ProvidersEnum.SqlServer).Texte)
+        ps.Remove(ps(NORLAREL.Framework.Data.ProvidersEnum.Access))
+        Assert.Equal("DBASE", ps(NORLAREL.Framework.Data.ProvidersEnum.dBase).Texte)
+    End Sub
+
 End Class
