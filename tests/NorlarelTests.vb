@@ -68,4 +68,13 @@ Public Class NorlarelTests
         Assert.Equal(2, Tools.ResultatsPapi(ResEnum.PapiGain).Points)
     End Sub
 
+    <Fact>
+    Public Sub MailToABadAddressReportsItsFailure()
+        Dim envoi As New Net.EMailAdvancedClass
+        envoi.SetMailSender("club@example.org", "Club")
+        Dim joueur As New NORLAREL.Objets.Joueur.JoueurBaseClass
+        joueur.Mail.URL = "pas une adresse"
+        Assert.ThrowsAny(Of Exception)(Sub() envoi.SendMail(joueur, "Appariements", "Ronde 1"))
+    End Sub
+
 End Class

@@ -82,8 +82,7 @@ Public Class EMailAdvancedClass
   End Sub
 
   Public Sub SendMail(ByVal destinataire As IEmailable, ByVal objet As String, ByVal message As String, Optional ByVal Ishtml As Boolean = False, Optional ByVal path As String = "")
-    ' Every failure, from an invalid address to an SMTP error, is caught below and not passed to
-    ' the caller.
+    ' Every failure, from an invalid address to an SMTP error, is passed on to the caller.
     Try
 
       Using Mail As New MailMessage
@@ -115,16 +114,15 @@ Public Class EMailAdvancedClass
       zSmtp.Send(Mail)
       End Using
     Catch ex As Exception
-      'forcer le traitement (bug technique)
-      Dim rc As String = ex.Message
+      Throw
     End Try
 
   End Sub
 
   ''' <summary>
   ''' All players share one message's To list, so each recipient sees the others' addresses. Players
-  ''' whose EMail.IsEMail is false are skipped. With none left, Send throws and the Catch swallows
-  ''' it. The body is always plain text here.
+  ''' whose EMail.IsEMail is false are skipped. With none left, Send throws to the caller, as any
+  ''' other failure does. The body is always plain text here.
   ''' </summary>
   Public Sub SendMail(ByVal destinataires As NORLAREL.Objets.Joueur.JoueursBaseCollection, ByVal objet As String, ByVal message As String, Optional ByVal path As String = "")
 
@@ -157,8 +155,7 @@ Public Class EMailAdvancedClass
       End Using
 
     Catch ex As Exception
-      'forcer le traitement (bug technique)
-      Dim rc As String = ex.Message
+      Throw
     End Try
 
   End Sub
