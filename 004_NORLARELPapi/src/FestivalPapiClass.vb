@@ -194,6 +194,8 @@ Public Class FestivalPapiClass
     Public Sub UpdateTbTournoi()
         zDb.Open()
         Dim CMD As IDbCommand = zDb.GetCommand(String.Empty)
+        ' The reader keeps CMD busy, so each update goes through a command of its own.
+        Dim CMDMaj As IDbCommand = zDb.GetCommand(String.Empty)
         Try
             '----------------------------
             ' UPDATE DE LA TABLE TOURNOI
@@ -215,8 +217,8 @@ Public Class FestivalPapiClass
                     tournoiPath = tournoiPath.Substring(tournoiPath.Length - 8, 8)
                 End If
 
-                CMD.CommandText = "UPDATE TOURNOI SET Abreviation='" & tournoiPath.Replace("'", "''") & "' WHERE Ref=" & tournoiRef.ToString()
-                CMD.ExecuteNonQuery()
+                CMDMaj.CommandText = "UPDATE TOURNOI SET Abreviation='" & tournoiPath.Replace("'", "''") & "' WHERE Ref=" & tournoiRef.ToString()
+                CMDMaj.ExecuteNonQuery()
             End While
 
         Catch ex As Exception
@@ -224,6 +226,7 @@ Public Class FestivalPapiClass
         Finally
             zDb.Close()
             CMD.Dispose()
+            CMDMaj.Dispose()
         End Try
     End Sub
 
