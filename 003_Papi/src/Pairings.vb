@@ -198,6 +198,9 @@ Public Module Pairings
                 Lv(PPt).P.AddJoueurToS1(Lv(RPt).R.S1(x))
                 Lv(PPt).P.AddJoueurToS1(Lv(RPt).R.S2(x))
             Next
+            ' The unpaired ones went down with DescendreNiveau: the residual is emptied.
+            ReDim Lv(RPt).R.S1(0)
+            ReDim Lv(RPt).R.S2(0)
             Lv(RPt).R.pProv = 0
         Catch ex As Exception
             Return False
