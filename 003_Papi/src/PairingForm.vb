@@ -663,9 +663,9 @@ Public Class PairingForm
                 If DebugInfo <> DebugInfoType.Message Then
                     GridRefresh()
                     ' The level is shown in points, e.g. 7 becomes 3.5. Level_DoubleClick compares
-                    ' against this value. A Value outside the control's Minimum..Maximum range
-                    ' throws. The empty Catch then skips the rest of the tick.
-                    InfoLevel.Value = New Decimal(CurrentLevelPts / 2)
+                    ' against this value. Floored at 0: the -1 start value would give -0.5, below
+                    ' the control's minimum.
+                    InfoLevel.Value = New Decimal(Math.Max(0, CurrentLevelPts / 2))
                 End If
 
                 ' changement de level
@@ -779,8 +779,10 @@ Public Class PairingForm
                 ActiverBoutons(False)
             End If
 
-        Catch
-
+        Catch ex As Exception
+            ' The paused thread waits for a button: the error is shown and the buttons stay usable.
+            ActiverBoutons(Pairings.MustWait)
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

@@ -501,8 +501,8 @@ Partial Public Class ZFormPairing
             ' buttons stay disabled and the timer keeps polling.
             If SuisseClass.ThreadMustWait Then
 
-                ' The timer stops first, so if anything below throws, the exception is swallowed.
-                ' The timer then stays stopped until a button restarts it.
+                ' The timer stops first, so if anything below throws, the Catch shows the error and
+                ' enables the buttons. The timer then stays stopped until a button restarts it.
                 Me.TimerRefresh.Stop()
 
                 ' gérer l'état des menus 
@@ -635,7 +635,9 @@ Partial Public Class ZFormPairing
                 ActiverBoutons(False)
             End If
 
-        Catch
+        Catch ex As Exception
+            ActiverBoutons(SuisseClass.ThreadMustWait)
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
